@@ -1,0 +1,56 @@
+Partial Class MenuPrincipale
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BarraPulsanti As System.Windows.Forms.ToolStrip
+    Friend WithEvents TSBNuovo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSBModifica As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSBElimina As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSBEsci As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSBFattura As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSBCopia As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSBTrova As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSLFiltro As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents TSCFiltro As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents TSLAnno As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents AnnoC As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents Beta As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents LegendaColoriToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents MenuSISTRI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TrasferimentoDatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StoricoTrasferimentiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProvaCrystalReportToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents ApriMovimentoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Segnala4CopiaArrivataToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents OpzioniToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Token As ToolStripStatusLabel
+    Friend WithEvents tmrToken As Timer
+    Friend WithEvents tsmiVerificaCodiciISTAT As ToolStripMenuItem
+    Friend WithEvents tsmiExportMovimentiContab As ToolStripMenuItem
+    Friend WithEvents ArchiviToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SchedeToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RegistroCronologicoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FirmaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents OpzioniToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ContextMenuContratti As ContextMenuStrip
+    Friend WithEvents tsmConvertToContract As ToolStripMenuItem
+    Friend WithEvents tsmClona As ToolStripMenuItem
+    Friend WithEvents MudDummyMenu As ToolStripMenuItem
+    Friend WithEvents tsmNewOfferFromContract As ToolStripMenuItem
+    Friend WithEvents tsmElimina As ToolStripMenuItem
+    Friend WithEvents VisualizzaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tsRestoreLayout As ToolStripMenuItem
+    Friend WithEvents tsmiVerificaAutorizzazioni As ToolStripMenuItem
+    Friend WithEvents VerificaScadenzaStampaRegistriToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents tsmiEsportaDatiBolle As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
+    Friend WithEvents ProtezioneGiacenzeToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tsmiLockEsistenzeIniziali As ToolStripMenuItem
+    Friend WithEvents tsmiUnlockEsistenzeIniziali As ToolStripMenuItem
+    Friend WithEvents CreaLogPackToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents StampeMasiveToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AnagraficheAttiveToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FormulariToolStripMenuItem As ToolStripMenuItem
+End Class
