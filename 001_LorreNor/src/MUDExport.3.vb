@@ -3,8 +3,6 @@ Imports Microsoft.VisualBasic.ControlChars
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Partial Module MUDExport
 
-    Private TotAU As Int16
-    Private TotRA As Int16
 
 
     ''' <summary>
