@@ -564,6 +564,47 @@ Namespace SIS
     End Class
     
     ''' <summary>
+    ''' The registration data sent by the Put and Update calls and held by RegistrazioneCrono.
+    ''' This program reads none of its members, so none are declared here: on read, XmlSerializer
+    ''' skips the child elements it does not know; on write, the element goes out empty.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.233"),  _
+     System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.sistri.it/SIS_WSDL/")>  _
+    Public Class RegistrazioneCrono_Base
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+        End Sub
+    End Class
+    
+    ''' <summary>
+    ''' A loading entry that an unloading registration draws on, sent as repeated
+    ''' registrazioniCronoCarico elements. No member is used by this program, so none is declared.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.233"),  _
+     System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.sistri.it/SIS_WSDL/")>  _
+    Public Class RegistrazioneCronoCarico
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+        End Sub
+    End Class
+    
+    ''' <summary>
     ''' One page of summaries plus the position and count values returned alongside it. The
     ''' summaries are flat repeated registrazioniCronoSummary elements, with no wrapper element.
     ''' </summary>

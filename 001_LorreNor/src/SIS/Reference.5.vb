@@ -282,6 +282,30 @@ Namespace SIS
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="GetElencoRegistrazioniCronoResponse", WrapperNamespace:="http://www.sistri.it/SIS_WSDL/", IsWrapped:=true)>  _
+    Partial Public Class GetElencoRegistrazioniCronoResponse
+        
+        ''' <summary>
+        ''' One ElencoRegistrazioniCrono element holding the page of entries; the _zipped reply
+        ''' instead repeats registrazioniCrono elements directly inside the wrapper.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified),  _
+         System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.sistri.it/SIS_WSDL/", Order:=0)>  _
+        Public elencoRegistrazioni As ElencoRegistrazioniCrono
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal elencoRegistrazioni As ElencoRegistrazioniCrono)
+            MyBase.New
+            Me.elencoRegistrazioni = elencoRegistrazioni
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="GetElencoRegistrazioniCrono_zippedRequest", WrapperNamespace:="http://www.sistri.it/SIS_WSDL/", IsWrapped:=true)>  _
     Partial Public Class GetElencoRegistrazioniCrono_zippedRequest
         
@@ -385,6 +409,26 @@ Namespace SIS
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="GetRegistrazioneCronoResponse", WrapperNamespace:="http://www.sistri.it/SIS_WSDL/", IsWrapped:=true)>  _
+    Partial Public Class GetRegistrazioneCronoResponse
+        
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified),  _
+         System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.sistri.it/SIS_WSDL/", Order:=0)>  _
+        Public registrazioneCrono As RegistrazioneCrono
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal registrazioneCrono As RegistrazioneCrono)
+            MyBase.New
+            Me.registrazioneCrono = registrazioneCrono
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="PutRegistrazioneCronoCaricoRequest", WrapperNamespace:="http://www.sistri.it/SIS_WSDL/", IsWrapped:=true)>  _
     Partial Public Class PutRegistrazioneCronoCaricoRequest
         
@@ -427,6 +471,30 @@ Namespace SIS
             Me.idSISRegistroCrono = idSISRegistroCrono
             Me.registrazione = registrazione
             Me.UUID_Transazione = UUID_Transazione
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="PutRegistrazioneCronoCaricoResponse", WrapperNamespace:="http://www.sistri.it/SIS_WSDL/", IsWrapped:=true)>  _
+    Partial Public Class PutRegistrazioneCronoCaricoResponse
+        
+        ''' <summary>
+        ''' The identifier the service assigned to the new entry. Without IsNullable, a reply that
+        ''' lacks the element leaves it as Nothing.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified),  _
+         System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.sistri.it/SIS_WSDL/", Order:=0)>  _
+        Public idSISRegistrazioneCrono As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal idSISRegistrazioneCrono As String)
+            MyBase.New
+            Me.idSISRegistrazioneCrono = idSISRegistrazioneCrono
         End Sub
     End Class
     
@@ -481,6 +549,26 @@ Namespace SIS
             Me.registrazioniCronoCarico = registrazioniCronoCarico
             Me.registrazione = registrazione
             Me.UUID_Transazione = UUID_Transazione
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="PutRegistrazioneCronoScaricoResponse", WrapperNamespace:="http://www.sistri.it/SIS_WSDL/", IsWrapped:=true)>  _
+    Partial Public Class PutRegistrazioneCronoScaricoResponse
+        
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified),  _
+         System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.sistri.it/SIS_WSDL/", Order:=0)>  _
+        Public idSISRegistrazioneCrono As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal idSISRegistrazioneCrono As String)
+            MyBase.New
+            Me.idSISRegistrazioneCrono = idSISRegistrazioneCrono
         End Sub
     End Class
     

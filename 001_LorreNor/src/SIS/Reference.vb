@@ -245,6 +245,42 @@ Namespace SIS
         End Sub
     End Class
     
+    ''' <summary>
+    ''' The company record returned by GetAzienda. Only ragioneSociale, the one member this program
+    ''' reads, is declared; XmlSerializer skips the other child elements of the reply.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.233"),  _
+     System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.sistri.it/SIS_WSDL/")>  _
+    Partial Public Class Azienda
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Private ragioneSocialeField As String
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property ragioneSociale() As String
+            Get
+                Return Me.ragioneSocialeField
+            End Get
+            Set
+                Me.ragioneSocialeField = value
+                Me.RaisePropertyChanged("ragioneSociale")
+            End Set
+        End Property
+        
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            Dim handler As System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (handler) Is Nothing) Then
+                handler(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
+    
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.233"),  _
      System.SerializableAttribute(),  _
