@@ -3,9 +3,8 @@
 Public Class SetupLauncherTests
 
     Private Shared Function RunLauncher(folder As String) As String
-        Dim exe As String = Path.Combine(TestContext.CurrentContext.TestDirectory, "SetupLauncher.exe")
-        File.Copy(exe, Path.Combine(folder, "SetupLauncher.exe"))
-        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(folder, "SetupLauncher.exe") & """")
+        File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "SetupLauncher.exe"), Path.Combine(folder, "SetupLauncher.exe"))
+        Dim psi As New ProcessStartInfo("mono", "SetupLauncher.exe")
         psi.WorkingDirectory = folder
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
@@ -13,16 +12,29 @@ Public Class SetupLauncherTests
             p.StandardOutput.ReadToEnd()
             p.WaitForExit(60000)
         End Using
+        ' The package is started without waiting for it.
+        Threading.Thread.Sleep(3000)
         Return File.ReadAllText(Path.Combine(folder, "InstallLog.txt"))
     End Function
 
+    Private Shared Function NuovaCartella() As String
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "launcher-" & Guid.NewGuid().ToString("N"))).FullName
+    End Function
+
     <Test>
-    Public Sub WithoutPackage_LogsBothBackupsAndTheMissingPackage()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "launcher-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
+    Public Sub StartsThePackageBesideIt()
+        Dim folder As String = NuovaCartella()
+        File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "AmbienteSetup.exe"), Path.Combine(folder, "AmbienteSetup.msi"))
         Dim log As String = RunLauncher(folder)
         StringAssert.Contains("REGISTRY_KEY_O backup completed.", log)
         StringAssert.Contains("REGISTRY_KEY_P backup completed.", log)
+        StringAssert.Contains("msi execution completed", log)
+        StringAssert.Contains("AmbienteSetup.msi started", File.ReadAllText(Path.Combine(folder, "msi-started.txt")))
+    End Sub
+
+    <Test>
+    Public Sub WithoutPackage_LogsTheError()
+        Dim log As String = RunLauncher(NuovaCartella())
         StringAssert.Contains("msi execution exception:", log)
     End Sub
 End Class
