@@ -690,35 +690,35 @@ Errori:
             Case 1 'Giornaliera
                 ' DateSerial rolls an overflowing day or month into the next one. So day 31 plus
                 ' one month into a 30-day month yields the 1st of the month after.
-                GeneraData = DateSerial(Year(DataO), Month(DataO), Day(DataO) + 1)
+                GeneraData = DateSerial(Year(DataO), Month(DataO), DateAndTime.Day(DataO) + 1)
             Case 2 'Settimanale
-                GeneraData = DateSerial(Year(DataO), Month(DataO), Day(DataO) + 7)
+                GeneraData = DateSerial(Year(DataO), Month(DataO), DateAndTime.Day(DataO) + 7)
 
             Case 3 'Quindicinale
-                GeneraData = DateSerial(Year(DataO), Month(DataO), Day(DataO) + 14)
+                GeneraData = DateSerial(Year(DataO), Month(DataO), DateAndTime.Day(DataO) + 14)
 
             Case 4 'Mensile
                 'Mese
-                GeneraData = DateSerial(Year(DataO), Month(DataO) + 1, Day(DataO))
+                GeneraData = DateSerial(Year(DataO), Month(DataO) + 1, DateAndTime.Day(DataO))
 
             Case 5 'Bimestrale
                 'Mese
-                GeneraData = DateSerial(Year(DataO), Month(DataO) + 2, Day(DataO))
+                GeneraData = DateSerial(Year(DataO), Month(DataO) + 2, DateAndTime.Day(DataO))
 
             Case 6 'Trimestrale
                 'Mese
-                GeneraData = DateSerial(Year(DataO), Month(DataO) + 3, Day(DataO))
+                GeneraData = DateSerial(Year(DataO), Month(DataO) + 3, DateAndTime.Day(DataO))
 
             Case 7 'Quadrimestrale
                 'Mese
-                GeneraData = DateSerial(Year(DataO), Month(DataO) + 4, Day(DataO))
+                GeneraData = DateSerial(Year(DataO), Month(DataO) + 4, DateAndTime.Day(DataO))
 
             Case 8 'Semestrale
                 'Mese
-                GeneraData = DateSerial(Year(DataO), Month(DataO) + 6, Day(DataO))
+                GeneraData = DateSerial(Year(DataO), Month(DataO) + 6, DateAndTime.Day(DataO))
 
             Case 9 'Annuale
-                GeneraData = DateSerial(Year(DataO) + 1, Month(DataO), Day(DataO))
+                GeneraData = DateSerial(Year(DataO) + 1, Month(DataO), DateAndTime.Day(DataO))
 
         End Select
 
@@ -727,7 +727,7 @@ Errori:
         ' number from then on.
         Select Case Weekday(CDate(GeneraData), FirstDayOfWeek.Monday)
             Case 7 'Domenica
-                Dat = DateSerial(Year(CDate(GeneraData)), Month(CDate(GeneraData)), Day(CDate(GeneraData)) + 1)
+                Dat = DateSerial(Year(CDate(GeneraData)), Month(CDate(GeneraData)), DateAndTime.Day(CDate(GeneraData)) + 1)
             Case Else
                 Dat = GeneraData
         End Select

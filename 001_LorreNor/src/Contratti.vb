@@ -113,6 +113,24 @@ Partial Friend Class Contratti
 	Private m_LastIdServizio As Integer
 	Private m_Riferimento As Integer
 
+	Friend Property GestisciOfferte() As Boolean
+		Get
+			Return m_gestisciOfferte
+		End Get
+		Set(ByVal value As Boolean)
+			m_gestisciOfferte = value
+		End Set
+	End Property
+
+	Friend Property Riferimento() As Integer
+		Get
+			Return m_Riferimento
+		End Get
+		Set(ByVal value As Integer)
+			m_Riferimento = value
+		End Set
+	End Property
+
 #Region "Windows Form Designer generated code "
 	''' <summary>
 	''' InitializeComponent creates every control field declared below, so until it returns those

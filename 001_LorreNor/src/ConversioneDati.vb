@@ -80,7 +80,7 @@ Friend Class ConversioneDati
                 ClsAzienda = New Azienda
 
                 ' The company name is cut to its first 50 characters.
-                ClsAzienda.RagioneSociale = Left(TsAziende.Fields("[RagioneSociale]").Value, 50)
+                ClsAzienda.RagioneSociale = Strings.Left(TsAziende.Fields("[RagioneSociale]").Value, 50)
                 ClsAzienda.Indirizzo = TsAziende.Fields("[Via]").Value
                 If Not IsDBNull(TsAziende.Fields("[Civico]").Value) Then ClsAzienda.NumeroCivico = TsAziende.Fields("[Civico]").Value
                 ClsAzienda.Cap = TsAziende.Fields("[CAP]").Value
@@ -190,20 +190,20 @@ Friend Class ConversioneDati
                         If RsUl.Fields("[AreaAttivita]").Value = 8 Then ClsUnità.TipoAttività = UnitàLocale.TipologiaAttività.AttivitàTrattamento
                         If RsUl.Fields("[AreaAttivita]").Value = 16 Then ClsUnità.TipoAttività = UnitàLocale.TipologiaAttività.AttivitàSmaltimento
                         If RsUl.Fields("[AreaAttivita]").Value = 32 Then ClsUnità.TipoAttività = UnitàLocale.TipologiaAttività.AttivitàIntermediario
-                        ClsUnità.NomeInsediamento = Left(RsUl.Fields("[Nome]").Value, 50)
+                        ClsUnità.NomeInsediamento = Strings.Left(RsUl.Fields("[Nome]").Value, 50)
                         If Not IsDBNull(RsUl.Fields("[Via]").Value) Then ClsUnità.Indirizzo = RsUl.Fields("[Via]").Value
                         If Not IsDBNull(RsUl.Fields("[Civico]").Value) Then ClsUnità.NumeroCivico = RsUl.Fields("[Civico]").Value
                         If Not IsDBNull(RsUl.Fields("[CAP]").Value) Then ClsUnità.Cap = RsUl.Fields("[CAP]").Value
                         If Not IsDBNull(RsUl.Fields("[Comune]").Value) Then ClsUnità.Comune = RsUl.Fields("[Comune]").Value
                         ' Only the first 2 characters of the province are kept. The recovery and
                         ' disposal codes below keep 3.
-                        If Not IsDBNull(RsUl.Fields("[Provincia]").Value) Then ClsUnità.Provincia = Left(RsUl.Fields("[Provincia]").Value, 2)
+                        If Not IsDBNull(RsUl.Fields("[Provincia]").Value) Then ClsUnità.Provincia = Strings.Left(RsUl.Fields("[Provincia]").Value, 2)
                         If Not IsDBNull(RsUl.Fields("[CodiceIstatComune]").Value) Then ClsUnità.IstatComune = RsUl.Fields("[CodiceIstatComune]").Value
                         If Not IsDBNull(RsUl.Fields("[Nazione]").Value) Then ClsUnità.Nazione = RsUl.Fields("[Nazione]").Value
                         ClsUnità.Telefono = RsUl.Fields("[Prefisso]").Value & RsUl.Fields("[Telefono]").Value
                         ClsUnità.Fax = RsUl.Fields("[PrefissoFax]").Value & RsUl.Fields("[Fax]").Value
-                        If Not IsDBNull(RsUl.Fields("[CodRecupero]").Value) Then ClsUnità.CodiceRecupero = Left(RsUl.Fields("[CodRecupero]").Value, 3)
-                        If Not IsDBNull(RsUl.Fields("[CodSmaltimento]").Value) Then ClsUnità.CodiceSmaltimento = Left(RsUl.Fields("[CodSmaltimento]").Value, 3)
+                        If Not IsDBNull(RsUl.Fields("[CodRecupero]").Value) Then ClsUnità.CodiceRecupero = Strings.Left(RsUl.Fields("[CodRecupero]").Value, 3)
+                        If Not IsDBNull(RsUl.Fields("[CodSmaltimento]").Value) Then ClsUnità.CodiceSmaltimento = Strings.Left(RsUl.Fields("[CodSmaltimento]").Value, 3)
 
                         If ClsUnità.NomeInsediamento = "" Then ClsUnità.NomeInsediamento = "."
                         If ClsUnità.Indirizzo = "" Then ClsUnità.Indirizzo = "."

@@ -124,7 +124,7 @@ Friend Class DDTDetail
             strSQL = String.Format("DELETE * FROM DDT_D WHERE RowID={0}", m_RowID)
             ' This removes the kilos this incoming line had added. It uses the quantity held
             ' in this object, not the value stored in DDT_D.
-            Call UpdateGiacenzaMateriale(m_IdMateriale, -(m_QuantitaKg))
+            Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, -(m_QuantitaKg))
         Else
             ' RowID 0 marks a line not yet in DDT_D. The new RowID is not read back after the
             ' insert, so this object keeps 0.
@@ -138,7 +138,7 @@ Friend Class DDTDetail
                 strSQL = strSQL & strInsertValues
 
                 'se inserisco un materiale lo aggiungo alla giacenza
-                Call UpdateGiacenzaMateriale(m_IdMateriale, m_QuantitaKg)
+                Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, m_QuantitaKg)
 
             Else
                 'update
@@ -154,12 +154,12 @@ Friend Class DDTDetail
                 ' kg out becoming 80 kg in gives +100 then +80, a net +180.
                 If isChangingType = False Then
                     'Caso di modifica record DDT esistente
-                    Call UpdateGiacenzaMateriale(m_IdMateriale, -(quantitaPrec))
-                    Call UpdateGiacenzaMateriale(m_IdMateriale, m_QuantitaKg)
+                    Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, -(quantitaPrec))
+                    Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, m_QuantitaKg)
                 Else
                     'Caso di cambio DDT da carico a scarico e viceversa
-                    Call UpdateGiacenzaMateriale(m_IdMateriale, quantitaPrec)
-                    Call UpdateGiacenzaMateriale(m_IdMateriale, m_QuantitaKg)
+                    Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, quantitaPrec)
+                    Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, m_QuantitaKg)
                 End If
 
                 strSQL = "UPDATE DDT_D SET DdtRowID={0}, ID_Materiale={1}, QuantitaKg={2}, ImportoKg={3} " & _
@@ -184,7 +184,7 @@ Friend Class DDTDetail
             ''Vado a giacenza del materiale 
             strSQL = String.Format("DELETE * FROM DDT_D WHERE RowID={0}", m_RowID)
             ' Deleting an outgoing line gives back the kilos it had taken from stock.
-            Call UpdateGiacenzaMateriale(m_IdMateriale, m_QuantitaKg)
+            Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, m_QuantitaKg)
         Else
             If m_RowID = 0 Then
                 'insert
@@ -194,7 +194,7 @@ Friend Class DDTDetail
                 strSQL = strSQL & strInsertValues
 
                 'se scarico un materiale lo tolgo dalla giacenza
-                Call UpdateGiacenzaMateriale(m_IdMateriale, -(m_QuantitaKg))
+                Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, -(m_QuantitaKg))
             Else
                 'update
                 ''prima di modificare, aggiorno la giacenza
@@ -205,12 +205,12 @@ Friend Class DDTDetail
                 ' kg return to stock.
                 If isChangingType = False Then
                     'Caso di modifica record DDT esistente
-                    Call UpdateGiacenzaMateriale(m_IdMateriale, quantitaPrec)
-                    Call UpdateGiacenzaMateriale(m_IdMateriale, -(m_QuantitaKg))
+                    Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, quantitaPrec)
+                    Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, -(m_QuantitaKg))
                 Else
                     'Caso di cambio DDT da carico a scarico e viceversa
-                    Call UpdateGiacenzaMateriale(m_IdMateriale, -(quantitaPrec))
-                    Call UpdateGiacenzaMateriale(m_IdMateriale, -(m_QuantitaKg))
+                    Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, -(quantitaPrec))
+                    Call EOWHelper.UpdateGiacenzaMateriale(m_IdMateriale, -(m_QuantitaKg))
                 End If
 
                 strSQL = "UPDATE DDT_D SET DdtRowID={0}, ID_Materiale={1}, QuantitaKg={2}, ImportoKg={3} " & _

@@ -244,11 +244,10 @@ Public Class FormFatturaEdit
 
     End Sub
 
-    Private Function CreateNewSubItem(ByVal key As String, ByVal value As String) As ListViewItem.ListViewSubItem
+    Friend Shared Function CreateNewSubItem(ByVal key As String, ByVal value As String) As ListViewItem.ListViewSubItem
         Dim item As New ListViewItem.ListViewSubItem
         item.Name = key
         item.Text = value
-        item.BackColor = Me.lvDettaglioFattura.BackColor
         Return item
     End Function
 

@@ -1,4 +1,5 @@
 Partial Friend Class FrameArchivi
+	Implements IFunzioniGestioneArchivi
 
 
 #Region "Lista dati carico/scarico"

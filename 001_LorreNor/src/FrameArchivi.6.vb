@@ -59,7 +59,7 @@ Partial Friend Class FrameArchivi
         sSQL = sSQL & "FROM TESTATA_MOVIMENTI INNER JOIN RIGHE_MOVIMENTI ON TESTATA_MOVIMENTI.NUMERO_MOVIMENTO = RIGHE_MOVIMENTI.NUMERO_MOVIMENTO "
 
         If Not String.IsNullOrEmpty(CStr(Periodo)) Then
-            StringaDataDa = Trim(Left(CStr(Periodo), InStr(CStr(Periodo), "-") - 1))
+            StringaDataDa = Trim(Strings.Left(CStr(Periodo), InStr(CStr(Periodo), "-") - 1))
             StringaDataA = Trim(Mid(CStr(Periodo), InStr(CStr(Periodo), "-") + 1))
             If StringaDataDa <> "" And StringaDataA <> "" Then
                 sSQL = sSQL + "WHERE (TESTATA_MOVIMENTI.DATA_MOVIMENTO >= #" & VB6.Format(StringaDataDa, "YYYY/MM/DD") & "# " & _

@@ -17,10 +17,10 @@ Partial Friend Class FrameArchivi
         Dim Rifiuto As Short
 
         Dim Listadati As New System.Collections.Generic.List(Of EsistenzaMagazzino)
-        Dim Listarifiuti As New System.Collections.Generic.Dictionary(Of Integer, Rifiuto)
+        Dim ElencoRifiuti As New System.Collections.Generic.Dictionary(Of Integer, Rifiuto)
 
 
-        Listarifiuti = ListaRifiuti() 'Elenco contenente le descrizioni dei rifiuti
+        ElencoRifiuti = ListaRifiuti() 'Elenco contenente le descrizioni dei rifiuti
 
         Dim QtaConvertita As Decimal
 
@@ -147,9 +147,9 @@ Partial Friend Class FrameArchivi
                 Dim Qta_2 As Decimal = null2Decimal(rsAppoggio.Fields("[QUANTITA_2]"))
                 Dim PesoVerificaDestino As Decimal = null2Decimal(rsAppoggio.Fields("[PESO_VERIFICA_DESTINO]"))
 
-                ' The stored quantity comes from the waste's own settings in Listarifiuti. It is
+                ' The stored quantity comes from the waste's own settings in ElencoRifiuti. It is
                 ' not taken straight from QUANTITA.
-                QtaConvertita = ConvertiQuantità(Listarifiuti, Rifiuto, qta, Qta_1, Qta_2, PesoVerificaDestino)
+                QtaConvertita = ConvertiQuantità(ElencoRifiuti, Rifiuto, qta, Qta_1, Qta_2, PesoVerificaDestino)
 
                 Select Case null2Short(rsAppoggio.Fields("[TIPO_MOVIMENTO]"))
 

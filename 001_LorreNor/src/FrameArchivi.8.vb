@@ -335,7 +335,7 @@ errore:
             Do
                 NuovaAzienda = New Azienda
                 NuovaAzienda.LeggiDati(RS)
-                Dizionario.Add(NuovaAzienda.Riferimento, NuovaAzienda)
+                Dizionario.Add(NuovaAzienda.aa, NuovaAzienda)
                 NuovaAzienda = Nothing
                 RS.MoveNext()
             Loop Until RS.EOF = True

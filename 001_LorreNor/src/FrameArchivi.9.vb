@@ -140,8 +140,8 @@ Partial Friend Class FrameArchivi
         ' because the year and the zero-padded counter have fixed width. If the year matches, the
         ' four digits after the dash are incremented: "Y-0041" becomes "Y-0042". An empty table
         ' gives Val("") = 0, which never matches, so numbering starts at "Y-0001".
-        If Val(Left(Tmp, 4)) = Year(Now) Then
-            Tmp = Left(Tmp, 4) & "-" & VB6.Format(Val(Mid(Tmp, 6, 4)) + 1, "0000")
+        If Val(Strings.Left(Tmp, 4)) = Year(Now) Then
+            Tmp = Strings.Left(Tmp, 4) & "-" & VB6.Format(Val(Mid(Tmp, 6, 4)) + 1, "0000")
         Else
             Tmp = Year(Now) & "-" & VB6.Format("1", "0000")
         End If
@@ -162,8 +162,8 @@ Partial Friend Class FrameArchivi
         R.Close()
         ' Same yearly rule as ProgressivoContratto, applied to OFFERTE_T. It keeps its own
         ' counter, separate from the contracts.
-        If Val(Left(Tmp, 4)) = Year(Now) Then
-            Tmp = Left(Tmp, 4) & "-" & VB6.Format(Val(Mid(Tmp, 6, 4)) + 1, "0000")
+        If Val(Strings.Left(Tmp, 4)) = Year(Now) Then
+            Tmp = Strings.Left(Tmp, 4) & "-" & VB6.Format(Val(Mid(Tmp, 6, 4)) + 1, "0000")
         Else
             Tmp = Year(Now) & "-" & VB6.Format("1", "0000")
         End If

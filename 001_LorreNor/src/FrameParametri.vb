@@ -137,7 +137,7 @@ Class FrameParametri
         NuovoParametro = New Parametro
 
         With NuovoParametro
-            .Descrizione = Descrizione
+            .Parametro = Descrizione
             .Tipo = TipologiaParametro(Codice)
             .Lunghezza = Lunghezza
             .Icona = Icona
@@ -153,7 +153,7 @@ Class FrameParametri
     ''' Adds the row if the key is missing. With GestioneTransazione the write runs in its own
     ''' transaction and errors go to GestioneErrore; without it errors reach the caller.
     ''' </summary>
-    Public Sub ScriviParametro(ByRef ChiaveParametro As String, ByRef ValoreParametro As Object, ByRef GestioneTransazione As Boolean)
+    Public Sub ScriviParametro(ByRef ChiaveParametro As String, ByRef ValoreParametro As Object, Optional ByRef GestioneTransazione As Boolean = False)
 
         Dim Parametri As DAO.Recordset
         Dim Valore As String

@@ -12,7 +12,7 @@ Class FrameReports
 
 #Region "Variabili locali per l'interfacciamento multipiattaforma"
 
-    Public Sub CostruisciReport(ByRef ModuloStampa As AxCrystal.AxCrystalReport, ByRef Stampante As Boolean)
+    Public Sub CostruisciReport(ByRef ModuloStampa As AxCrystal.AxCrystalReport, Optional ByRef Stampante As Boolean = False)
 
         ' Errors do not interrupt the method; Err is checked only after the print action.
         On Error Resume Next

@@ -34,6 +34,13 @@ Public Class Logger
     End Sub
 
     ''' <summary>
+    ''' Logs an exception with its own stack trace.
+    ''' </summary>
+    Public Shared Sub WriteLog(ByVal ex As Exception)
+        WriteLog(ex.ToString(), ex.Source, False)
+    End Sub
+
+    ''' <summary>
     ''' StartLogTask must come before StopLogTask, because StopLogTask uses the stopwatch created
     ''' here.
     ''' </summary>

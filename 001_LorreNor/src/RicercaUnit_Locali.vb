@@ -70,7 +70,7 @@ Friend Class RicercaUnitàLocali
         'Il flag preferite è a False di default
         Preferite.CheckState = System.Windows.Forms.CheckState.Unchecked
 
-        ScambioDati = ""
+        Sistema.ScambioDati = ""
 
         'Rilascio gli oggetti
         Aziende = Nothing
@@ -146,7 +146,7 @@ Friend Class RicercaUnitàLocali
             End If
         End If
 
-        ScambioDati = ""
+        Sistema.ScambioDati = ""
 
         FrmStaz = New Aziende()
         FrmStaz.Att_NuovaAzUL = IdAttività          'Passo l'id dell'attività alla nuova form
@@ -180,7 +180,7 @@ Friend Class RicercaUnitàLocali
             End If
 
             ' Column 1 holds Riferimento, which is handed back to the caller as text.
-            ScambioDati = ElencoPreferite.FocusedItem.SubItems(1).Text
+            Sistema.ScambioDati = ElencoPreferite.FocusedItem.SubItems(1).Text
         Else
             If Elenco.Items.Count = 0 Then
                 Beep()
@@ -191,7 +191,7 @@ Friend Class RicercaUnitàLocali
                 GoTo EventExitSub
             End If
 
-            ScambioDati = Elenco.FocusedItem.SubItems(1).Text
+            Sistema.ScambioDati = Elenco.FocusedItem.SubItems(1).Text
             'Aggiunto il 28/06/2011
             'Se flaggata aggiungo l'US tra quelle preferite
             If Preferite.CheckState = CheckState.Checked Then
@@ -351,12 +351,12 @@ EventExitSub:
             ' exist, ScambioDati and m_SelectedAzienda keep their earlier values.
             UL.Riferimento = ElencoPreferite.FocusedItem.SubItems(1).Text
             If UL.Esiste Then
-                ScambioDati = UL.Azienda
+                Sistema.ScambioDati = UL.Azienda
                 m_SelectedAzienda = UL.Azienda
             End If
             UL = Nothing
         Else
-            ScambioDati = m_SelectedAzienda
+            Sistema.ScambioDati = m_SelectedAzienda
         End If
         FrmAzU = New Aziende()
         FrmAzU.ShowDialog()

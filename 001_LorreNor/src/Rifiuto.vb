@@ -1016,6 +1016,7 @@ ERR_Aggiorna:
            Mc = 4
            Collo = 5
            Altro = 6
+           n = 7 'numero di pezzi, solo per la fatturazione
        End Enum
 
    End Class 'Rifiuto

@@ -139,7 +139,7 @@ Partial Public Class RigheMovimento
             End If
 
             'CARICO LE LISTE DEGLI AUTOMEZZI DAL DATABASE
-            Riferimento.Riferimento = VariabiliCostanti.UnitàLocaleMovimento.Item(1)
+            Riferimento.Riferimento = VariabiliCostanti.UnitàLocaleMovimento(1)
             For Each RefAuto In Riferimento.ListaAutomezzi
                 ' The same vehicle list is split into tractors and trailers by IsRimorchio.
                 Select Case RefAuto.IsRimorchio()

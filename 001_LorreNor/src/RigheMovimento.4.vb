@@ -362,7 +362,7 @@ Partial Public Class RigheMovimento
                 .Graphics.DrawString(aut.GetType.GetProperty(cbo.DisplayMember).GetValue(aut, Nothing),
                                      cbo.Font,
                                      brushText,
-                                     New Point(.Bounds.X, .Bounds.Y))
+                                     New System.Drawing.Point(.Bounds.X, .Bounds.Y))
             End With
         Else
 
@@ -376,7 +376,7 @@ Partial Public Class RigheMovimento
 
             With e
                 .Graphics.DrawString(String.Empty, cbo.Font, brushText,
-                                     New Point(.Bounds.X, .Bounds.Y))
+                                     New System.Drawing.Point(.Bounds.X, .Bounds.Y))
             End With
 
         End If

@@ -778,7 +778,7 @@ Friend Class StampaDDM
         ' One Azienda instance is reused for every party. Each block reassigns .Azienda and checks
         ' Esiste before writing, so the columns of a missing company stay Null.
         With Azienda
-            .Azienda = ULSelezionata.Azienda
+            .aa = ULSelezionata.Azienda
             If .Esiste Then
                 rsDDM.Fields("[NomeOrganizzatore]").Value = .RagioneSociale
                 ' The Integer ID is used here as a truth value. With a Boolean on the left, And
@@ -809,7 +809,7 @@ Friend Class StampaDDM
         ' intermediary. The producer site is built through the constructor and used with no Esiste
         ' check, unlike the other three.
         With Azienda
-            .Azienda = ULSelezionata.Azienda
+            .aa = ULSelezionata.Azienda
             If .Esiste Then
                 rsDDM.Fields("[NomeProduttoreSede]").Value = .RagioneSociale
                 rsDDM.Fields("[CodiceFiscaleSedeP]").Value = .CodiceFiscale
@@ -869,7 +869,7 @@ Friend Class StampaDDM
         ' the site does not exist, which leaves their columns Null.
         If ULSelezionata.Esiste Then
             With Azienda
-                .Azienda = ULSelezionata.Azienda
+                .aa = ULSelezionata.Azienda
                 If .Esiste Then
                     rsDDM.Fields("[NomeTrasportatore]").Value = .RagioneSociale
                     rsDDM.Fields("[CodiceFiscaleT]").Value = .CodiceFiscale
@@ -914,7 +914,7 @@ Friend Class StampaDDM
 
         If ULSelezionata.Esiste Then
             With Azienda
-                .Azienda = ULSelezionata.Azienda
+                .aa = ULSelezionata.Azienda
                 If .Esiste Then
                     rsDDM.Fields("[NomeDestinatario]").Value = .RagioneSociale
                     rsDDM.Fields("[CodiceFiscaleD]").Value = .CodiceFiscale
@@ -960,7 +960,7 @@ Friend Class StampaDDM
         ' The intermediary gets no authorization columns.
         If ULSelezionata.Esiste Then
             With Azienda
-                .Azienda = ULSelezionata.Azienda
+                .aa = ULSelezionata.Azienda
                 If .Esiste Then
                     rsDDM.Fields("[NomeIntermediario]").Value = .RagioneSociale
                     rsDDM.Fields("[CodiceFiscaleI]").Value = .CodiceFiscale

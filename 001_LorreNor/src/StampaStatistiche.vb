@@ -133,7 +133,7 @@ Friend Class StampaStatistiche
         Dim ParametroMag, ParametroMagD, ParametroMagGiacenza As String
         Dim Data As DateTime
 
-        Sistema.PosizionaFinestra(Me, 0, 0, FaiNulla)
+        Sistema.PosizionaFinestra(Me, 0, 0, clsSistema.PosizioneForm.FaiNulla)
 
         ' Initialisation runs only once per form instance; the flag is set immediately so a later
         ' Load keeps what the user chose.

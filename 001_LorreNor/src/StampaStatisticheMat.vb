@@ -203,7 +203,7 @@ Friend Class StampaStatisticheMat
         Selezione = ""
         ' Only year, month and day of each picker go into the formula, so any time of day on the
         ' pickers is ignored. Both bounds are inclusive.
-        Selezione = Selezione & "{MAGAZZINO_T.Data_Movimento} >= Date (" & Year(DataSelezione.Value) & " ," & Month(DataSelezione.Value) & " ," & Day(DataSelezione.Value) & ") and {MAGAZZINO_T.Data_Movimento} <= Date (" & Year(DataFineSelezione.Value) & " ," & Month(DataFineSelezione.Value) & " ," & Day(DataFineSelezione.Value) & ") "
+        Selezione = Selezione & "{MAGAZZINO_T.Data_Movimento} >= Date (" & Year(DataSelezione.Value) & " ," & Month(DataSelezione.Value) & " ," & DateAndTime.Day(DataSelezione.Value) & ") and {MAGAZZINO_T.Data_Movimento} <= Date (" & Year(DataFineSelezione.Value) & " ," & Month(DataFineSelezione.Value) & " ," & DateAndTime.Day(DataFineSelezione.Value) & ") "
 
         ' The site code is set and cleared together with this text, so an empty box means no site
         ' filter.

@@ -4,7 +4,7 @@ Friend Module StringExtensions
     ''' Clamps length to the characters remaining after startIndex. Example: ("abcdef", 4, 10)
     ''' returns "ef". A negative length returns "".
     ''' </summary>
-    Public Function SafeSubString(ByVal thisText As String, ByVal startIndex As Integer, ByVal length As Integer) As String
+    <System.Runtime.CompilerServices.Extension()> Public Function SafeSubString(ByVal thisText As String, ByVal startIndex As Integer, ByVal length As Integer) As String
         If length < 0 Then
             length = 0
         End If

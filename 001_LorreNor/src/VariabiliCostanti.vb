@@ -211,6 +211,12 @@ Module VariabiliCostanti
     Public Const VERSIONE_BETA As Boolean = False
     'Flag per definire se la versione è speciale
     Public Const VersioneSpeciale As Boolean = False
+    'Titolo dei messaggi: il titolo dell'applicazione
+    Public ReadOnly Property NomeProdotto() As String
+        Get
+            Return My.Application.Info.Title
+        End Get
+    End Property
 
     'True=Versione Produttore - False=Versione Utilizzatore
     Public VersioneProduttore As Boolean = False

@@ -10,6 +10,7 @@ Friend Class clsSistema
         AltoDestra
         BassoDestra
         Centro
+        FaiNulla 'la finestra resta dove si trova
     End Enum
 
 #End Region
@@ -37,7 +38,7 @@ Friend Class clsSistema
     '*  Tipo Funzione     : Public
     '*  Descrizione       : Analizza quali caratteri immettere
     '*******************************************************************
-    Function CarattereNumerico(ByRef Campo As String, ByRef Carattere As Short, ByRef AccettaVirgola As Short) As Short
+    Function CarattereNumerico(ByRef Campo As String, ByRef Carattere As Short, Optional ByRef AccettaVirgola As Short = -1) As Short
         ' Returns the code to accept, or 0 to discard the key, and a rejected key beeps.
         Select Case Carattere
             Case 48 To 57
@@ -77,7 +78,7 @@ Friend Class clsSistema
         End Select
     End Function
 
-    Function CarattereAlfanumerico(ByRef Carattere As Short, ByRef AccettaSpazi As Short, ByRef Maiuscolo As Short) As Short
+    Function CarattereAlfanumerico(ByRef Carattere As Short, Optional ByRef AccettaSpazi As Short = -1, Optional ByRef Maiuscolo As Short = -1) As Short
         Select Case Carattere
             Case Asc(Chr(3)), Asc(vbBack), 22
                 Return Carattere
@@ -475,7 +476,7 @@ ErrExpElenco:
     '*  Tipo Funzione     : Public
     '*  Descrizione       : Imposta la posizione a video di una finestra
     '*******************************************************************
-    Sub PosizionaFinestra(ByRef Finestra As Form, ByRef Altezza As Integer, ByRef Larghezza As Integer, ByRef Posizione As PosizioneForm)
+    Sub PosizionaFinestra(ByRef Finestra As Form, Optional ByRef Altezza As Integer = 0, Optional ByRef Larghezza As Integer = 0, Optional ByRef Posizione As PosizioneForm = PosizioneForm.Centro)
 
         ' Sizes are given in twips, and 0 keeps the current height or width. The size is set first
         ' so the placement below uses it.

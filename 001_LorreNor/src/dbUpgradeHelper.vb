@@ -2817,7 +2817,7 @@ Public Class dbUpgradeHelper
     ''' empty source leaves the local data untouched. Needs the NazDescInt and CodISTAT columns
     ''' added in UpgradeTo24017. Every caller shown calls it after InizioTransazione.
     ''' </summary>
-    Private Shared Sub AggiornaCodiciISTAT()
+    Friend Shared Sub AggiornaCodiciISTAT()
         Dim dbISTAT As DAO.Database, dbMyMDB As DAO.Database
         Dim rsComuni As DAO.Recordset, rsProvince As DAO.Recordset, rsNazioni As DAO.Recordset
         Dim sSQL As String

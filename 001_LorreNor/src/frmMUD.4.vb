@@ -146,7 +146,7 @@ Partial Friend Class frmMUD
             Next
 
             If ULocale.Esiste = True Then
-                Azi.ab = ULocale.Azienda
+                Azi.aa = ULocale.Azienda
                 If Azi.Esiste Then
                     Cont = lstUL.Items.Add(Strings.Left(Azi.RagioneSociale & Space(25), 25) & "  ~  " & Strings.Left(ULocale.NomeInsediamento & Space(25), 25) & "  ~  " & ULocale.Provincia)
                 Else
