@@ -9,7 +9,7 @@ dotnet build 001_LorreNor/tests/LorreNor.Tests.vbproj -nologo -v q || exit 1
 pkgs=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$pkgs/nunit.consolerunner/3.16.3/tools/nunit3-console.exe"
 out=$(mktemp -d)
-xvfb-run -a mono "$runner" 001_LorreNor/tests/bin/Debug/LorreNor.Tests.dll --noresult --work="$out" --inprocess 2>&1 | tee "$out/console.txt"
+xvfb-run -a mono "$runner" 001_LorreNor/tests/bin/Debug/LorreNor.Tests.dll --noresult --work="$out" --inprocess --timeout=180000 "$@" 2>&1 | tee "$out/console.txt"
 status=${PIPESTATUS[0]}
 summary=$(grep -m1 "Test Count:" "$out/console.txt")
 passed=$(echo "$summary" | sed -n 's/.*Passed: \([0-9]*\).*/\1/p')
