@@ -1,6 +1,6 @@
 Imports Microsoft.VisualBasic.Compatibility
 
-Module MUDAutomatico
+Partial Module MUDAutomatico
     ''' <summary>
     ''' Fills the yearly waste-sheet row in MUDSchedaRif for one waste code, physical state and RAEE
     ''' category at site CodUL, then its sub-modules. Totals are added to the values already stored,
