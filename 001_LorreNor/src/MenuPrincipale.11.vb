@@ -386,7 +386,7 @@ Partial Friend Class MenuPrincipale
     Public Sub RemoveToolbarButtons(pluginName As String) Implements dv.Plugin.Connector.IPluginContext.RemoveToolbarButtons
         Dim itemsToRemove As New List(Of String)
         ' Same two-step removal as for menu entries, matched by name prefix.
-        For Each item As ToolStripButton In Me.BarraPulsanti.Items
+        For Each item As ToolStripItem In Me.BarraPulsanti.Items
             If item.Name.StartsWith(pluginName) Then itemsToRemove.Add(item.Name)
         Next
         itemsToRemove.ForEach(AddressOf Me.RemoveToolbarEntry)
@@ -403,7 +403,7 @@ Partial Friend Class MenuPrincipale
         RaiseEvent OnPluginContextMenuAction(sender, Nothing)
     End Sub
 
-    Private Sub MainMenu1_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles MainMenu1.ItemClicked
+    Private Sub MainMenu1_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs)
         RaiseEvent OnPluginContextMenuAction(sender, e)
     End Sub
 

@@ -1,7 +1,8 @@
 ' Stands in for the Crystal Reports ActiveX control (AxCrystal.AxCrystalReport) and the Crystal enums
 ' the code uses. The report renderer is not rebuilt: the control shows nothing and renders nothing.
 ' Setting Action = 1 writes one text file, the print request, naming the report file, the destination,
-' the printer, the print file, the selection formula, the data files and the formulas it was given:
+' the preview's print, print-setup and export buttons, the printer, the print file, the selection
+' formula, the data files and the formulas it was given:
 ' - with Destination crptToFile, into the folder of PrintFileName;
 ' - otherwise into the fixed output folder LorreNor-Crystal under the system temp folder
 '   (Path.GetTempPath, e.g. /tmp/LorreNor-Crystal).
@@ -186,6 +187,9 @@ Namespace AxCrystal
             Dim text As New System.Text.StringBuilder
             text.AppendLine("ReportFileName=" & ReportFileName)
             text.AppendLine("Destination=" & Destination.ToString())
+            text.AppendLine("WindowShowPrintBtn=" & WindowShowPrintBtn)
+            text.AppendLine("WindowShowPrintSetupBtn=" & WindowShowPrintSetupBtn)
+            text.AppendLine("WindowShowExportBtn=" & WindowShowExportBtn)
             text.AppendLine("PrinterName=" & PrinterName)
             text.AppendLine("PrinterDriver=" & PrinterDriver)
             text.AppendLine("PrinterPort=" & PrinterPort)
