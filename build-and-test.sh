@@ -3,8 +3,8 @@
 set -uo pipefail
 cd "$(dirname "$0")"
 export LANG=it_IT.UTF-8 MONO_IOMAP=all
-# The program finds its temporary folder in the variable "temp", as on Windows.
-export temp="${TMPDIR:-/tmp}"
+# The program finds its temporary folder in the variables "temp" and "Temp", as on Windows.
+export temp="${TMPDIR:-/tmp}" Temp="${TMPDIR:-/tmp}"
 dotnet build 001_LorreNor/tests/LorreNor.Tests.vbproj -nologo -v q || exit 1
 pkgs=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$pkgs/nunit.consolerunner/3.16.3/tools/nunit3-console.exe"
