@@ -10,9 +10,9 @@ Partial Friend Class Contratti
 
 	''' <summary>
 	''' Header and line columns that contracts and offers have in common, copied when one becomes
-	''' the other; payment dates stay with the original.
+	''' the other; payment dates stay with the original. Only offers have header notes (Note).
 	''' </summary>
-	Private Shared ReadOnly COLONNE_TESTATA() As String = {"ID_Unita_Locale", "ID_UnitaLocaleTitolare", "Des_Contratto", "Note", _
+	Private Shared ReadOnly COLONNE_TESTATA() As String = {"ID_Unita_Locale", "ID_UnitaLocaleTitolare", "Des_Contratto", _
 		"Data_Scadenza", "Aliquota_IVA", "Condizioni", "ModalitaPagamento", "NotePagamento", "Oggetto"}
 	Private Shared ReadOnly COLONNE_RIGHE() As String = {"Riga", "Id_Rifiuto", "Rifiuto_Servizio", "Da_Kg", "A_Kg", "Costo_Kg", "Ricavo_Kg", _
 		"Costo_Forfait", "Ricavo_Forfait", "Note", "UM_Fatturazione", "UsoInterno", "ID_ULFornitore", "idImballo", "qtaPrevista", "NumeroImballi"}
@@ -42,6 +42,9 @@ Partial Friend Class Contratti
 			txtStatoFisicoRifiuto.Visible = False
 		Else
 			chkIsFirmato.Visible = False
+			' CONTRATTI_T has no header notes.
+			_Label1_5.Visible = False
+			txtNote.Visible = False
 		End If
 
 		CaricaListe()
@@ -151,7 +154,6 @@ Partial Friend Class Contratti
 			ImpostaData(DataScadenza, rs.Fields("Data_Scadenza").Value)
 			txtDescrizione.Text = FunzioniArchivi.null2String(rs.Fields("Des_Contratto"))
 			txtOggetto.Text = FunzioniArchivi.null2String(rs.Fields("Oggetto"))
-			txtNote.Text = FunzioniArchivi.null2String(rs.Fields("Note"))
 			CodUnitàLocale = FunzioniArchivi.null2Short(rs.Fields("ID_Unita_Locale"))
 			txtAziendaCliente.Text = DescrizioneUnita(CodUnitàLocale)
 			CodUnitaLocaleTitolare = FunzioniArchivi.null2Short(rs.Fields("ID_UnitaLocaleTitolare"))
@@ -164,6 +166,7 @@ Partial Friend Class Contratti
 				' Once converted the offer stays signed: the box can no longer be cleared.
 				chkIsFirmato.Checked = Not IsDBNull(rs.Fields("DataCreazioneContratto").Value)
 				chkIsFirmato.Enabled = Not chkIsFirmato.Checked
+				txtNote.Text = FunzioniArchivi.null2String(rs.Fields("Note"))
 			Else
 				ImpostaData(dtpDataChiusura, rs.Fields("DataChiusura").Value)
 				txtNoteOrdineServizio.Text = FunzioniArchivi.null2String(rs.Fields("NoteOrdineServizio"))
@@ -340,7 +343,6 @@ Partial Friend Class Contratti
 			rs.Fields("Cod_Contratto").Value = Trim(txtCodiceContratto.Text)
 			rs.Fields("Des_Contratto").Value = TestoONull(txtDescrizione.Text)
 			rs.Fields("Oggetto").Value = TestoONull(txtOggetto.Text)
-			rs.Fields("Note").Value = TestoONull(txtNote.Text)
 			rs.Fields("ID_Unita_Locale").Value = CInt(CodUnitàLocale)
 			rs.Fields("ID_UnitaLocaleTitolare").Value = CInt(CodUnitaLocaleTitolare)
 			rs.Fields("Data_Contratto").Value = DataContratto.Value.Date
@@ -352,6 +354,8 @@ Partial Friend Class Contratti
 			If Not m_gestisciOfferte Then
 				rs.Fields("DataChiusura").Value = DataONull(dtpDataChiusura)
 				rs.Fields("NoteOrdineServizio").Value = TestoONull(txtNoteOrdineServizio.Text)
+			Else
+				rs.Fields("Note").Value = TestoONull(txtNote.Text)
 			End If
 			rs.Update()
 			rs.Close()
@@ -436,11 +440,7 @@ Partial Friend Class Contratti
 		End If
 		rs.Close()
 
-		Dim idContratto As Integer = CopiaDocumento(True, idOfferta, FunzioniArchivi.ProgressivoContratto())
-		If idContratto > 0 Then
-			MsgBox("Creato il contratto " & FunzioniDatabase.ExecuteScalar("SELECT Cod_Contratto FROM CONTRATTI_T WHERE ID_Contratto = " & idContratto) & ".", MsgBoxStyle.Information)
-		End If
-		Return idContratto
+		Return CopiaDocumento(True, False, idOfferta, FunzioniArchivi.ProgressivoContratto())
 	End Function
 
 	''' <summary>
@@ -448,17 +448,26 @@ Partial Friend Class Contratti
 	''' new offer id, or -1.
 	''' </summary>
 	Friend Shared Function CreaOffertaDaContratto(ByVal idContratto As Integer) As Integer
-		Return CopiaDocumento(False, idContratto, FunzioniArchivi.ProgressivoOfferta())
+		Return CopiaDocumento(False, True, idContratto, FunzioniArchivi.ProgressivoOfferta())
 	End Function
 
 	''' <summary>
-	''' Offer to contract when daOfferta, else contract to offer: the common header and line
-	''' columns are copied in one transaction.
+	''' Copies an offer into a new offer (code from ProgressivoOfferta, dated today). Returns the
+	''' new offer id, or -1.
 	''' </summary>
-	Private Shared Function CopiaDocumento(ByVal daOfferta As Boolean, ByVal idOrigine As Integer, ByVal nuovoCodice As String) As Integer
+	Friend Shared Function ClonaOfferta(ByVal idOfferta As Integer) As Integer
+		Return CopiaDocumento(True, True, idOfferta, FunzioniArchivi.ProgressivoOfferta())
+	End Function
+
+	''' <summary>
+	''' From an offer when daOfferta, else from a contract, to a new offer when aOfferta, else to a
+	''' new contract: the common header and line columns are copied in one transaction, and the
+	''' new code is reported.
+	''' </summary>
+	Private Shared Function CopiaDocumento(ByVal daOfferta As Boolean, ByVal aOfferta As Boolean, ByVal idOrigine As Integer, ByVal nuovoCodice As String) As Integer
 		Dim tabOrigine As String = IIf(daOfferta, "OFFERTE_T", "CONTRATTI_T")
-		Dim tabDestT As String = IIf(daOfferta, "CONTRATTI_T", "OFFERTE_T")
-		Dim tabDestD As String = IIf(daOfferta, "CONTRATTI_D", "OFFERTE_D")
+		Dim tabDestT As String = IIf(aOfferta, "OFFERTE_T", "CONTRATTI_T")
+		Dim tabDestD As String = IIf(aOfferta, "OFFERTE_D", "CONTRATTI_D")
 		Dim idShort As Short = CShort(idOrigine)
 		Dim origine, destinazione As DAO.Recordset
 		Dim nuovoId As Integer
@@ -481,12 +490,13 @@ Partial Friend Class Contratti
 			For Each colonna As String In COLONNE_TESTATA
 				destinazione.Fields(colonna).Value = origine.Fields(colonna).Value
 			Next
+			If daOfferta And aOfferta Then destinazione.Fields("Note").Value = origine.Fields("Note").Value
 			destinazione.Fields("Cod_Contratto").Value = nuovoCodice
 			destinazione.Fields("Data_Contratto").Value = Today
 			destinazione.Update()
 			destinazione.Close()
 
-			If daOfferta Then
+			If daOfferta And Not aOfferta Then
 				origine.Edit()
 				origine.Fields("DataCreazioneContratto").Value = Today
 				origine.Update()
@@ -506,7 +516,7 @@ Partial Friend Class Contratti
 					destinazione.Fields(colonna).Value = origine.Fields(colonna).Value
 				Next
 				' Offer lines have no physical state: the waste's own is taken.
-				If daOfferta Then destinazione.Fields("StatoFisico").Value = origine.Fields("STATO_FISICO").Value
+				If daOfferta And Not aOfferta Then destinazione.Fields("StatoFisico").Value = origine.Fields("STATO_FISICO").Value
 				destinazione.Update()
 				origine.MoveNext()
 			Loop
@@ -514,6 +524,7 @@ Partial Friend Class Contratti
 			origine.Close()
 
 			FunzioniDatabase.FineTransazione(False)
+			MsgBox(IIf(aOfferta, "Creata l'offerta ", "Creato il contratto ") & nuovoCodice & ".", MsgBoxStyle.Information)
 			Return nuovoId
 
 		Catch ex As Exception

@@ -396,97 +396,6 @@ Partial Friend Class MenuPrincipale
         Return FormFatturaEdit.CreateNewSubItem(key, value)
     End Function
 
-    ''' <summary>
-    ''' Copies a contract or an offer (header and lines) into a new contract or offer, with a new
-    ''' code and today's date. Returns the new code, or "" when nothing was copied.
-    ''' </summary>
-    Private Function CopiaContratto(ByVal idOrigine As Short, ByVal daOfferta As Boolean, ByVal aOfferta As Boolean) As String
-        Dim rsOrigine As DAO.Recordset
-        Dim rsRighe As DAO.Recordset
-        Dim rsNuovo As DAO.Recordset
-        Dim nuovoId As Integer
-        Dim nuovoCodice As String = ""
-
-        On Error GoTo ErrorHandler
-        FunzioniDatabase.EnsureDatabase()
-        FunzioniDatabase.InizioTransazione()
-
-        If daOfferta Then
-            rsOrigine = FunzioniArchivi.LeggiOfferta(idOrigine)
-            rsRighe = FunzioniArchivi.LeggiRigheOfferta(idOrigine)
-        Else
-            rsOrigine = FunzioniArchivi.LeggiContratto(idOrigine)
-            rsRighe = FunzioniArchivi.LeggiRigheContratto(idOrigine)
-        End If
-
-        If Not rsOrigine.EOF Then
-            nuovoCodice = If(aOfferta, FunzioniArchivi.ProgressivoOfferta(), FunzioniArchivi.ProgressivoContratto())
-            rsNuovo = FunzioniDatabase.ApriTabella(If(aOfferta, "OFFERTE_T", "CONTRATTI_T"))
-            rsNuovo.AddNew()
-            CopiaCampi(rsOrigine, rsNuovo, "ID_Contratto")
-            rsNuovo.Fields("Cod_Contratto").Value = nuovoCodice
-            rsNuovo.Fields("Data_Contratto").Value = Today
-            ' Payments belong to the original document.
-            rsNuovo.Fields("ScadenzaPagamento").Value = DBNull.Value
-            rsNuovo.Fields("DataPagamento").Value = DBNull.Value
-            ' A new offer has not been turned into a contract yet.
-            If aOfferta Then rsNuovo.Fields("DataCreazioneContratto").Value = DBNull.Value
-            nuovoId = rsNuovo.Fields("ID_Contratto").Value
-            rsNuovo.Update()
-            rsNuovo.Close()
-
-            rsNuovo = FunzioniDatabase.ApriTabella(If(aOfferta, "OFFERTE_D", "CONTRATTI_D"))
-            Do While Not rsRighe.EOF
-                rsNuovo.AddNew()
-                CopiaCampi(rsRighe, rsNuovo, "ID_Dettaglio")
-                rsNuovo.Fields("ID_Contratto").Value = nuovoId
-                rsNuovo.Update()
-                rsRighe.MoveNext()
-            Loop
-            rsNuovo.Close()
-
-            ' An offer turned into a contract records the day it happened.
-            If daOfferta And Not aOfferta Then
-                rsNuovo = FunzioniDatabase.ApriTabella("OFFERTE_T")
-                Do While Not rsNuovo.EOF
-                    If rsNuovo.Fields("ID_Contratto").Value = idOrigine Then
-                        rsNuovo.Edit()
-                        rsNuovo.Fields("DataCreazioneContratto").Value = Today
-                        rsNuovo.Update()
-                        Exit Do
-                    End If
-                    rsNuovo.MoveNext()
-                Loop
-                rsNuovo.Close()
-            End If
-        End If
-        rsRighe.Close()
-        rsOrigine.Close()
-
-        FunzioniDatabase.FineTransazione()
-        Return nuovoCodice
-
-ErrorHandler:
-        MsgBox("Errore nr " & Err.Number & vbCrLf & Err.Description)
-        FunzioniDatabase.GestioneErrore(False)
-        Return ""
-    End Function
-
-    ''' <summary>
-    ''' Copies every field of the source row that the target table also has, except the counter.
-    ''' </summary>
-    Private Sub CopiaCampi(ByVal rsOrigine As DAO.Recordset, ByVal rsDestinazione As DAO.Recordset, ByVal contatore As String)
-        Dim nomi As New List(Of String)
-        For Each campo As DAO.Field In rsDestinazione.Fields
-            nomi.Add(UCase(campo.Name))
-        Next
-        For Each campo As DAO.Field In rsOrigine.Fields
-            If nomi.Contains(UCase(campo.Name)) And UCase(campo.Name) <> UCase(contatore) Then
-                rsDestinazione.Fields(campo.Name).Value = campo.Value
-            End If
-        Next
-    End Sub
-
     ' Context menu of the contract and offer lists. tsmClona is joined to one of the two clone
     ' handlers by Elenco_MouseUp, so their signatures match EventHandler exactly.
 
@@ -511,35 +420,31 @@ ErrorHandler:
             Exit Sub
         End If
         If MsgBox("Si conferma la clonazione dell'offerta " & Elenco.FocusedItem.SubItems(1).Text & " ?", vbYesNo + vbQuestion + vbDefaultButton2, "Clona Offerta") = MsgBoxResult.Yes Then
-            If CopiaContratto(CShort(Elenco.FocusedItem.Text), True, True) <> "" Then
+            If Contratti.ClonaOfferta(CInt(Elenco.FocusedItem.Text)) > 0 Then
                 DatiContratti(True, True, If(m_filterOfferBuilder Is Nothing, "", m_filterOfferBuilder.Filter))
             End If
         End If
     End Sub
 
     Private Sub tsmConvertToContract_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmConvertToContract.Click
-        Dim codice As String
         If Elenco.FocusedItem Is Nothing Then Exit Sub
         If Not PluginHelper.IsLoadedPlugin("Qualaren.Ambiente.Fatturazione") Then
             NotifyFunctionNotEnabled()
             Exit Sub
         End If
         If MsgBox("Si conferma la conversione in contratto dell'offerta " & Elenco.FocusedItem.SubItems(1).Text & " ?", vbYesNo + vbQuestion + vbDefaultButton2, "Converti in contratto") = MsgBoxResult.Yes Then
-            codice = CopiaContratto(CShort(Elenco.FocusedItem.Text), True, False)
-            If codice <> "" Then MsgBox("Creato il contratto " & codice & ".", MsgBoxStyle.Information, "Converti in contratto")
+            Contratti.ConvertiOffertaInContratto(CInt(Elenco.FocusedItem.Text))
         End If
     End Sub
 
     Private Sub tsmNewOfferFromContract_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmNewOfferFromContract.Click
-        Dim codice As String
         If Elenco.FocusedItem Is Nothing Then Exit Sub
         If Not PluginHelper.IsLoadedPlugin("Qualaren.Ambiente.Fatturazione") Then
             NotifyFunctionNotEnabled()
             Exit Sub
         End If
         If MsgBox("Si conferma la creazione di un'offerta dal contratto " & Elenco.FocusedItem.SubItems(1).Text & " ?", vbYesNo + vbQuestion + vbDefaultButton2, "Crea offerta da contratto") = MsgBoxResult.Yes Then
-            codice = CopiaContratto(CShort(Elenco.FocusedItem.Text), False, True)
-            If codice <> "" Then MsgBox("Creata l'offerta " & codice & ".", MsgBoxStyle.Information, "Crea offerta da contratto")
+            Contratti.CreaOffertaDaContratto(CInt(Elenco.FocusedItem.Text))
         End If
     End Sub
 

@@ -8,6 +8,7 @@ Public Class Ambiente
 
     Private Shared m_Avvio As String
     Private Shared m_DbAvviato As String
+    Private Shared m_Aperti As Boolean
 
     ''' <summary>Folder of the first start, and its database after the start sequence.</summary>
     Friend Shared ReadOnly Property CartellaAvvio As String
@@ -84,6 +85,8 @@ Public Class Ambiente
     ''' </summary>
     Friend Shared Function Apri() As String
         Assume.That(File.Exists(m_DbAvviato), "the first start made no database")
+        ' A fault in a form's event would otherwise end the message loop (Application.Exit) unseen.
+        If Not m_Aperti Then AddHandler Windows.Forms.Application.ThreadException, Sub(s, e) Assert.Fail(e.Exception.ToString())
         Chiudi()
         Dim cartella As String = CopiaProgramma()
         File.Copy(m_DbAvviato, Path.Combine(cartella, "Ambiente2000.mdb"))
@@ -95,10 +98,42 @@ Public Class Ambiente
             Assert.IsTrue(VariabiliCostanti.FunzioniDBStampe.ApriDatabase(.Leggi(.SezioneConfigurazione, "RiferimentoAreaLavoro", ""), False))
             VariabiliCostanti.FunzioniReports.PosizioneReportValida()
         End With
+        m_Aperti = True
         Return cartella
     End Function
 
+    ''' <summary>
+    ''' Runs passo while a timer answers the modal windows it opens: a message box gets risposta
+    ''' (its text is added to messaggi), any other modal form is handed to altra, which picks and
+    ''' clicks as a user would.
+    ''' </summary>
+    Friend Shared Function Rispondi(passo As Action, Optional risposta As Windows.Forms.DialogResult = Windows.Forms.DialogResult.Yes,
+                                    Optional altra As Action(Of Windows.Forms.Form) = Nothing) As List(Of String)
+        Dim messaggi As New List(Of String)
+        Dim t As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                   If Not f.Modal OrElse Not f.Visible Then Continue For
+                                   If f.GetType().Name = "MessageBoxForm" Then
+                                       messaggi.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                       f.DialogResult = risposta
+                                   ElseIf altra IsNot Nothing Then
+                                       altra(f)
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            passo()
+        Finally
+            t.Dispose()
+        End Try
+        Return messaggi
+    End Function
+
     Friend Shared Sub Chiudi()
+        ' Nothing to close before the first Apri: FrameDatabase.ChiudiDatabase needs an open file.
+        If Not m_Aperti Then Exit Sub
         VariabiliCostanti.FunzioniDatabase.ChiudiDatabase()
         VariabiliCostanti.FunzioniDBMud.ChiudiDatabase()
         VariabiliCostanti.FunzioniDBStampe.ChiudiDatabase()

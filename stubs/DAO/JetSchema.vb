@@ -139,7 +139,13 @@ Namespace DAO
             Dim s As String = Quote(cd.Name) & " " & cd.TypeName
             If IsTextKind(KindOf(cd.TypeName)) Then s &= " COLLATE NOCASE"
             If cd.NotNull AndAlso allowNotNull Then s &= " NOT NULL"
-            If cd.DefaultSql IsNot Nothing Then s &= " DEFAULT " & cd.DefaultSql
+            If cd.DefaultSql IsNot Nothing Then
+                s &= " DEFAULT " & cd.DefaultSql
+            ElseIf cd.TypeName = "BIT" Then
+                ' A Jet Yes/No column holds no Null: rows written without it, and the rows already
+                ' there when it is added, read No.
+                s &= " DEFAULT 0"
+            End If
             Return s
         End Function
 
