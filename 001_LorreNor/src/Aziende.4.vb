@@ -112,7 +112,8 @@ Partial Friend Class Aziende
     Private Const DicDatiUnità As String = "DUT"
 
     Private Sub PreparaUnitàLocali()
-        Elenco.Items.Clear()
+        ' Mono refuses Items.Clear on a list in virtual mode, where .NET does nothing.
+        If Not Elenco.VirtualMode Then Elenco.Items.Clear()
         ' The size is set from the collection count before virtual mode is turned on, so the list
         ' asks only for rows that exist.
         Elenco.VirtualListSize = VariabiliCostanti.UnitàLocaliAzienda.Count

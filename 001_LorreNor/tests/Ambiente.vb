@@ -8,6 +8,7 @@ Public Class Ambiente
 
     Private Shared m_Avvio As String
     Private Shared m_DbAvviato As String
+    Private Shared m_Aperti As Boolean
 
     ''' <summary>Folder of the first start, and its database after the start sequence.</summary>
     Friend Shared ReadOnly Property CartellaAvvio As String
@@ -74,8 +75,11 @@ Public Class Ambiente
     <OneTimeSetUp>
     Public Sub PrimoAvvio()
         m_Avvio = CopiaProgramma()
-        m_DbAvviato = Path.Combine(m_Avvio, "Ambiente2000.mdb")
-        Avvia(m_Avvio, Function() File.Exists(m_DbAvviato) AndAlso Sqlite(m_DbAvviato, "SELECT VALORE FROM PARAMETRI__SISTEMA WHERE CHIAVE='LAST_AUTOCHECK'") <> "")
+        Dim db As String = Path.Combine(m_Avvio, "Ambiente2000.mdb")
+        Avvia(m_Avvio, Function() File.Exists(db) AndAlso Sqlite(db, "SELECT VALORE FROM PARAMETRI__SISTEMA WHERE CHIAVE='LAST_AUTOCHECK'") <> "")
+        ' Tests start from a copy kept aside: a later start in the same folder changes the database.
+        m_DbAvviato = Path.Combine(NuovaCartella("avviato"), "Ambiente2000.mdb")
+        If File.Exists(db) Then File.Copy(db, m_DbAvviato)
     End Sub
 
     ''' <summary>
@@ -95,10 +99,13 @@ Public Class Ambiente
             Assert.IsTrue(VariabiliCostanti.FunzioniDBStampe.ApriDatabase(.Leggi(.SezioneConfigurazione, "RiferimentoAreaLavoro", ""), False))
             VariabiliCostanti.FunzioniReports.PosizioneReportValida()
         End With
+        m_Aperti = True
         Return cartella
     End Function
 
     Friend Shared Sub Chiudi()
+        ' ChiudiDatabase fails on a database that was never opened.
+        If Not m_Aperti Then Return
         VariabiliCostanti.FunzioniDatabase.ChiudiDatabase()
         VariabiliCostanti.FunzioniDBMud.ChiudiDatabase()
         VariabiliCostanti.FunzioniDBStampe.ChiudiDatabase()

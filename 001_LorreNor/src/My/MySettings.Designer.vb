@@ -959,6 +959,18 @@ Namespace My
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property RIE_ColOrder() As String
+            Get
+                Return CType(Me("RIE_ColOrder"),String)
+            End Get
+            Set
+                Me("RIE_ColOrder") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
         Public Property RIE_ColWidths() As String
             Get
                 Return CType(Me("RIE_ColWidths"),String)
@@ -1169,6 +1181,18 @@ Namespace My
             End Get
             Set
                 Me("DCA_ColWidths") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property LFT_ColOrder() As String
+            Get
+                Return CType(Me("LFT_ColOrder"),String)
+            End Get
+            Set
+                Me("LFT_ColOrder") = value
             End Set
         End Property
         
