@@ -75,8 +75,11 @@ Public Class Ambiente
     <OneTimeSetUp>
     Public Sub PrimoAvvio()
         m_Avvio = CopiaProgramma()
-        m_DbAvviato = Path.Combine(m_Avvio, "Ambiente2000.mdb")
-        Avvia(m_Avvio, Function() File.Exists(m_DbAvviato) AndAlso Sqlite(m_DbAvviato, "SELECT VALORE FROM PARAMETRI__SISTEMA WHERE CHIAVE='LAST_AUTOCHECK'") <> "")
+        Dim db As String = Path.Combine(m_Avvio, "Ambiente2000.mdb")
+        Avvia(m_Avvio, Function() File.Exists(db) AndAlso Sqlite(db, "SELECT VALORE FROM PARAMETRI__SISTEMA WHERE CHIAVE='LAST_AUTOCHECK'") <> "")
+        ' Tests start from a copy kept aside: a later start in the same folder changes the database.
+        m_DbAvviato = Path.Combine(NuovaCartella("avviato"), "Ambiente2000.mdb")
+        If File.Exists(db) Then File.Copy(db, m_DbAvviato)
     End Sub
 
     ''' <summary>
