@@ -76,7 +76,9 @@ Public Class Ambiente
     Public Sub PrimoAvvio()
         m_Avvio = CopiaProgramma()
         Dim db As String = Path.Combine(m_Avvio, "Ambiente2000.mdb")
-        Avvia(m_Avvio, Function() File.Exists(db) AndAlso Sqlite(db, "SELECT VALORE FROM PARAMETRI__SISTEMA WHERE CHIAVE='LAST_AUTOCHECK'") <> "")
+        ' The database is read only once the start has copied it (its .13x copy is made right after),
+        ' so sqlite3 never opens a file still being written.
+        Avvia(m_Avvio, Function() File.Exists(Path.Combine(m_Avvio, "ambiente2000.13x")) AndAlso Sqlite(db, "SELECT VALORE FROM PARAMETRI__SISTEMA WHERE CHIAVE='LAST_AUTOCHECK'") <> "")
         ' Tests start from a copy kept aside: a later start in the same folder changes the database.
         m_DbAvviato = Path.Combine(NuovaCartella("avviato"), "Ambiente2000.mdb")
         If File.Exists(db) Then File.Copy(db, m_DbAvviato)
