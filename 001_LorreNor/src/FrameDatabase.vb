@@ -1388,7 +1388,8 @@ LocalError:
     End Function
 
     Public Function ChiudiDatabase() As Boolean
-        Db.Close()
+        ' Nothing to close before the first ApriDatabase.
+        If Not Db Is Nothing Then Db.Close()
 
     End Function
 

@@ -338,7 +338,8 @@ Module Libreria
 
     ''' <summary>
     ''' True when the company of the declaring unit has no ISTAT activity code or no employees.
-    ''' The company data do not depend on Anno.
+    ''' Azienda.Aggiorna stores a blank activity code as "0", so "0" counts as missing too. The
+    ''' company data do not depend on Anno.
     ''' </summary>
     Public Function AziendaNonCorretta(ByVal idUnita As Integer, ByVal Anno As String) As Boolean
         Dim Rs As DAO.Recordset
@@ -348,7 +349,7 @@ Module Libreria
         If Rs.EOF Then
             Risultato = True
         Else
-            Risultato = Trim(TNullo(Rs.Fields("CODICE_ATTIVITA"))) = "" OrElse INullo(Rs.Fields("TOTALE_ADDETTI")) <= 0
+            Risultato = Val(TNullo(Rs.Fields("CODICE_ATTIVITA"))) = 0 OrElse INullo(Rs.Fields("TOTALE_ADDETTI")) <= 0
         End If
         Rs.Close()
 
@@ -359,7 +360,8 @@ Module Libreria
     ''' Checks the local units that the MUD of the competence year names: the declaring unit and
     ''' every unit that shares a movement with it (with idUnita 0, every unit in the year's
     ''' movements). A unit is wrong when its ISTAT comune code is not six digits, and the
-    ''' declaring unit also when its months of activity are not 1 to 12. The wrong units are
+    ''' declaring unit also when the months of activity of its company (AZIENDE.MesiAttivita, the
+    ''' value the Aziende form saves and the MUD export writes) are not 1 to 12. The wrong units are
     ''' listed in ControlloMud (unless Silenzioso) and the function returns True.
     ''' </summary>
     Public Function UnitaLocaliNonCorrette(Optional ByVal idUnita As Integer = 0, Optional ByVal Silenzioso As Boolean = False) As Boolean
@@ -379,7 +381,7 @@ Module Libreria
             Filtro &= " AND (" & Condizione & ")"
         End If
 
-        SQL = "SELECT U.RIFERIMENTO, U.AZIENDA, U.NOME_INSEDIAMENTO, U.ISTAT_COMUNE, U.MesiAttivita, A.RAGIONE_SOCIALE "
+        SQL = "SELECT U.RIFERIMENTO, U.AZIENDA, U.NOME_INSEDIAMENTO, U.ISTAT_COMUNE, A.MesiAttivita, A.RAGIONE_SOCIALE "
         SQL &= "FROM UNITA_LOCALI AS U LEFT JOIN AZIENDE AS A ON U.AZIENDA = A.AZIENDA "
         SQL &= "WHERE U.RIFERIMENTO = " & CStr(idUnita)
         For Each Ruolo As String In RuoliMovimento
