@@ -1388,8 +1388,7 @@ LocalError:
     End Function
 
     Public Function ChiudiDatabase() As Boolean
-        ' Nothing to close before the first ApriDatabase.
-        If Not Db Is Nothing Then Db.Close()
+        Db.Close()
 
     End Function
 
