@@ -1,7 +1,9 @@
 ' Stand-in for DAO's DBEngine (its default workspace) and Database. A database is one SQLite file
 ' at the path the program gives; the ";PWD=..." connect string and locale arguments do not apply to
 ' it. BeginTrans/CommitTrans/Rollback nest and span every open database, as the workspace
-' transaction does: each level is an SQLite savepoint on each open file.
+' transaction does: each level is an SQLite savepoint on each open file. A file closed while a
+' transaction is pending keeps its changes in the workspace until the transaction ends; opening
+' it again meanwhile goes on with them.
 Imports System.IO
 Imports Microsoft.VisualBasic.CompilerServices
 
@@ -10,6 +12,7 @@ Namespace DAO
     Public Class DBEngine
         Friend ReadOnly OpenDatabases As New List(Of Database)
         Friend Level As Integer
+        Friend ReadOnly Held As New List(Of JetConnection)
         Private ReadOnly m_Errors As New Errors()
         Private ReadOnly m_Workspaces As New Workspaces()
 
@@ -26,6 +29,14 @@ Namespace DAO
         End Property
 
         Public Function OpenDatabase(ByVal Name As String, Optional ByVal Options As Object = Nothing, Optional ByVal [ReadOnly] As Object = Nothing, Optional ByVal Connect As Object = Nothing) As Database
+            Dim p As String = JetConnection.ResolvePath(Name)
+            Dim jc As JetConnection = Held.Find(Function(j) String.Equals(j.Path, p, StringComparison.OrdinalIgnoreCase))
+            If jc IsNot Nothing Then
+                Held.Remove(jc)
+                Dim db As New Database(Me, jc, Name)
+                OpenDatabases.Add(db)
+                Return db
+            End If
             Return Register(New Database(Me, JetConnection.Open(Name), Name))
         End Function
 
@@ -56,34 +67,54 @@ Namespace DAO
             End Using
         End Sub
 
+        ''' <summary>
+        ''' The files the workspace's transactions span: the open ones and the held ones.
+        ''' </summary>
+        Private Function Files() As List(Of JetConnection)
+            Return OpenDatabases.Select(Function(db) db.Jet).Concat(Held).ToList()
+        End Function
+
+        ''' <summary>
+        ''' At the end of the outermost transaction the held files are closed.
+        ''' </summary>
+        Private Sub Ended()
+            If Level > 0 Then Return
+            For Each jc As JetConnection In Held
+                jc.Close()
+            Next
+            Held.Clear()
+        End Sub
+
         Public Sub BeginTrans()
-            For Each db As Database In OpenDatabases
-                db.Jet.Savepoint("jet_tr" & (Level + 1))
+            For Each jc As JetConnection In Files()
+                jc.Savepoint("jet_tr" & (Level + 1))
             Next
             Level += 1
         End Sub
 
         Public Sub CommitTrans(Optional ByVal Options As Integer = 0)
             If Level = 0 Then Throw JetErrors.Make(3034)
-            For Each db As Database In OpenDatabases
+            For Each jc As JetConnection In Files()
                 Try
-                    db.Jet.Release("jet_tr" & Level)
+                    jc.Release("jet_tr" & Level)
                 Catch ex As SqliteException
                     If Not ex.Message.ToLowerInvariant().Contains("no such savepoint") Then Throw JetErrors.FromException(ex)
                 End Try
             Next
             Level -= 1
+            Ended()
         End Sub
 
         Public Sub Rollback()
             If Level = 0 Then Throw JetErrors.Make(3034)
-            For Each db As Database In OpenDatabases
+            For Each jc As JetConnection In Files()
                 Try
-                    db.Jet.RollbackTo("jet_tr" & Level)
+                    jc.RollbackTo("jet_tr" & Level)
                 Catch ex As SqliteException
                 End Try
             Next
             Level -= 1
+            Ended()
         End Sub
 
         ''' <summary>
@@ -115,6 +146,7 @@ Namespace DAO
         Private ReadOnly m_TableDefs As TableDefs
         Private ReadOnly m_QueryDefs As QueryDefs
         Private m_RecordsAffected As Integer
+        Private m_Closed As Boolean
 
         Friend Sub New(ByVal Engine As DBEngine, ByVal Jet As JetConnection, ByVal Name As String)
             Me.Engine = Engine
@@ -125,7 +157,7 @@ Namespace DAO
         End Sub
 
         Friend Sub CheckOpen()
-            If Jet Is Nothing OrElse Not Jet.IsOpen Then Throw JetErrors.Make(3420)
+            If m_Closed OrElse Jet Is Nothing OrElse Not Jet.IsOpen Then Throw JetErrors.Make(3420)
         End Sub
 
         Public ReadOnly Property Name() As String
@@ -217,7 +249,12 @@ Namespace DAO
         Public Sub Close()
             CheckOpen()
             Engine.OpenDatabases.Remove(Me)
-            Jet.Close()
+            m_Closed = True
+            If Engine.Level > 0 Then
+                Engine.Held.Add(Jet)
+            Else
+                Jet.Close()
+            End If
         End Sub
     End Class
 

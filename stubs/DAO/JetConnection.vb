@@ -512,6 +512,7 @@ Namespace DAO
                     If k >= 0 AndAlso k < fromEnd Then fromEnd = k
                 Next
                 srcs = Sources(toks, fromIdx + 1, fromEnd)
+                If srcs.Exists(Function(s) s.IsSubquery) Then OuterNames(toks, fromEnd, srcs)
             End If
             JetSql.DateStringPass(toks, Function(q, n) NameKind(srcs, q, n))
             Dim updatable As Boolean = wantRowid AndAlso sel = 0 AndAlso fromIdx >= 0 AndAlso srcs.Count = 1 AndAlso Not srcs(0).IsSubquery AndAlso srcs(0).Schema Is Nothing AndAlso Not distinct _
@@ -604,6 +605,26 @@ Namespace DAO
             Next
             Return res
         End Function
+
+        ''' <summary>
+        ''' Jet lets the clauses after FROM name a column of a FROM subquery by the table it has
+        ''' inside the subquery: SELECT * FROM (SELECT A.X FROM A) AS T ORDER BY A.X. That
+        ''' qualifier, unknown outside the subquery, is dropped from toks[start, end).
+        ''' </summary>
+        Private Shared Sub OuterNames(ByVal toks As List(Of Tok), ByVal start As Integer, ByVal srcs As List(Of SourceRef))
+            Dim i As Integer = start
+            While i + 2 < toks.Count
+                If toks(i).IsOp("(") AndAlso toks(i + 1).IsWord("SELECT") Then
+                    i = JetSql.MatchParen(toks, i) + 1
+                    Continue While
+                End If
+                If toks(i).IsIdent AndAlso toks(i + 1).IsOp(".") AndAlso toks(i + 2).IsIdent AndAlso Not toks(i - 1).IsOp(".") _
+                    AndAlso FindSource(srcs, toks(i).Text) Is Nothing Then
+                    toks.RemoveRange(i, 2)
+                End If
+                i += 1
+            End While
+        End Sub
 
         Private Shared Function FindSource(ByVal srcs As List(Of SourceRef), ByVal q As String) As SourceRef
             If q Is Nothing Then Return Nothing

@@ -1,0 +1,364 @@
+' The print jobs (gaps/jobs.md 10-12, 14, 21-33): each print form opened the way the program opens
+' it, driven through its buttons; checked by the print request the report control writes and by the
+' print tables the form filled in the work area.
+Imports LorreNor
+
+<TestFixture>
+Public Class StampeTests
+
+    Private m_Cartella As String
+    Private m_RichiestePrima As HashSet(Of String)
+    Private m_Messaggi As List(Of String)
+    Private m_Risposta As Windows.Forms.DialogResult
+    Private m_AltraFinestra As Action(Of Windows.Forms.Form)
+    Private WithEvents m_Timer As Windows.Forms.Timer
+
+    Private Shared ReadOnly CartellaRichieste As String = Path.Combine(Path.GetTempPath(), "LorreNor-Crystal")
+
+    <SetUp>
+    Public Sub Prepara()
+        m_Cartella = Ambiente.Apri()
+        ' The movements are made today, in the year of competence.
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", CStr(Today.Year))
+        Directory.CreateDirectory(CartellaRichieste)
+        m_RichiestePrima = New HashSet(Of String)(Directory.GetFiles(CartellaRichieste))
+        m_Messaggi = New List(Of String)
+        ' The forms reach the report control and the plug-in events through the main window, as
+        ' its Load leaves them.
+        MenuPrincipale.Instance = Global.LorreNor.My.MyProject.Forms.MenuPrincipale
+        ' Without plug-ins the program runs as the producer edition, in demo until licensed.
+        VariabiliCostanti.VersioneProduttore = True
+        VariabiliCostanti.VersioneDemo = True
+        m_AltraFinestra = Nothing
+        Rispondi(Windows.Forms.DialogResult.OK)
+    End Sub
+
+    <TearDown>
+    Public Sub Chiudi()
+        If m_Timer IsNot Nothing Then m_Timer.Stop()
+        For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+            If Not TypeOf f Is MenuPrincipale Then f.Close()
+        Next
+    End Sub
+
+#Region "Support"
+
+    ''' <summary>Answers every modal box the forms show with the given result, noting its text.</summary>
+    Private Sub Rispondi(risposta As Windows.Forms.DialogResult)
+        m_Risposta = risposta
+        If m_Timer Is Nothing Then
+            m_Timer = New Windows.Forms.Timer
+            m_Timer.Interval = 200
+        End If
+        m_Timer.Start()
+    End Sub
+
+    Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
+        For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+            If Not f.Modal OrElse Not f.Visible Then Continue For
+            Dim testo As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If testo IsNot Nothing Then
+                m_Messaggi.Add(f.Text & ": " & CStr(testo.GetValue(f)))
+                TestContext.Progress.WriteLine("[finestra] " & m_Messaggi.Last())
+                f.DialogResult = m_Risposta
+            ElseIf m_AltraFinestra IsNot Nothing Then
+                m_AltraFinestra(f)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The X server of the tests runs no window manager, so a shown window is never activated:
+    ''' this raises the activation it would get.
+    ''' </summary>
+    Private Shared Sub Attiva(frm As Windows.Forms.Form)
+        GetType(Windows.Forms.Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Picks the unit in the unit search the forms open, as a user does: a click on it in the
+    ''' favourites list, then Conferma.
+    ''' </summary>
+    Private Shared Function ScegliUnita(unita As UnitàLocale) As Action(Of Windows.Forms.Form)
+        Return Sub(f As Windows.Forms.Form)
+                   Dim ricerca As RicercaUnitàLocali = TryCast(f, RicercaUnitàLocali)
+                   If ricerca Is Nothing OrElse ricerca.ElencoPreferite.Items.Count = 0 Then Return
+                   ricerca.ElencoPreferite.Focus()
+                   Dim voce As Windows.Forms.ListViewItem = ricerca.ElencoPreferite.Items(CStr(unita.Riferimento))
+                   voce.Selected = True
+                   voce.Focused = True
+                   ricerca.Conferma.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>The print requests written since the test began, oldest first.</summary>
+    Private Function Richieste() As List(Of String)
+        Return Directory.GetFiles(CartellaRichieste).Where(Function(f) Not m_RichiestePrima.Contains(f)).
+            OrderBy(Function(f) File.GetLastWriteTime(f)).ThenBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).ToList()
+    End Function
+
+    ''' <summary>The only print request of the test.</summary>
+    Private Function Richiesta() As String
+        Dim tutte As List(Of String) = Richieste()
+        Assert.AreEqual(1, tutte.Count, "print requests; messages: " & String.Join(" | ", m_Messaggi))
+        Return tutte(0)
+    End Function
+
+    ''' <summary>The rows of a query, each as its values in text joined by "|" (Null as "-").</summary>
+    Private Shared Function Valori(db As FrameDatabase, sql As String) As List(Of String)
+        Dim lista As New List(Of String)
+        Dim rs As DAO.Recordset = db.EseguiQuery(sql)
+        Do Until rs.EOF
+            Dim campi As New List(Of String)
+            For i As Integer = 0 To rs.Fields.Count - 1
+                campi.Add(If(IsDBNull(rs.Fields(i).Value), "-", CStr(rs.Fields(i).Value)))
+            Next
+            lista.Add(String.Join("|", campi))
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        Return lista
+    End Function
+
+    Private Function NuovaUnita(nome As String, tipo As UnitàLocale.TipologiaAttività) As UnitàLocale
+        Dim ditta As New Azienda
+        ditta.RagioneSociale = nome
+        ditta.Indirizzo = "Via Roma"
+        ditta.NumeroCivico = "1"
+        ditta.Cap = "20100"
+        ditta.Comune = "MILANO"
+        ditta.Provincia = "MI"
+        ditta.Nazione = "ITALIA"
+        ditta.Telefono = "02 1234"
+        ditta.Fax = "02 1235"
+        ditta.CodiceFiscale = "01234567890"
+        Dim unita As New UnitàLocale
+        unita.Riferimento = -1
+        unita.TipoAttività = tipo
+        unita.NomeInsediamento = nome & " sede"
+        unita.Indirizzo = "Via Roma"
+        unita.NumeroCivico = "1"
+        unita.Cap = "20100"
+        unita.Comune = "MILANO"
+        unita.Provincia = "MI"
+        unita.IstatComune = "015146"
+        unita.Nazione = "ITALIA"
+        unita.StampaRegistro = True
+        unita.Preferita = True
+        Dim lista As New Collection
+        lista.Add(unita)
+        ditta.ListaUnitàLocali = lista
+        Assert.IsTrue(ditta.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento), String.Join(" | ", m_Messaggi))
+        Return unita
+    End Function
+
+    Private Function NuovoRifiuto() As Rifiuto
+        Dim rif As New Rifiuto
+        rif.Codice = "150101"
+        rif.Descrizione = "Imballaggi di carta"
+        rif.Classificazione = 103
+        rif.StatoFisico = "4"
+        rif.UnitàMisura = 1
+        rif.FattoreKGLT = 1
+        rif.FattoreKGMC = 0.001
+        Assert.IsTrue(rif.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento), String.Join(" | ", m_Messaggi))
+        Return rif
+    End Function
+
+    ''' <summary>A production movement of the unit, today, with one line of the waste.</summary>
+    Private Function NuovaProduzione(unita As UnitàLocale, rif As Rifiuto, kg As Double) As Movimento
+        Dim mov As New Movimento
+        mov.TipoMovimento = Movimento.TipologiaMovimento.TipologiaProduzione
+        mov.DataMovimento = CStr(Today)
+        mov.Detentore = unita.Riferimento
+        Dim riga As New RigaMovimento
+        riga.Rifiuto = rif.Riferimento
+        riga.Quantità = kg
+        riga.StatoFisico = "4"
+        riga.FormularioAnnullato = "False"
+        riga.NumeroSerieSpedizione = ""
+        mov.ListaRighe.Add(riga)
+        Assert.IsTrue(mov.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento), String.Join(" | ", m_Messaggi))
+        Return mov
+    End Function
+
+#End Region
+
+#Region "Job 14: load/unload register"
+
+    Private Function ApriRegistro(unita As UnitàLocale) As StampaRegistroV3
+        VariabiliCostanti.Sistema.ScambioDati = CStr(unita.Riferimento)
+        Dim frm As New StampaRegistroV3
+        frm.Show()
+        Return frm
+    End Function
+
+    Private Function NumeriRegistro(unita As UnitàLocale) As List(Of String)
+        Return Valori(VariabiliCostanti.FunzioniDatabase, "SELECT NUMERO_REGISTRO FROM REGISTRI WHERE UNITA_LOCALE = " & unita.Riferimento & " ORDER BY NUMERO_MOVIMENTO")
+    End Function
+
+    <Test>
+    Public Sub Registro_StampaDiControllo_NonNumeraIMovimenti()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Alfa", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim rif As Rifiuto = NuovoRifiuto()
+        NuovaProduzione(unita, rif, 100)
+        NuovaProduzione(unita, rif, 250)
+
+        Dim frm As StampaRegistroV3 = ApriRegistro(unita)
+        frm.TipoStampa(1).Checked = True
+        frm.Stampa.PerformClick()
+
+        Assert.That(Richiesta(), Does.Contain("RegistroMovimenti.rpt"))
+        CollectionAssert.AreEqual({"-", "-"}, NumeriRegistro(unita))
+        Dim stampa As List(Of String) = Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT pesoRifiuti FROM RegCaricoScarico ORDER BY pesoRifiuti")
+        CollectionAssert.AreEqual({"100", "250"}, stampa)
+        Assert.That(Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT Annotazioni FROM RegCaricoScarico")(0), Does.StartWith("STAMPA di CONTROLLO"))
+    End Sub
+
+    <Test>
+    Public Sub Registro_StampaDefinitiva_NumeraSoloIMovimentiNuovi_LaRistampaNonNumera()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Beta", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim rif As Rifiuto = NuovoRifiuto()
+        NuovaProduzione(unita, rif, 100)
+        NuovaProduzione(unita, rif, 250)
+        Dim frm As StampaRegistroV3 = ApriRegistro(unita)
+        Rispondi(Windows.Forms.DialogResult.Yes)
+
+        ' The definitive print numbers the movements of the period and the unit's counter follows.
+        frm.TipoStampa(2).Checked = True
+        frm.Stampa.PerformClick()
+        Assert.That(Richieste().Last(), Does.Contain("RegistroMovimenti.rpt"))
+        Assert.That(m_Messaggi.Last(), Does.Contain("Confermi la stampa definitiva"))
+        CollectionAssert.AreEqual({"1", "2"}, NumeriRegistro(unita))
+        Assert.AreEqual(2, New UnitàLocale(unita.Riferimento).NumeroRegistro)
+        CollectionAssert.AreEqual({"1", "2"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT nProgr FROM RegCaricoScarico ORDER BY nProgr"))
+
+        ' A second one numbers and prints only what came after, going on from the counter.
+        NuovaProduzione(unita, rif, 30)
+        frm.Stampa.PerformClick()
+        CollectionAssert.AreEqual({"1", "2", "3"}, NumeriRegistro(unita))
+        Assert.AreEqual(3, New UnitàLocale(unita.Riferimento).NumeroRegistro)
+        CollectionAssert.AreEqual({"3|30"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT nProgr, pesoRifiuti FROM RegCaricoScarico"))
+
+        ' The reprint prints every numbered movement again and numbers nothing.
+        NuovaProduzione(unita, rif, 5)
+        frm.TipoStampa(3).Checked = True
+        frm.Stampa.PerformClick()
+        CollectionAssert.AreEqual({"1", "2", "3", "-"}, NumeriRegistro(unita))
+        CollectionAssert.AreEqual({"1", "2", "3"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT nProgr FROM RegCaricoScarico ORDER BY nProgr"))
+        Assert.AreEqual(3, Richieste().Count)
+    End Sub
+
+#End Region
+
+#Region "Jobs 21-33: warehouse situation, summaries and statistics"
+
+    <Test>
+    Public Sub SituazioneMagazzino_AnteprimaStampaLeGiacenzeDellElenco()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Gamma", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        NuovaProduzione(unita, NuovoRifiuto(), 120)
+
+        Dim frm As New SituazioneMagazzino
+        frm.Show()
+        Attiva(frm)
+        Assert.IsFalse(frm.Stampa.Enabled)
+        frm.Anteprima.PerformClick()
+
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("RiepilogoMagazzino.rpt"))
+        Assert.That(r, Does.Contain("Formulas(0)=Periodo="""""))
+        CollectionAssert.AreEqual({"150101 - Imballaggi di carta|-|120 Kg|120 Kg"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT Rifiuto, [Esistenza Iniziale], Carico, [Esistenza Finale] FROM [Dati Magazzino]"))
+    End Sub
+
+    Private Function ApriStatistiche(modo As String) As StampaStatisticheExt
+        VariabiliCostanti.Sistema.ScambioDati = modo
+        Dim frm As New StampaStatisticheExt
+        frm.Show()
+        Return frm
+    End Function
+
+    <Test>
+    Public Sub StampeRiepilogativeEStatistiche_RiportanoIMovimentiDelPeriodo()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Delta", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        NuovaProduzione(unita, NuovoRifiuto(), 80)
+
+        For Each modo As String In {"Riepiloghi", "Statistiche"}
+            Dim frm As StampaStatisticheExt = ApriStatistiche(modo)
+            Assert.IsFalse(frm.Stampa.Enabled)
+            frm.SoloSelezioneRifiuto.Checked = True
+            frm.Rifiuto.SelectedIndex = 1
+            frm.Anteprima.PerformClick()
+            frm.Close()
+        Next
+
+        Dim r As List(Of String) = Richieste()
+        Assert.AreEqual(2, r.Count, String.Join(" | ", m_Messaggi))
+        Assert.That(r(0), Does.Contain("DatiStatistici.rpt"))
+        Assert.That(r(1), Does.Contain("StatisticheMovimenti.rpt"))
+        Assert.That(r(1), Does.Contain("Formulas(0)=Ragione Sociale Azienda = ""(Nessuna Selezione)"""))
+        CollectionAssert.AreEqual({"150101|80|Produzione"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT [Codice Rifiuto], [Quantità], [Tipo Movimento] FROM [Dati Statistici]"))
+    End Sub
+
+    <Test>
+    Public Sub ElencoSintetico_FiltraPerPeriodoEUnitaNelReport()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Epsilon", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim frm As StampaStatisticheExt = ApriStatistiche("ElencoSintetico")
+        frm.TipoMov(0).Checked = True
+        m_AltraFinestra = ScegliUnita(unita)
+        frm.CercaUnitàLocale(0).PerformClick()
+        frm.chkSuddividi.Checked = True
+        frm.Anteprima.PerformClick()
+
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("ElencoSinteticoMovimentiSud.rpt"))
+        Assert.That(r, Does.Contain("DataFiles(0)=" & CStr(VariabiliCostanti.FunzioniDatabase.NomeDatabase)))
+        Dim inizio As Date = frm.DataSelezione.Value
+        Assert.That(r, Does.Contain("SelectionFormula={TESTATA_MOVIMENTI.DATA_MOVIMENTO} >= Date (" & inizio.Year & " ," & inizio.Month & " ," & inizio.Day & ") and "))
+        Assert.That(r, Does.Contain("and {TESTATA_MOVIMENTI.TIPO_MOVIMENTO} = 0 and {TESTATA_MOVIMENTI.DETENTORE} = " & unita.Riferimento & " "))
+    End Sub
+
+    <Test>
+    Public Sub StampaCERMovimentati_UsaLeQueryDelLAnnoEPoiLeElimina()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Zeta", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim frm As New StampaCERPerAnagrafica
+        frm.Show()
+        frm.chkPrintAll.Checked = True
+        ' Without movements in the year there is nothing to print.
+        frm.cmdOk.PerformClick()
+        Assert.AreEqual(0, Richieste().Count)
+        Assert.That(m_Messaggi.Last(), Does.Contain("Nessun dato trovato"))
+
+        NuovaProduzione(unita, NuovoRifiuto(), 10)
+        frm.chkPrintAll.Checked = False
+        m_AltraFinestra = ScegliUnita(unita)
+        frm.cmdSelectUL.PerformClick()
+        frm.cmdOk.PerformClick()
+
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("Produzione.rpt"))
+        Assert.That(r, Does.Contain("Formulas(0)=Anno=""" & Today.Year & """"))
+        Assert.AreEqual(0, VariabiliCostanti.FunzioniDatabase.CurrentDB.QueryDefs.Cast(Of Object).Count(Function(q) CStr(q.Name).StartsWith("q") AndAlso {"qAnagrafica", "qMovimenti", "qReportProduzione"}.Contains(CStr(q.Name))))
+    End Sub
+
+    <Test>
+    Public Sub SchedaRifiuto_StampaLaSchedaDelRifiutoPerLaSedeScelta()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Eta", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim rif As Rifiuto = NuovoRifiuto()
+        Dim frm As New StampaSchedaRifiuto
+        frm.Show()
+        m_AltraFinestra = ScegliUnita(unita)
+        frm.cmdSelectUL.PerformClick()
+        frm.cmbRifiuto.SelectedIndex = 0
+        frm.cmdOk.PerformClick()
+
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("SchedaDescrittiva150101.rpt"))
+        Assert.That(r, Does.Contain("SelectionFormula={RIFIUTI.RIFERIMENTO}=" & rif.Riferimento))
+        Assert.That(r, Does.Contain("Formulas(10)=RagioneSociale=""Produttore Eta"""))
+        Assert.That(r, Does.Contain("Formulas(6)=SedeOperativaIndirizzo=""Via Roma 1"""))
+        Assert.IsTrue(File.Exists(Path.Combine(Path.GetTempPath(), "SchedaDescrittiva150101.rpt")))
+    End Sub
+
+#End Region
+
+End Class
