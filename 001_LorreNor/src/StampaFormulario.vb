@@ -1020,6 +1020,10 @@ Friend Class StampaFormulario
                 I = 5
             Case "viviFir"
                 I = 6
+            Case Else
+                ' An unknown or empty g_Formulario (none configured) falls back to the first
+                ' model, as in StampaFormulari; I would otherwise keep 7 from the loop above.
+                I = 0
         End Select
         ' Setting SelectedIndex raises SelectedIndexChanged, which shows the preview picture for
         ' the stored form type.

@@ -23,13 +23,18 @@ Public Class StampeTests
         Directory.CreateDirectory(CartellaRichieste)
         m_RichiestePrima = New HashSet(Of String)(Directory.GetFiles(CartellaRichieste))
         m_Messaggi = New List(Of String)
-        ' The forms reach the report control and the plug-in events through the main window, as
-        ' its Load leaves them.
+        ' The forms reach the report control, the plug-in events and the delivery-note exporter
+        ' through the main window, as its start leaves them.
         MenuPrincipale.Instance = Global.LorreNor.My.MyProject.Forms.MenuPrincipale
+        If MenuPrincipale.Instance.DatiBolleExporter Is Nothing Then
+            MenuPrincipale.Instance.DatiBolleExporter = New BolleExporter(VariabiliCostanti.FileConfigurazione.Leggi("BOLLE_EXPORT_SETTINGS", "EXPORT_PATH", ""))
+        End If
         ' Without plug-ins the program runs as the producer edition, in demo until licensed.
         VariabiliCostanti.VersioneProduttore = True
         VariabiliCostanti.VersioneDemo = True
         m_AltraFinestra = Nothing
+        RemoveHandler Windows.Forms.Application.ThreadException, AddressOf Eccezione
+        AddHandler Windows.Forms.Application.ThreadException, AddressOf Eccezione
         Rispondi(Windows.Forms.DialogResult.OK)
     End Sub
 
@@ -51,6 +56,12 @@ Public Class StampeTests
             m_Timer.Interval = 200
         End If
         m_Timer.Start()
+    End Sub
+
+    ''' <summary>An exception a window's event lets escape is noted like a message.</summary>
+    Private Sub Eccezione(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        m_Messaggi.Add("Eccezione: " & e.Exception.ToString())
+        TestContext.Progress.WriteLine("[eccezione] " & e.Exception.ToString())
     End Sub
 
     Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
@@ -182,6 +193,128 @@ Public Class StampeTests
         Return mov
     End Function
 
+    ''' <summary>An unloading from the producer, with its form, today.</summary>
+    Private Function NuovoScarico(produttore As UnitàLocale, trasportatore As UnitàLocale, destinatario As UnitàLocale, rif As Rifiuto, kg As Double, formulario As String) As Movimento
+        Dim mov As New Movimento
+        mov.TipoMovimento = Movimento.TipologiaMovimento.TipologiaScarico
+        mov.DataMovimento = CStr(Today)
+        mov.Detentore = produttore.Riferimento
+        mov.Trasportatore = trasportatore.Riferimento
+        mov.Destinatario = destinatario.Riferimento
+        Dim riga As New RigaMovimento
+        riga.Rifiuto = rif.Riferimento
+        riga.Quantità = kg
+        riga.StatoFisico = "4"
+        riga.NumeroFormulario = formulario
+        riga.DataFormulario = CStr(Today)
+        riga.FormularioAnnullato = "False"
+        riga.NumeroSerieSpedizione = ""
+        mov.ListaRighe.Add(riga)
+        Assert.IsTrue(mov.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento), String.Join(" | ", m_Messaggi))
+        Return mov
+    End Function
+
+    ''' <summary>
+    ''' A producer that has produced 100 kg of the waste and unloaded 40 of them with form
+    ''' "FIR 7/26" to a carrier and a disposer.
+    ''' </summary>
+    Private Function ScaricoConFormulario() As Movimento
+        Dim produttore As UnitàLocale = NuovaUnita("Produttore Theta", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim trasportatore As UnitàLocale = NuovaUnita("Trasporti Iota", UnitàLocale.TipologiaAttività.AttivitàTrasporto)
+        Dim destinatario As UnitàLocale = NuovaUnita("Discarica Kappa", UnitàLocale.TipologiaAttività.AttivitàSmaltimento)
+        Dim rif As Rifiuto = NuovoRifiuto()
+        NuovaProduzione(produttore, rif, 100)
+        Return NuovoScarico(produttore, trasportatore, destinatario, rif, 40, "FIR 7/26")
+    End Function
+
+    ''' <summary>
+    ''' Opens the movement as its list does, and its line in the line editor, where the entry of
+    ''' the print menu that voce gives is clicked; each dialog the print opens goes to dialogo.
+    ''' </summary>
+    Private Sub StampaDallaRiga(mov As Movimento, voce As Func(Of RigheMovimento, Windows.Forms.ToolStripMenuItem), dialogo As Action(Of Windows.Forms.Form))
+        VariabiliCostanti.TipoMovSelezionato = mov.TipoMovimento
+        VariabiliCostanti.Sistema.ScambioDati = CStr(mov.NumeroMovimento)
+        Dim frm As New Movimenti
+        frm.Show()
+        ' 0: editor not open yet, 1: print asked, 2: print done.
+        Dim stato As Integer = 0
+        m_AltraFinestra = Sub(f As Windows.Forms.Form)
+                              Dim righe As RigheMovimento = TryCast(f, RigheMovimento)
+                              If righe Is Nothing Then
+                                  dialogo(f)
+                              ElseIf stato = 0 Then
+                                  stato = 1
+                                  ' Clicked once this tick is over, since the print may open a dialog of its own.
+                                  righe.BeginInvoke(New Windows.Forms.MethodInvoker(Sub()
+                                                                                        Assert.IsTrue(voce(righe).Enabled)
+                                                                                        voce(righe).PerformClick()
+                                                                                        stato = 2
+                                                                                    End Sub))
+                              ElseIf stato = 2 Then
+                                  righe.Close()
+                              End If
+                          End Sub
+        frm.Elenco.Items(0).Selected = True
+        frm.ModificaRiga.PerformClick()
+        frm.Close()
+        Assert.AreEqual(2, stato)
+    End Sub
+
+#End Region
+
+#Region "Jobs 10-12: forms and DDM"
+
+    Private Const SoggettiFormulario As String = "SELECT NomeProduttore, NomeTrasportatore, NomeDestinatario, CodiceEuropeo, Peso FROM Formulario"
+    Private Const FormularioAtteso As String = "Produttore Theta|Trasporti Iota|Discarica Kappa|150101|40"
+
+    <Test>
+    Public Sub Formulario_FacSimileInDemo_FormularioDellaRigaFuoriDemo()
+        Dim mov As Movimento = ScaricoConFormulario()
+        ' In demo only the fac-simile is printed.
+        StampaDallaRiga(mov, Function(e) e.StampaFacsimileFormularioTsmi, Nothing)
+        Assert.That(Richiesta(), Does.Contain("FacSimileFormulario.rpt"))
+        CollectionAssert.AreEqual({FormularioAtteso}, Valori(VariabiliCostanti.FunzioniDBStampe, SoggettiFormulario))
+
+        VariabiliCostanti.VersioneDemo = False
+        StampaDallaRiga(mov, Function(e) e.StampaFormularioTsmi, Sub(f As Windows.Forms.Form)
+                                                                   Dim stampa As StampaFormulario = CType(f, StampaFormulario)
+                                                                   Assert.IsTrue(stampa.Stampa.Enabled)
+                                                                   stampa.Anteprima.PerformClick()
+                                                                   stampa.Close()
+                                                               End Sub)
+        Dim r As List(Of String) = Richieste()
+        Assert.AreEqual(2, r.Count, String.Join(" | ", m_Messaggi))
+        Assert.That(r(1), Does.Contain("\Formulario1.rpt"))
+        Assert.That(r(1), Does.Contain("DataFiles(0)=" & CStr(VariabiliCostanti.FunzioniDBStampe.NomeDatabase)))
+        CollectionAssert.AreEqual({FormularioAtteso}, Valori(VariabiliCostanti.FunzioniDBStampe, SoggettiFormulario))
+    End Sub
+
+    <Test>
+    Public Sub DDM_StampaIlDocumentoDellaRiga()
+        Dim mov As Movimento = ScaricoConFormulario()
+        StampaDallaRiga(mov, Function(e) e.StampaDDMTsmi, Sub(f As Windows.Forms.Form)
+                                                              CType(f, StampaDDMForm).cmdOK.PerformClick()
+                                                          End Sub)
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("StampaDDM.rpt"))
+        Assert.That(r, Does.Contain("DataFiles(0)=" & CStr(VariabiliCostanti.FunzioniDBStampe.NomeDatabase)))
+        CollectionAssert.AreEqual({"Produttore Theta sede|Trasporti Iota|Discarica Kappa|150101|FIR 7/26"},
+                                  Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT NomeProduttore, NomeTrasportatore, NomeDestinatario, CodiceEuropeo, NumeroFormulario FROM DDM"))
+    End Sub
+
+    <Test>
+    Public Sub StampaMassivaFormulari_StampaIFormulariDelPeriodo()
+        Dim mov As Movimento = ScaricoConFormulario()
+        Dim frm As New StampaFormulari
+        frm.Show()
+        Assert.IsFalse(frm.Stampa.Enabled)
+        frm.cmbTipoMovimento.SelectedItem = frm.cmbTipoMovimento.Items.Cast(Of Object).First(Function(i) CStr(i).ToLower = "scarico")
+        frm.Anteprima.PerformClick()
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("\Formulario1.rpt"))
+        CollectionAssert.AreEqual({FormularioAtteso}, Valori(VariabiliCostanti.FunzioniDBStampe, SoggettiFormulario))
+    End Sub
+
 #End Region
 
 #Region "Job 14: load/unload register"
@@ -268,6 +401,24 @@ Public Class StampeTests
         Assert.That(r, Does.Contain("RiepilogoMagazzino.rpt"))
         Assert.That(r, Does.Contain("Formulas(0)=Periodo="""""))
         CollectionAssert.AreEqual({"150101 - Imballaggi di carta|-|120 Kg|120 Kg"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT Rifiuto, [Esistenza Iniziale], Carico, [Esistenza Finale] FROM [Dati Magazzino]"))
+    End Sub
+
+    <Test>
+    Public Sub SituazioneMagazzinoDettagliata_StampaFuoriDemoVaAllaStampante()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Lambda", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        NuovaProduzione(unita, NuovoRifiuto(), 75)
+        VariabiliCostanti.VersioneDemo = False
+
+        Dim frm As New SituazioneMagazzinoDettaglio
+        frm.Show()
+        Attiva(frm)
+        Assert.IsTrue(frm.Stampa.Enabled)
+        frm.Stampa.PerformClick()
+
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("RiepilogoMagazzinoDettagliato.rpt"))
+        Assert.That(r, Does.Contain("Destination=crptToPrinter"))
+        CollectionAssert.AreEqual({"150101 - Imballaggi di carta|-|75 Kg|75 Kg"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT Rifiuto, Carico, Produzione, [Esistenza Finale] FROM [Dati Magazzino]"))
     End Sub
 
     Private Function ApriStatistiche(modo As String) As StampaStatisticheExt
@@ -357,6 +508,78 @@ Public Class StampeTests
         Assert.That(r, Does.Contain("Formulas(10)=RagioneSociale=""Produttore Eta"""))
         Assert.That(r, Does.Contain("Formulas(6)=SedeOperativaIndirizzo=""Via Roma 1"""))
         Assert.IsTrue(File.Exists(Path.Combine(Path.GetTempPath(), "SchedaDescrittiva150101.rpt")))
+    End Sub
+
+    <Test>
+    Public Sub AnagraficheAttive_AnteprimaDalMenuStampeMassive()
+        MenuPrincipale.Instance.AnagraficheAttiveToolStripMenuItem.PerformClick()
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("AnagraficheAttive.rpt"))
+        Assert.That(r, Does.Contain("Destination=crptToWindow"))
+        Assert.That(r, Does.Contain("DataFiles(0)=" & CStr(VariabiliCostanti.FunzioniDatabase.NomeDatabase)))
+    End Sub
+
+#End Region
+
+#Region "Jobs 27-30: operator edition"
+
+    <Test>
+    Public Sub SituazioneAttrezzature_FiltraPerCollocazioneEUnita()
+        VariabiliCostanti.VersioneProduttore = False
+        Dim unita As UnitàLocale = NuovaUnita("Cliente Mu", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim frm As New StampaElencoAttrezzature
+        frm.Show()
+        frm.TipoStampa(2).Checked = True
+        m_AltraFinestra = ScegliUnita(unita)
+        frm.CercaUnitàLocale(0).PerformClick()
+        frm.Anteprima.PerformClick()
+
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("ElencoAttrezzature.rpt"))
+        Assert.That(r, Does.Contain("SelectionFormula={ATTREZZATURE.ID_Attrezzatura} > 0 and {ATTREZZATURE.Collocazione} = 'E' and {ATTREZZATURE.ID_Unita_Locale} = " & unita.Riferimento & " "))
+    End Sub
+
+    <Test>
+    Public Sub MaterialiRecuperati_FiltraPerPeriodoEUnita()
+        VariabiliCostanti.VersioneProduttore = False
+        Dim unita As UnitàLocale = NuovaUnita("Impianto Nu", UnitàLocale.TipologiaAttività.AttivitàTrattamento)
+        Dim frm As New StampaStatisticheMat
+        frm.Show()
+        frm.DataSelezione.Value = New Date(Today.Year, 1, 1)
+        frm.DataFineSelezione.Value = New Date(Today.Year, 3, 31)
+        m_AltraFinestra = ScegliUnita(unita)
+        frm.CercaUnitàLocale(0).PerformClick()
+        frm.Anteprima.PerformClick()
+
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("StatisticaMaterialiRecuperati.rpt"))
+        Assert.That(r, Does.Contain("SelectionFormula={MAGAZZINO_T.Data_Movimento} >= Date (" & Today.Year & " ,1 ,1) and {MAGAZZINO_T.Data_Movimento} <= Date (" & Today.Year & " ,3 ,31) and {MAGAZZINO_T.ID_Unita_Locale} = " & unita.Riferimento & " "))
+    End Sub
+
+    <Test>
+    Public Sub ModuloServizio_StampaITrasportiDelGiorno()
+        VariabiliCostanti.VersioneProduttore = False
+        Dim frm As New StampaModuloServizio
+        frm.Show()
+        ' Without transports on the day there is nothing to print.
+        frm.Anteprima.PerformClick()
+        Assert.AreEqual(0, Richieste().Count)
+        Assert.That(m_Messaggi.Last(), Does.Contain("Non ci sono movimenti nel giorno selezionato"))
+
+        Dim scarico As Movimento = ScaricoConFormulario()
+        Dim trasporto As New Movimento
+        trasporto.TipoMovimento = Movimento.TipologiaMovimento.TipologiaTrasporto
+        trasporto.DataMovimento = CStr(Today)
+        trasporto.Detentore = CShort(scarico.Detentore)
+        trasporto.Trasportatore = scarico.Trasportatore
+        trasporto.Destinatario = scarico.Destinatario
+        trasporto.ListaRighe.Add(scarico.ListaRighe(1))
+        Assert.IsTrue(trasporto.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento), String.Join(" | ", m_Messaggi))
+        frm.Anteprima.PerformClick()
+
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("ModuloServizio.rpt"))
+        Assert.That(r, Does.Contain("SelectionFormula={TESTATA_MOVIMENTI.TIPO_MOVIMENTO} = 3 AND {TESTATA_MOVIMENTI.DATA_MOVIMENTO} = cdate('" & Today.ToString("dd/MM/yyyy") & "') "))
     End Sub
 
 #End Region
