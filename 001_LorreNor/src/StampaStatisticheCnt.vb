@@ -168,6 +168,8 @@ Friend Class StampaStatisticheCnt
                 MsgBox("Non ci sono movimenti che soddisfano i criteri di selezione per il periodo selezionato !", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, Me.Text)
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 rsMovimenti.Close()
+                ' Nothing was written: the transaction begun above ends here too.
+                DAODBEngine_definst.Rollback()
             Else
                 ' The print table is built only when there is at least one movement to write.
                 PreparaTabellaDB()

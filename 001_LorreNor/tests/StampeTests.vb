@@ -102,10 +102,11 @@ Public Class StampeTests
                End Sub
     End Function
 
-    ''' <summary>The print requests written since the test began, oldest first.</summary>
+    ''' <summary>The print requests written since the test began on its data, oldest first.</summary>
     Private Function Richieste() As List(Of String)
         Return Directory.GetFiles(CartellaRichieste).Where(Function(f) Not m_RichiestePrima.Contains(f)).
-            OrderBy(Function(f) File.GetLastWriteTime(f)).ThenBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).ToList()
+            OrderBy(Function(f) File.GetLastWriteTime(f)).ThenBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).
+            Where(Function(testo) testo.Contains(m_Cartella)).ToList()
     End Function
 
     ''' <summary>The only print request of the test.</summary>
@@ -382,6 +383,21 @@ Public Class StampeTests
         Assert.AreEqual(3, Richieste().Count)
     End Sub
 
+    <Test>
+    Public Sub Registro_StampaDefinitivaConErrori_ENnullataSenzaNumerare()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Omicron", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        NuovaProduzione(unita, NuovoRifiuto(), 0)
+        Dim frm As StampaRegistroV3 = ApriRegistro(unita)
+        Rispondi(Windows.Forms.DialogResult.Yes)
+        frm.TipoStampa(2).Checked = True
+        frm.Stampa.PerformClick()
+
+        Assert.That(m_Messaggi.Last(), Does.Contain("QUANTITA' MOVIMENTI A ZERO").And.Contain("La stampa DEFINITIVA è ANNULLATA"))
+        Assert.AreEqual(0, Richieste().Count)
+        CollectionAssert.AreEqual({"-"}, NumeriRegistro(unita))
+        Assert.AreEqual(0, New UnitàLocale(unita.Riferimento).NumeroRegistro)
+    End Sub
+
 #End Region
 
 #Region "Jobs 21-33: warehouse situation, summaries and statistics"
@@ -522,6 +538,19 @@ Public Class StampeTests
 #End Region
 
 #Region "Jobs 27-30: operator edition"
+
+    <Test>
+    Public Sub StatisticheContratti_SenzaDatiNonLasciaAperteLeTransazioni()
+        VariabiliCostanti.VersioneProduttore = False
+        Dim frm As New StampaStatisticheCnt
+        frm.Show()
+        frm.Anteprima.PerformClick()
+        Assert.AreEqual(0, Richieste().Count)
+        Assert.That(m_Messaggi.Last(), Does.Contain("Non ci sono movimenti"))
+        ' What is saved afterwards reaches the file, where others read it.
+        NuovoRifiuto()
+        Assert.AreEqual("1", Ambiente.Sqlite(Path.Combine(m_Cartella, "Ambiente2000.mdb"), "SELECT count(*) FROM RIFIUTI WHERE CODICE = '150101'"))
+    End Sub
 
     <Test>
     Public Sub SituazioneAttrezzature_FiltraPerCollocazioneEUnita()

@@ -609,7 +609,7 @@ Namespace DAO
         ''' <summary>
         ''' Jet lets the clauses after FROM name a column of a FROM subquery by the table it has
         ''' inside the subquery: SELECT * FROM (SELECT A.X FROM A) AS T ORDER BY A.X. That
-        ''' qualifier, unknown outside the subquery, is dropped from toks[start, end).
+        ''' qualifier, unknown outside the subquery, is dropped from toks(start) on.
         ''' </summary>
         Private Shared Sub OuterNames(ByVal toks As List(Of Tok), ByVal start As Integer, ByVal srcs As List(Of SourceRef))
             Dim i As Integer = start
