@@ -586,6 +586,38 @@ Public Class StampeTests
     End Sub
 
     <Test>
+    Public Sub FoglioGiornaliero_StampaLeAttivitaDelGiorno()
+        VariabiliCostanti.VersioneProduttore = False
+        Dim cliente As UnitàLocale = NuovaUnita("Cliente Xi", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        ' An activity of today in the transport calendar, entered in its slot as the user does.
+        VariabiliCostanti.Sistema.ScambioDati = ""
+        Dim calendario As New Calendario
+        calendario.Show()
+        calendario.Text1(0).Text = Today.ToString("dd/MM/yyyy")
+        calendario.Text1(1).Text = "09:00"
+        m_AltraFinestra = ScegliUnita(cliente)
+        calendario.cmdCercaUnitàLocale.PerformClick()
+        calendario.Text1(3).Text = "Ritiro cassone"
+        calendario.Periodo.SelectedIndex = 0
+        calendario.optAtt(0).Checked = True
+        calendario.cmdConferma.PerformClick()
+        calendario.Close()
+
+        Dim frm As New StampaFoglioGiornaliero
+        frm.Show()
+        frm.Anteprima.PerformClick()
+        Dim r As String = Richiesta()
+        Assert.That(r, Does.Contain("FoglioGiornaliero.rpt"))
+        Assert.That(r, Does.Contain("SelectionFormula={AGENDA.Data} = '" & Today.ToString("yyyy/MM/dd") & "'"))
+
+        ' A day without activities prints nothing.
+        frm.DataSelezione.Value = Today.AddDays(1)
+        frm.Anteprima.PerformClick()
+        Assert.AreEqual(1, Richieste().Count)
+        Assert.That(m_Messaggi.Last(), Does.Contain("Non ci sono attività programmate"))
+    End Sub
+
+    <Test>
     Public Sub ModuloServizio_StampaITrasportiDelGiorno()
         VariabiliCostanti.VersioneProduttore = False
         Dim frm As New StampaModuloServizio
