@@ -568,11 +568,14 @@ Namespace DAO
                         End If
                         c.Kind = KindOf(c.DeclType)
                         c.Size = SizeOf(c.DeclType)
-                        Dim dup As Integer = 0
-                        For Each s As String In shortNames
-                            If String.Equals(s, c.ShortName, StringComparison.OrdinalIgnoreCase) Then dup += 1
+                        ' A name given by columns of two tables is qualified, as Jet does; the same
+                        ' column named twice keeps its name.
+                        Dim dup As Boolean = False
+                        For j As Integer = 0 To n - 1
+                            If j <> k AndAlso String.Equals(shortNames(j), c.ShortName, StringComparison.OrdinalIgnoreCase) AndAlso
+                               (expanded Is Nothing OrElse Not String.Equals(expanded(j)(0), expanded(k)(0), StringComparison.OrdinalIgnoreCase)) Then dup = True
                         Next
-                        If dup > 1 AndAlso Not String.IsNullOrEmpty(c.Qualifier) Then c.Name = c.Qualifier & "." & c.ShortName
+                        If dup AndAlso Not String.IsNullOrEmpty(c.Qualifier) Then c.Name = c.Qualifier & "." & c.ShortName
                         res.Columns.Add(c)
                     Next
                     While (maxRows < 0 OrElse res.Rows.Count < maxRows) AndAlso r.Read()

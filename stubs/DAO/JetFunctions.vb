@@ -223,7 +223,18 @@ Namespace DAO
 
         Friend Function DateDiff(ByVal a As Object()) As Object
             If IsNull(a(1)) OrElse IsNull(a(2)) Then Return DBNull.Value
-            Return DateAndTime.DateDiff(CStr(a(0)), DateArg(a(1)), DateArg(a(2)))
+            Dim d1 As DateTime = DateArg(a(1)), d2 As DateTime = DateArg(a(2))
+            ' Jet counts the day, hour and minute boundaries crossed (from 23:00 to 01:00 is one
+            ' day); .NET's DateDiff counts whole units elapsed.
+            Select Case CStr(a(0)).ToLowerInvariant()
+                Case "d", "y"
+                    d1 = d1.Date : d2 = d2.Date
+                Case "h"
+                    d1 = d1.Date.AddHours(d1.Hour) : d2 = d2.Date.AddHours(d2.Hour)
+                Case "n"
+                    d1 = d1.Date.AddHours(d1.Hour).AddMinutes(d1.Minute) : d2 = d2.Date.AddHours(d2.Hour).AddMinutes(d2.Minute)
+            End Select
+            Return DateAndTime.DateDiff(CStr(a(0)), d1, d2)
         End Function
 
         Friend Function InStr(ByVal a As Object()) As Object

@@ -139,7 +139,13 @@ Namespace DAO
             Dim s As String = Quote(cd.Name) & " " & cd.TypeName
             If IsTextKind(KindOf(cd.TypeName)) Then s &= " COLLATE NOCASE"
             If cd.NotNull AndAlso allowNotNull Then s &= " NOT NULL"
-            If cd.DefaultSql IsNot Nothing Then s &= " DEFAULT " & cd.DefaultSql
+            If cd.DefaultSql IsNot Nothing Then
+                s &= " DEFAULT " & cd.DefaultSql
+            ElseIf cd.TypeName = "BIT" Then
+                ' A Jet Yes/No field is never Null: a row added without it, or there before it,
+                ' holds No.
+                s &= " DEFAULT 0"
+            End If
             Return s
         End Function
 
