@@ -359,8 +359,9 @@ Module Libreria
     ''' Checks the local units that the MUD of the competence year names: the declaring unit and
     ''' every unit that shares a movement with it (with idUnita 0, every unit in the year's
     ''' movements). A unit is wrong when its ISTAT comune code is not six digits, and the
-    ''' declaring unit also when its months of activity are not 1 to 12. The wrong units are
-    ''' listed in ControlloMud (unless Silenzioso) and the function returns True.
+    ''' declaring unit also when its company's months of activity (kept on the company) are not
+    ''' 1 to 12. The wrong units are listed in ControlloMud (unless Silenzioso) and the function
+    ''' returns True.
     ''' </summary>
     Public Function UnitaLocaliNonCorrette(Optional ByVal idUnita As Integer = 0, Optional ByVal Silenzioso As Boolean = False) As Boolean
         Dim Rs As DAO.Recordset
@@ -379,7 +380,7 @@ Module Libreria
             Filtro &= " AND (" & Condizione & ")"
         End If
 
-        SQL = "SELECT U.RIFERIMENTO, U.AZIENDA, U.NOME_INSEDIAMENTO, U.ISTAT_COMUNE, U.MesiAttivita, A.RAGIONE_SOCIALE "
+        SQL = "SELECT U.RIFERIMENTO, U.AZIENDA, U.NOME_INSEDIAMENTO, U.ISTAT_COMUNE, A.MesiAttivita, A.RAGIONE_SOCIALE "
         SQL &= "FROM UNITA_LOCALI AS U LEFT JOIN AZIENDE AS A ON U.AZIENDA = A.AZIENDA "
         SQL &= "WHERE U.RIFERIMENTO = " & CStr(idUnita)
         For Each Ruolo As String In RuoliMovimento

@@ -98,9 +98,13 @@ Public Class Ambiente
         Return cartella
     End Function
 
+    ''' <summary>Closes what the last test left open (nothing is open before the first one).</summary>
     Friend Shared Sub Chiudi()
-        VariabiliCostanti.FunzioniDatabase.ChiudiDatabase()
-        VariabiliCostanti.FunzioniDBMud.ChiudiDatabase()
-        VariabiliCostanti.FunzioniDBStampe.ChiudiDatabase()
+        For Each fd As FrameDatabase In {VariabiliCostanti.FunzioniDatabase, VariabiliCostanti.FunzioniDBMud, VariabiliCostanti.FunzioniDBStampe}
+            Try
+                fd.ChiudiDatabase()
+            Catch ex As Exception When TypeOf ex Is NullReferenceException OrElse TypeOf ex Is Runtime.InteropServices.COMException
+            End Try
+        Next
     End Sub
 End Class

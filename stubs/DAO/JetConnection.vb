@@ -568,11 +568,14 @@ Namespace DAO
                         End If
                         c.Kind = KindOf(c.DeclType)
                         c.Size = SizeOf(c.DeclType)
+                        ' A name is qualified when another source gives a column of the same name; the
+                        ' same column selected twice keeps its plain name.
                         Dim dup As Integer = 0
-                        For Each s As String In shortNames
-                            If String.Equals(s, c.ShortName, StringComparison.OrdinalIgnoreCase) Then dup += 1
+                        For j As Integer = 0 To n - 1
+                            If String.Equals(shortNames(j), c.ShortName, StringComparison.OrdinalIgnoreCase) AndAlso
+                                (expanded Is Nothing OrElse Not String.Equals(expanded(j)(0), c.Qualifier, StringComparison.OrdinalIgnoreCase)) Then dup += 1
                         Next
-                        If dup > 1 AndAlso Not String.IsNullOrEmpty(c.Qualifier) Then c.Name = c.Qualifier & "." & c.ShortName
+                        If dup > 0 AndAlso Not String.IsNullOrEmpty(c.Qualifier) Then c.Name = c.Qualifier & "." & c.ShortName
                         res.Columns.Add(c)
                     Next
                     While (maxRows < 0 OrElse res.Rows.Count < maxRows) AndAlso r.Read()
@@ -581,7 +584,8 @@ Namespace DAO
                             row(k) = FromStorage(ReadRaw(r, k), res.Columns(k).Kind)
                         Next
                         res.Rows.Add(row)
-                        If updatable Then res.RowIds.Add(Convert.ToInt64(r.GetValue(n)))
+                        ' An aggregate over no rows (SELECT MAX(..) FROM t) gives one row with no rowid.
+                        If updatable Then res.RowIds.Add(If(r.IsDBNull(n), -1L, Convert.ToInt64(r.GetValue(n))))
                     End While
                 End Using
             End Using

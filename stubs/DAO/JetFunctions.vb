@@ -223,7 +223,10 @@ Namespace DAO
 
         Friend Function DateDiff(ByVal a As Object()) As Object
             If IsNull(a(1)) OrElse IsNull(a(2)) Then Return DBNull.Value
-            Return DateAndTime.DateDiff(CStr(a(0)), DateArg(a(1)), DateArg(a(2)))
+            Dim d1 As Date = DateArg(a(1)), d2 As Date = DateArg(a(2))
+            ' Jet counts the midnights in between ("d", "y"); Visual Basic's DateDiff counts whole days.
+            If LCase(CStr(a(0))) = "d" OrElse LCase(CStr(a(0))) = "y" Then d1 = d1.Date : d2 = d2.Date
+            Return DateAndTime.DateDiff(CStr(a(0)), d1, d2)
         End Function
 
         Friend Function InStr(ByVal a As Object()) As Object

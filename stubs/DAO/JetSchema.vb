@@ -140,6 +140,8 @@ Namespace DAO
             If IsTextKind(KindOf(cd.TypeName)) Then s &= " COLLATE NOCASE"
             If cd.NotNull AndAlso allowNotNull Then s &= " NOT NULL"
             If cd.DefaultSql IsNot Nothing Then s &= " DEFAULT " & cd.DefaultSql
+            ' A Jet Yes/No column holds No, never Null, in rows that give it no value.
+            If cd.DefaultSql Is Nothing AndAlso cd.TypeName = "BIT" Then s &= " DEFAULT 0"
             Return s
         End Function
 

@@ -159,6 +159,10 @@ Namespace DAO
 
         Friend Sub SetValue(ByVal k As Integer, ByVal v As Object)
             CheckClosed()
+            ' A field passed ByRef (Fields("X").Value) is written back unchanged after the call;
+            ' that is no edit.
+            If EditMode = 0 AndAlso Not Deleted AndAlso Pos >= 0 AndAlso Pos < Rows.Count AndAlso
+                Convert.ToString(Rows(Pos).Values(k), Inv) = Convert.ToString(v, Inv) Then Return
             If EditMode = 0 Then Throw JetErrors.Make(3020)
             Dim c As JetColumn = Cols(k)
             If c.BaseColumn Is Nothing Then Throw JetErrors.Make(3027)

@@ -1,0 +1,324 @@
+' The tools of menu "Strumenti" (gaps/jobs.md 18, 20, 48, 49, 50, 52, 53, 55, 56, 57): each job through
+' the form or class the menu opens, checked on the database or file it writes.
+Imports System.Windows.Forms
+Imports LorreNor
+
+<TestFixture>
+Public Class StrumentiTests
+
+#Region "Supporto"
+
+    ''' <summary>
+    ''' Answers the modal windows a job opens, from a timer of the test's own thread: a message box
+    ''' gets Risposta (OK where it has no Yes/No), any other modal form goes to Gestisci or is closed.
+    ''' The texts of the message boxes are kept in Messaggi.
+    ''' </summary>
+    Friend NotInheritable Class Finestre
+        Implements IDisposable
+
+        Private WithEvents m_Timer As New Timer With {.Interval = 100}
+        Private ReadOnly m_Viste As New HashSet(Of Form)
+        Private ReadOnly m_Aperte As New HashSet(Of Form)
+        Friend ReadOnly Messaggi As New List(Of String)
+        Friend Risposta As DialogResult = DialogResult.Yes
+        Friend Gestisci As Func(Of Form, Boolean)
+
+        Friend Sub New()
+            m_Timer.Start()
+        End Sub
+
+        Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If Not f.Modal OrElse Not f.Visible OrElse m_Viste.Contains(f) Then Continue For
+                ' A window is answered on the tick after the one that first finds it, once it is shown.
+                If m_Aperte.Add(f) Then Continue For
+                If f.GetType().Name = "MessageBoxForm" Then
+                    m_Viste.Add(f)
+                    Dim testo As String = ""
+                    Dim pulsanti As MessageBoxButtons = MessageBoxButtons.OK
+                    For Each c As Reflection.FieldInfo In f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                        If c.FieldType Is GetType(String) Then testo &= CStr(c.GetValue(f))
+                        If c.FieldType Is GetType(MessageBoxButtons) Then pulsanti = CType(c.GetValue(f), MessageBoxButtons)
+                    Next
+                    Messaggi.Add(testo)
+                    TestContext.Progress.WriteLine("MSG: " & testo)
+                    Select Case pulsanti
+                        Case MessageBoxButtons.YesNo, MessageBoxButtons.YesNoCancel
+                            f.DialogResult = Risposta
+                        Case Else
+                            f.DialogResult = DialogResult.OK
+                    End Select
+                ElseIf Gestisci Is Nothing OrElse Not Gestisci(f) Then
+                    m_Viste.Add(f)
+                    Messaggi.Add("[" & f.GetType().Name & "]")
+                    TestContext.Progress.WriteLine("FORM: " & f.GetType().Name)
+                    f.Close()
+                Else
+                    m_Viste.Add(f)
+                End If
+            Next
+        End Sub
+
+        Friend Function Tutti() As String
+            Return String.Join(" | ", Messaggi)
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            m_Timer.Stop()
+            m_Timer.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>A company with one local unit, saved through Azienda.Aggiorna; returns the unit.</summary>
+    Friend Shared Function NuovaUnita(nome As String, tipo As UnitàLocale.TipologiaAttività, Optional codiceFiscale As String = "12345678903", Optional autoCalc As Boolean = True, Optional autorizzazioni As Date() = Nothing) As Integer
+        Dim ul As New UnitàLocale
+        ul.Riferimento = -1
+        ul.TipoAttività = tipo
+        ul.NomeInsediamento = nome & " sede"
+        ul.Indirizzo = "Via Roma" : ul.NumeroCivico = "1" : ul.Cap = "24121" : ul.Comune = "BERGAMO"
+        ul.Provincia = "BG" : ul.IstatComune = "016024" : ul.Nazione = "ITALIA" : ul.Telefono = "035111111"
+        Dim az As New Azienda
+        az.RagioneSociale = nome
+        az.Indirizzo = "Via Roma" : az.NumeroCivico = "1" : az.Cap = "24121" : az.Comune = "BERGAMO"
+        az.Provincia = "BG" : az.Nazione = "ITALIA" : az.Telefono = "035111111" : az.Fax = "035111112"
+        az.CodiceFiscale = codiceFiscale : az.PartitaIVA = codiceFiscale : az.AutoCalc = autoCalc
+        az.Mud = True : az.TotaleAddetti = 5 : az.IstatAttivita = "381100" : az.IscrizioneRegistroImprese = "BG-123"
+        az.TitolareCognome = "Rossi" : az.TitolareNome = "Mario"
+        az.RappresentanteCognome = "Rossi" : az.RappresentanteNome = "Mario" : az.MesiAttivita = 12
+        For Each scadenza As Date In If(autorizzazioni, New Date() {})
+            Dim aut As New Autorizzazione
+            aut.Riferimento = -1
+            aut.NumeroAutorizzazione = "AUT-" & scadenza.ToString("yyyyMMdd")
+            aut.InizioValidità = scadenza.AddYears(-5)
+            aut.Scadenza = scadenza
+            aut.Regione = "LOMBARDIA"
+            ul.AutorizzazioniStoccaggio.Add(aut)
+        Next
+        az.ListaUnitàLocali.Add(ul)
+        Assert.IsTrue(az.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento), "Azienda.Aggiorna " & nome)
+        Return ul.Riferimento
+    End Function
+
+    ''' <summary>A waste in kg saved through Rifiuto.Aggiorna; returns its reference.</summary>
+    Friend Shared Function NuovoRifiuto(codice As String, classificazione As Short) As Short
+        Dim r As New Rifiuto
+        r.Codice = codice
+        r.Descrizione = "Rifiuto " & codice
+        r.Classificazione = classificazione
+        r.StatoFisico = "SOLIDO NON POLVERULENTO"
+        r.UnitàMisura = 1
+        r.FattoreKGLT = 1 : r.FattoreKGMC = 1
+        Assert.IsTrue(r.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento), "Rifiuto.Aggiorna " & codice)
+        Return r.Riferimento
+    End Function
+
+    ''' <summary>A movement with one line, saved through Movimento.Aggiorna; returns its number.</summary>
+    Friend Shared Function NuovoMovimento(tipo As Movimento.TipologiaMovimento, data As Date, detentore As Integer, trasportatore As Integer, destinatario As Integer, rifiuto As Short, quantita As Double, Optional bolla As Boolean = False) As Integer
+        Dim m As New Movimento
+        m.TipoMovimento = tipo
+        m.Causale = Movimento.TipologiaCausale.CausaleStoccaggio
+        m.DataMovimento = data.ToString("dd/MM/yyyy")
+        m.Detentore = detentore : m.Trasportatore = trasportatore : m.Destinatario = destinatario : m.FatturareA = detentore
+        Dim riga As New RigaMovimento
+        riga.Rifiuto = rifiuto
+        riga.Quantità = quantita
+        riga.UnitàMisura = 1
+        riga.StatoFisico = "SOLIDO NON POLVERULENTO"
+        riga.FormularioAnnullato = False
+        riga.GeneraBolla = bolla
+        riga.NumeroSerieSpedizione = ""
+        If tipo <> Movimento.TipologiaMovimento.TipologiaProduzione Then
+            riga.NumeroFormulario = "FIR" & data.ToString("MMdd")
+            riga.DataFormulario = m.DataMovimento
+            riga.PesoVerificaDestino = quantita
+        End If
+        m.ListaRighe.Add(riga)
+        Assert.IsTrue(m.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento), "Movimento.Aggiorna")
+        Return m.NumeroMovimento
+    End Function
+
+    ''' <summary>The first field of the first row of a query through FrameDatabase ("" with no row).</summary>
+    Friend Shared Function Valore(fd As FrameDatabase, sql As String) As String
+        Dim rs As DAO.Recordset = fd.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
+        Dim v As String = If(rs.EOF OrElse IsDBNull(rs.Fields(0).Value), "", CStr(rs.Fields(0).Value))
+        rs.Close()
+        Return v
+    End Function
+
+#End Region
+
+    Private m_Cartella As String
+    Private m_Finestre As Finestre
+
+    <SetUp>
+    Public Sub Prepara()
+        m_Finestre = New Finestre
+        m_Cartella = Ambiente.Apri()
+    End Sub
+
+    <Test>
+    Public Sub CopiaDiSicurezza_CopiaEComprimeIlDatabase()
+        Dim copia As String = Path.Combine(m_Cartella, "Copia.mdb")
+        Dim cartellaBackup As String = BackupHelper.EnsureBackupPath()
+        Dim prima As New HashSet(Of String)(Directory.GetFiles(cartellaBackup))
+        Dim f As New BackupDatabase
+        f.Show()
+        f.NomeDatabase.Text = copia
+        f.Conferma.PerformClick()
+        StringAssert.Contains("conclusa con successo", m_Finestre.Tutti())
+        Assert.AreEqual(VariabiliCostanti.FunzioniParametri.LeggiParametro("VERSIONEDB"), Ambiente.Sqlite(copia, "SELECT VALORE FROM PARAMETRI__SISTEMA WHERE CHIAVE='VERSIONEDB'"))
+        Dim nuovi As String() = Directory.GetFiles(cartellaBackup, "*_Backup.gzip").Where(Function(x) Not prima.Contains(x)).ToArray()
+        Assert.AreEqual(1, nuovi.Length)
+        Using gz As New IO.Compression.GZipStream(File.OpenRead(nuovi(0)), IO.Compression.CompressionMode.Decompress), ms As New MemoryStream
+            gz.CopyTo(ms)
+            CollectionAssert.AreEqual(File.ReadAllBytes(copia), ms.ToArray())
+        End Using
+        File.Delete(nuovi(0))
+        ' The program's database is open again after the copy.
+        Assert.AreEqual("0", CStr(VariabiliCostanti.FunzioniParametri.LeggiParametro("CMUD")))
+    End Sub
+
+    <Test>
+    Public Sub ParametriDiConfigurazione_ModificaUnContatore()
+        Dim lista As ParametriSistema = LorreNor.My.MyProject.Forms.ParametriSistema
+        lista.Show()
+        lista.Sezioni.SelectedNode = lista.Sezioni.Nodes(0).Nodes(0)
+        lista.Funzione.Text = "Leggi Dati"
+        lista.Elenco.FocusedItem = lista.Elenco.Items("CMOVRIF")
+        m_Finestre.Gestisci = Function(frm As Form)
+                                  If TypeOf frm IsNot ModificaParametroSistema Then Return False
+                                  Dim modifica As ModificaParametroSistema = frm
+                                  modifica.lValore.Text = "41"
+                                  modifica.Conferma.PerformClick()
+                                  Return True
+                              End Function
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lista.Elenco, {EventArgs.Empty})
+        Assert.AreEqual(41, VariabiliCostanti.FunzioniParametri.LeggiParametro("CMOVRIF"))
+        Assert.AreEqual("41", lista.Elenco.Items("CMOVRIF").SubItems(1).Text)
+        lista.Close()
+    End Sub
+
+    <Test>
+    Public Sub CambioAnno_PortaLeGiacenzeNelNuovoAnno()
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2025")
+        Dim produttore As Integer = NuovaUnita("Officina Alfa", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim impianto As Integer = NuovaUnita("Recuperi Beta", UnitàLocale.TipologiaAttività.AttivitàStoccaggio, "01234567897")
+        Dim rifiuto As Short = NuovoRifiuto("120101", 103)
+        NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 3, 10), produttore, 0, 0, rifiuto, 1000)
+        NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 4, 10), produttore, impianto, impianto, rifiuto, 600)
+        Dim f As New AnnoCompetenza
+        f.Show()
+        f.Anno.Value = 2026
+        f.ValoreSI.Checked = True
+        f.Conferma.PerformClick()
+        Assert.AreEqual("2026", CStr(VariabiliCostanti.FunzioniParametri.LeggiParametro("ANNO_COMP")), m_Finestre.Tutti())
+        Dim esistenza As String = "SELECT QUANTITA FROM ESISTENZE_INIZIALI WHERE ANNO=2026 AND RIFIUTO=" & rifiuto & " AND UNITA_LOCALE="
+        Assert.AreEqual(400, Val(Valore(VariabiliCostanti.FunzioniDatabase, esistenza & produttore)))
+        Assert.AreEqual(600, Val(Valore(VariabiliCostanti.FunzioniDatabase, esistenza & impianto)))
+        Assert.AreEqual("0", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM TESTATA_MOVIMENTI"))
+        Assert.AreEqual("2", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM TESTATA_MOVIMENTI_STORICO WHERE ANNO=2025"))
+    End Sub
+
+    <Test>
+    Public Sub ChiusuraAnno_SalvaSbloccaEPassaAllAnnoSuccessivo()
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2025")
+        Dim produttore As Integer = NuovaUnita("Officina Alfa", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim rifiuto As Short = NuovoRifiuto("120101", 103)
+        NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 3, 10), produttore, 0, 0, rifiuto, 1000)
+        EsistenzeInizialiHelper.LockAll()
+        Dim cartellaBackup As String = BackupHelper.EnsureBackupPath()
+        Dim prima As New HashSet(Of String)(Directory.GetFiles(cartellaBackup))
+        Dim f As New AnnoCompetenza
+        f.Show()
+        f.Anno.Value = 2026
+        f.SSTab1.SelectedIndex = 1
+        f.Chiusura.PerformClick()
+        Assert.AreEqual("2026", CStr(VariabiliCostanti.FunzioniParametri.LeggiParametro("ANNO_COMP")), m_Finestre.Tutti())
+        Assert.AreEqual("0", CStr(VariabiliCostanti.FunzioniParametri.LeggiParametro("CMOVRIF")))
+        Assert.IsFalse(New UnitàLocale(produttore).IsGiacenzaLocked)
+        Assert.AreEqual(1000, Val(Valore(VariabiliCostanti.FunzioniDatabase, "SELECT QUANTITA FROM ESISTENZE_INIZIALI WHERE ANNO=2026 AND UNITA_LOCALE=" & produttore)))
+        Dim nuovi As String() = Directory.GetFiles(cartellaBackup, "*ChiusuraAnno_Ambiente2000.gzip").Where(Function(x) Not prima.Contains(x)).ToArray()
+        Assert.AreEqual(1, nuovi.Length)
+        File.Delete(nuovi(0))
+    End Sub
+
+    <Test>
+    Public Sub ProtezioneEsistenzeIniziali_BloccaESbloccaLeUnitaConCalcoloAutomatico()
+        Dim automatica As Integer = NuovaUnita("Officina Alfa", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim manuale As Integer = NuovaUnita("Officina Gamma", UnitàLocale.TipologiaAttività.AttivitàProduttore, "01234567897", False)
+        EsistenzeInizialiHelper.LockAll()
+        Assert.IsTrue(New UnitàLocale(automatica).IsGiacenzaLocked)
+        Assert.IsFalse(New UnitàLocale(manuale).IsGiacenzaLocked)
+        EsistenzeInizialiHelper.UnlockAll()
+        Assert.IsFalse(New UnitàLocale(automatica).IsGiacenzaLocked)
+    End Sub
+
+    <Test>
+    Public Sub VerificaScadenzaAutorizzazioni_ElencaLeScaduteEQuelleInScadenza()
+        NuovaUnita("Recuperi Beta", UnitàLocale.TipologiaAttività.AttivitàStoccaggio, autorizzazioni:={Today.AddDays(30), Today.AddDays(200), Today.AddDays(-10)})
+        Dim righe As New List(Of String)
+        m_Finestre.Gestisci = Function(frm As Form)
+                                  If TypeOf frm IsNot VerificaAutorizzazioniForm Then Return False
+                                  For Each r As DataGridViewRow In CType(frm, VerificaAutorizzazioniForm).dgvAutorizzazioni.Rows
+                                      If r.IsNewRow Then Continue For
+                                      righe.Add(CStr(r.Cells(1).Value) & " " & CStr(r.Cells(5).Value))
+                                  Next
+                                  frm.Close()
+                                  Return True
+                              End Function
+        ReminderManager.VerificaAutorizzazioni()
+        CollectionAssert.AreEqual({"AUT-" & Today.AddDays(30).ToString("yyyyMMdd") & " -30", "AUT-" & Today.AddDays(-10).ToString("yyyyMMdd") & " SCADUTA"}, righe)
+    End Sub
+
+    <Test>
+    Public Sub EsportaDatiBolle_ScriveLeRigheDelRegistro()
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2025")
+        Dim produttore As Integer = NuovaUnita("Officina Alfa", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim impianto As Integer = NuovaUnita("Recuperi Beta", UnitàLocale.TipologiaAttività.AttivitàStoccaggio, "01234567897")
+        Dim trasportatore As Integer = NuovaUnita("Trasporti Delta", UnitàLocale.TipologiaAttività.AttivitàTrasporto, "02345678904")
+        Dim rifiuto As Short = NuovoRifiuto("120101", 103)
+        NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 3, 10), produttore, 0, 0, rifiuto, 1000)
+        NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 4, 10), produttore, trasportatore, impianto, rifiuto, 600, True)
+        NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 5, 12), produttore, trasportatore, impianto, rifiuto, 300)
+        Assert.IsTrue(VariabiliCostanti.FunzioniArchivi.AggiornaRegistro(CShort(impianto), New Date(2025, 1, 1), New Date(2025, 12, 31), 0))
+        VariabiliCostanti.FileConfigurazione.Scrivi(BolleExporter.SECTION_KEY, BolleExporter.ENABLE_EXPORT_KEY, "True")
+        Principale()
+        Dim csv As String = Path.Combine(m_Cartella, "DatiBolle.csv")
+        Dim f As New ExportDatiBolle
+        f.Show()
+        m_Finestre.Gestisci = ScegliUnita(impianto)
+        f.cmdSelectUnitaLocale.PerformClick()
+        f.txtDestPath.Text = csv
+        f.cmdSaveSettings.PerformClick()
+        f.optSearchByNumber.Checked = True
+        f.txtStartNumber.Text = "1"
+        f.txtFinalNumber.Text = "10"
+        f.cmdExport.PerformClick()
+        Assert.AreEqual("Export completato", f.lblStatus.Text, m_Finestre.Tutti())
+        Assert.AreEqual({"1;2025-04-10;12345678903;120101;120101 - Rifiuto 120101 # Formulario n.: FIR0410;600"}, File.ReadAllLines(csv))
+        StringAssert.Contains("[ExportDatiBolleReport]", m_Finestre.Tutti())
+        f.Close()
+    End Sub
+
+    <TearDown>
+    Public Sub Chiudi()
+        m_Finestre.Dispose()
+    End Sub
+
+    ''' <summary>Answers the unit search dialog with the given unit, as a pick in its list does.</summary>
+    Friend Shared Function ScegliUnita(unita As Integer) As Func(Of Form, Boolean)
+        Return Function(frm As Form)
+                   If TypeOf frm IsNot RicercaUnitàLocali Then Return False
+                   VariabiliCostanti.Sistema.ScambioDati = CStr(unita)
+                   frm.Close()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>The main window as the menus find it (MenuPrincipale.GetInstance), not shown.</summary>
+    Private Shared Function Principale() As MenuPrincipale
+        If MenuPrincipale.Instance Is Nothing Then MenuPrincipale.Instance = New MenuPrincipale
+        Return MenuPrincipale.Instance
+    End Function
+
+End Class
