@@ -214,12 +214,12 @@ Friend Class ConversioneDati
                         ' Unlike the company, an empty site country gets "." here, not "ITALIA".
                         If ClsUnità.Nazione = "" Then ClsUnità.Nazione = "."
 
-                        ClsUnità.AutorizzazioniTrasporto = Nothing
-                        ClsUnità.AutorizzazioniStoccaggio = Nothing
-                        ClsUnità.AutorizzazioniTrattamento = Nothing
-                        ClsUnità.AutorizzazioniSmaltimento = Nothing
-                        ClsUnità.ListaAutomezzi = Nothing
-                        ClsUnità.ListaAutisti = Nothing
+                        ClsUnità.AutorizzazioniTrasporto = New Collection
+                        ClsUnità.AutorizzazioniStoccaggio = New Collection
+                        ClsUnità.AutorizzazioniTrattamento = New Collection
+                        ClsUnità.AutorizzazioniSmaltimento = New Collection
+                        ClsUnità.ListaAutomezzi = New Collection
+                        ClsUnità.ListaAutisti = New Collection
 
                         ClsAzienda.ListaUnitàLocali.Add(ClsUnità)
 

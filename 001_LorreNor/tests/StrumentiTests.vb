@@ -300,6 +300,123 @@ Public Class StrumentiTests
         f.Close()
     End Sub
 
+    <Test>
+    Public Sub EsportaMovimentiPerContabilita_ScriveIlFileERegistraIMovimenti()
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2025")
+        Dim produttore As Integer = NuovaUnita("Officina Alfa", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim impianto As Integer = NuovaUnita("Recuperi Beta", UnitàLocale.TipologiaAttività.AttivitàStoccaggio, "01234567897")
+        Dim rifiuto As Short = NuovoRifiuto("120101", 103)
+        Dim numero As Integer = NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 4, 10), produttore, impianto, impianto, rifiuto, 600)
+        Dim csv As String = Path.Combine(m_Cartella, "Fatture.csv")
+        Dim f As New ExportDatiFatture
+        f.Show()
+        m_Finestre.Gestisci = ScegliUnita(impianto)
+        f.cmdSelectUnitaLocale.PerformClick()
+        f.txtDestPath.Text = csv
+        f.dtpStartDate.Value = New Date(2025, 1, 1)
+        f.dtpEndDate.Value = New Date(2025, 12, 31)
+        Dim carica As Button = f.Controls.Find("cmdLoadData", True)(0)
+        carica.PerformClick()
+        Assert.AreEqual(1, f.lvAziende.Items.Count, m_Finestre.Tutti())
+        f.cmdEsporta.PerformClick()
+        StringAssert.Contains("Esportate 1 righe in 1 fatture", m_Finestre.Tutti())
+        Dim righe As String() = File.ReadAllLines(csv)
+        Assert.AreEqual(2, righe.Length)
+        StringAssert.StartsWith("01234567897;;;Fattura articoli da import;" & Today.ToString("yyyyMMdd") & ";1;;12345678903;120101-Rifiuto 120101;600;;Formulario FIR0410 del 10-04-2025;Kg;", righe(1))
+        Assert.AreEqual("1", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM ContabExportLogDetails WHERE Anno=2025 AND idULEmittente=" & impianto & " AND idMovimento=" & numero))
+        Assert.AreEqual("1", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM ContabExportLog WHERE idULEmittente=" & impianto))
+        ' A movement already exported is not offered again unless forced.
+        m_Finestre.Messaggi.Clear()
+        carica.PerformClick()
+        Assert.AreEqual(0, f.lvAziende.Items.Count)
+        StringAssert.Contains("Nessun movimento da esportare", m_Finestre.Tutti())
+        f.chkForceExport.Checked = True
+        carica.PerformClick()
+        Assert.AreEqual(1, f.lvAziende.Items.Count)
+        f.Close()
+    End Sub
+
+    ''' <summary>A database of the previous version, as a SQLite file made by the sqlite3 tool.</summary>
+    Private Function VecchioDatabase(sql As String) As String
+        Dim file As String = Path.Combine(m_Cartella, "Precedente.mdb")
+        Dim psi As New ProcessStartInfo("sqlite3", """" & file & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardInput = True
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(sql)
+            p.StandardInput.Close()
+            p.WaitForExit()
+        End Using
+        Return file
+    End Function
+
+    <Test>
+    Public Sub TrasferimentoAziende_CopiaAziendeUnitaERappresentanti()
+        Dim vecchio As String = VecchioDatabase(
+            "CREATE TABLE Azienda (IdAzienda INTEGER, RagioneSociale VARCHAR(60), Via VARCHAR(50), Civico VARCHAR(10), CAP VARCHAR(5), Comune VARCHAR(50), Provincia VARCHAR(2), Nazione VARCHAR(30), Prefisso VARCHAR(5), Telefono VARCHAR(15), PrefissoFax VARCHAR(5), Fax VARCHAR(15), CodiceFiscale VARCHAR(16), PartitaIVA VARCHAR(11), RegistroImprese VARCHAR(20), MUD VARCHAR(1), Tipo SMALLINT, UtenzeOrdinarie SMALLINT, UtenzeDiverse SMALLINT);" &
+            "CREATE UNIQUE INDEX Azienda_PrimaryKey ON Azienda (IdAzienda);" &
+            "CREATE TABLE ULGenerale (IdAzienda INTEGER, CodiceTitolare INTEGER, CodiceRappresentante INTEGER, AreaAttivita SMALLINT, Nome VARCHAR(60), Via VARCHAR(50), Civico VARCHAR(10), CAP VARCHAR(5), Comune VARCHAR(50), Provincia VARCHAR(20), CodiceIstatComune VARCHAR(6), Nazione VARCHAR(30), Prefisso VARCHAR(5), Telefono VARCHAR(15), PrefissoFax VARCHAR(5), Fax VARCHAR(15), CodRecupero VARCHAR(10), CodSmaltimento VARCHAR(10));" &
+            "CREATE TABLE ULRappresentanteTitolare (CodiceRappresentanteTitolare INTEGER, Cognome VARCHAR(30), Nome VARCHAR(30), Via VARCHAR(50), nCivico VARCHAR(10), CAP VARCHAR(5), Comune VARCHAR(50), Provincia VARCHAR(2), Nazione VARCHAR(30), Prefisso VARCHAR(5), Telefono VARCHAR(15), PrefissoFax VARCHAR(5), Fax VARCHAR(15));" &
+            "INSERT INTO Azienda VALUES (7, 'Officina Vecchia', 'Via Verdi', '3', '24121', 'BERGAMO', 'BG', 'ITALIA', '035', '222222', '035', '222223', '12345678903', '12345678903', 'BG-9', 'N', 0, 2, 1);" &
+            "INSERT INTO ULGenerale VALUES (7, 1, 2, 4, 'Deposito Verdi', 'Via Verdi', '5', '24121', 'BERGAMO', 'BERGAMO', '016024', 'ITALIA', '035', '222224', '035', '222225', 'R13', NULL);" &
+            "INSERT INTO ULRappresentanteTitolare VALUES (1, 'Bianchi', 'Anna', 'Via Po', '1', '24121', 'BERGAMO', 'BG', 'ITALIA', '035', '1', '035', '2');" &
+            "INSERT INTO ULRappresentanteTitolare VALUES (2, 'Neri', 'Luca', 'Via Po', '2', '24121', 'BERGAMO', 'BG', 'ITALIA', '035', '3', '035', '4');")
+        Dim f As New ConversioneDati
+        f.Show()
+        f.DatabasePrecedente.Text = vecchio
+        f.Conferma.PerformClick()
+        StringAssert.Contains("concluso con successo", m_Finestre.Tutti())
+        Dim az As New Azienda(CInt(Valore(VariabiliCostanti.FunzioniDatabase, "SELECT AZIENDA FROM AZIENDE WHERE RAGIONE_SOCIALE='Officina Vecchia'")))
+        Assert.AreEqual("035222222", az.Telefono)
+        Assert.AreEqual("Bianchi", az.TitolareCognome)
+        Assert.AreEqual("Neri", az.RappresentanteCognome)
+        Dim ul As UnitàLocale = az.ListaUnitàLocali(1)
+        Assert.AreEqual("Deposito Verdi", ul.NomeInsediamento)
+        Assert.AreEqual(UnitàLocale.TipologiaAttività.AttivitàStoccaggio, ul.TipoAttività)
+        Assert.AreEqual("BE", ul.Provincia)
+        Assert.AreEqual("R13", ul.CodiceRecupero)
+    End Sub
+
+    <Test>
+    Public Sub TrasferimentoRifiuti_CopiaIRifiutiESegnalaQuelliNonValidi()
+        Dim vecchio As String = VecchioDatabase(
+            "CREATE TABLE Rifiuti (CodiceRifiuto INTEGER, CodiceEuropeo VARCHAR(8), Nome VARCHAR(60), Classificazione SMALLINT, StatoFisico VARCHAR(30), CaratteristicheOrganolettiche VARCHAR(60), UnitaMisura SMALLINT, FattoreRischio INTEGER);" &
+            "CREATE UNIQUE INDEX Rifiuti_PrimaryKey ON Rifiuti (CodiceRifiuto);" &
+            "CREATE TABLE ClassiPericolo (IdClasse INTEGER, Sigla VARCHAR(5), Descrizione VARCHAR(60));" &
+            "INSERT INTO ClassiPericolo VALUES (1, 'HP1', 'Esplosivo'), (4, 'HP4', 'Irritante');" &
+            "INSERT INTO Rifiuti VALUES (1, '150110', 'Fusti sporchi', 102, 'SOLIDO', NULL, 0, 5), (2, '999999', 'Sconosciuto', 103, 'LIQUIDO', NULL, 2, 0);")
+        Dim registro As String = Path.Combine(LorreNor.My.MyProject.Application.Info.DirectoryPath, "Conversionedati.log")
+        Dim f As New ConversioneDati2
+        f.Show()
+        f.DatabasePrecedente.Text = vecchio
+        f.Conferma.PerformClick()
+        StringAssert.Contains("alcuni rifiuti devo essere controllati", m_Finestre.Tutti())
+        Dim fusti As New Rifiuto(CShort(Valore(VariabiliCostanti.FunzioniDatabase, "SELECT RIFERIMENTO FROM RIFIUTI WHERE CODICE='150110'")))
+        Assert.AreEqual("HP1,HP4", fusti.ClassePericolo)
+        Assert.AreEqual("Esplosivo,Irritante", fusti.Note)
+        Assert.AreEqual(1, fusti.UnitàMisura)
+        Dim sconosciuto As New Rifiuto(CShort(Valore(VariabiliCostanti.FunzioniDatabase, "SELECT RIFERIMENTO FROM RIFIUTI WHERE CODICE='999999'")))
+        Assert.AreEqual(3, sconosciuto.UnitàMisura)
+        StringAssert.Contains("999999 : Il codice europeo del rifiuto non è indicato oppure non è un codice valido", File.ReadAllText(registro))
+        File.Delete(registro)
+    End Sub
+
+    <Test>
+    Public Sub AggiornaLicenza_RifiutaUnCodiceNonValido()
+        Dim prima As String = Registro_Leggi("ACTIVATIONCODE")
+        Dim f As New AggiornaCodiceAttivazione
+        f.Show()
+        For i As Short = 0 To 3
+            f.CodiceAttivazione(i).Text = "AB1" & i
+        Next
+        f.Conferma.PerformClick()
+        StringAssert.Contains("non è un codice valido", m_Finestre.Tutti())
+        Assert.AreEqual(prima, Registro_Leggi("ACTIVATIONCODE"))
+        Assert.AreEqual("", VariabiliCostanti.FileConfigurazione.Leggi("Configurazione", "ReadOnlyMode", ""))
+        Assert.IsTrue(f.Visible)
+        f.Close()
+    End Sub
+
     <TearDown>
     Public Sub Chiudi()
         m_Finestre.Dispose()

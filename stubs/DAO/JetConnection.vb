@@ -535,7 +535,8 @@ Namespace DAO
                     If expanded IsNot Nothing AndAlso expanded.Count <> n Then expanded = Nothing
                     Dim shortNames As New List(Of String)
                     For k As Integer = 0 To n - 1
-                        shortNames.Add(r.GetName(k))
+                        ' SQLite tells apart the columns of a bracketed join as "AZIENDA:1"; Jet keeps the name.
+                        shortNames.Add(System.Text.RegularExpressions.Regex.Replace(r.GetName(k), ":\d+$", ""))
                     Next
                     For k As Integer = 0 To n - 1
                         Dim c As New JetColumn()
