@@ -23,7 +23,7 @@ Public Class MudTests
         VariabiliCostanti.VersioneDemo = False
         VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", CStr(VariabiliCostanti.MUD_YEAR))
         m_Produttore = F.NuovaUnita("Officina Alfa", UnitàLocale.TipologiaAttività.AttivitàProduttore)
-        m_Impianto = F.NuovaUnita("Recuperi Beta", UnitàLocale.TipologiaAttività.AttivitàStoccaggio)
+        m_Impianto = F.NuovaUnita("Recuperi Beta", UnitàLocale.TipologiaAttività.AttivitàStoccaggio, "01234567897")
         m_Rifiuto = F.NuovoRifiuto("120101", 103)
         F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 3, 10), m_Produttore, 0, 0, m_Rifiuto, 1000)
         F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 4, 10), m_Produttore, m_Impianto, m_Impianto, m_Rifiuto, 600)
@@ -35,20 +35,15 @@ Public Class MudTests
     End Sub
 
     ''' <summary>Menu "Creazione Archivi per MUD": picks the unit in its search dialog and confirms.</summary>
-    Private Function CreaMud(unita As Integer, Optional risposta As DialogResult = DialogResult.Yes) As String
+    Private Function CreaMud(unita As Integer, Optional risposta As DialogResult = DialogResult.Yes, Optional altra As Func(Of Form, Boolean) = Nothing) As String
         m_Finestre.Messaggi.Clear()
         m_Finestre.Risposta = risposta
-        m_Finestre.Gestisci = Function(frm As Form)
-                                  If TypeOf frm IsNot RicercaUnitàLocali Then Return False
-                                  VariabiliCostanti.Sistema.ScambioDati = CStr(unita)
-                                  frm.Close()
-                                  Return True
-                              End Function
-        Dim mud As New Mud_Automatico
-        mud.Show()
-        mud.CercaUnitàLocale.PerformClick()
-        mud.cmdOk.PerformClick()
-        mud.Close()
+        m_Finestre.Gestisci = Function(frm As Form) F.ScegliUnita(unita)(frm) OrElse (altra IsNot Nothing AndAlso altra(frm))
+        Dim crea As New Mud_Automatico
+        crea.Show()
+        crea.CercaUnitàLocale.PerformClick()
+        crea.cmdOk.PerformClick()
+        crea.Close()
         m_Finestre.Gestisci = Nothing
         Return m_Finestre.Tutti()
     End Function
@@ -82,9 +77,88 @@ Public Class MudTests
         exp.cmdExport.PerformClick()
         exp.Close()
         StringAssert.Contains("[ExportMUDMsgBox]", m_Finestre.Tutti())
-        Dim testo As String = IO.File.ReadAllText(file)
-        StringAssert.Contains("12345678903", testo)
-        StringAssert.Contains("120101", testo)
+        Dim righe As String() = IO.File.ReadAllLines(file)
+        Assert.AreEqual(1, righe.Count(Function(r) r.StartsWith("AA;2025;12345678903 ")))
+        Dim scheda As String = righe.Single(Function(r) r.StartsWith("BA;") AndAlso r.Contains(";120101;"))
+        StringAssert.Contains(";0001000,000;", scheda)
+        StringAssert.Contains(";0000400,000;", scheda)
+    End Sub
+
+    <Test>
+    Public Sub CreazioneArchiviMud_UnaSchedaPerRifiutoDellUnitaNellAnno()
+        Dim carta As Short = F.NuovoRifiuto("150101", 103)
+        Dim altro As Integer = F.NuovaUnita("Officina Gamma", UnitàLocale.TipologiaAttività.AttivitàProduttore, "02345678904")
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 6, 1), m_Produttore, 0, 0, carta, 200)
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2024, 12, 31), m_Produttore, 0, 0, m_Rifiuto, 50)
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 6, 1), altro, 0, 0, m_Rifiuto, 300)
+        CreaMud(m_Produttore)
+        Assert.AreEqual("2", Mud("SELECT COUNT(*) FROM MUDSchedaRif WHERE CodiceMud=1"))
+        Assert.AreEqual(1000, Val(Mud("SELECT RifiutoProdotto FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='120101'")))
+        Assert.AreEqual(200, Val(Mud("SELECT RifiutoProdotto FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='150101'")))
+        ' A second run for the same unit and year replaces the first, if confirmed, without adding up.
+        StringAssert.Contains("già stato elaborato", CreaMud(m_Produttore))
+        Assert.AreEqual("2", Mud("SELECT CodiceMud FROM MUDRiassuntivo WHERE CodiceUnitaLocale=" & m_Produttore))
+        Assert.AreEqual("1", Mud("SELECT COUNT(*) FROM MUDRiassuntivo"))
+        Assert.AreEqual(1000, Val(Mud("SELECT RifiutoProdotto FROM MUDSchedaRif WHERE CodiceMud=2 AND CodiceEuropeoRifiuto='120101'")))
+        CreaMud(m_Produttore, DialogResult.No)
+        Assert.AreEqual("2", Mud("SELECT CodiceMud FROM MUDRiassuntivo WHERE CodiceUnitaLocale=" & m_Produttore))
+    End Sub
+
+    <Test>
+    Public Sub CreazioneArchiviMud_RifiutaAnnoAziendaEUnitaNonValidi()
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2026")
+        StringAssert.Contains("diverso dall'anno attivo", CreaMud(m_Produttore))
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2025")
+        Dim trasportatore As Integer = F.NuovaUnita("Trasporti Delta", UnitàLocale.TipologiaAttività.AttivitàTrasporto, "02345678904", istat:="01602A")
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 5, 10), m_Produttore, trasportatore, m_Impianto, m_Rifiuto, 100)
+        Dim elenco As String = ""
+        CreaMud(m_Produttore, altra:=Function(frm As Form)
+                                         If TypeOf frm IsNot ControlloMud Then Return False
+                                         For Each voce As KeyValuePair(Of String, String) In CType(frm, ControlloMud).List1.Items
+                                             elenco &= voce.Value & "|"
+                                         Next
+                                         frm.Close()
+                                         Return True
+                                     End Function)
+        StringAssert.Contains("Trasporti Delta", elenco)
+        StringAssert.Contains("codice ISTAT comune", elenco)
+        StringAssert.DoesNotContain("Officina Alfa", elenco)
+        Dim az As Azienda = New UnitàLocale(m_Produttore).GetAzienda()
+        Assert.AreEqual(1, az.ListaUnitàLocali.Count)
+        az.Mud = False
+        az.TotaleAddetti = 0
+        Assert.IsTrue(az.Aggiorna(FrameDatabase.TipoAggiornamento.Modifica))
+        StringAssert.Contains("NON E' POSSIBILE eseguire la creazione", CreaMud(m_Produttore))
+        Assert.AreEqual("0", Mud("SELECT COUNT(*) FROM MUDRiassuntivo"))
+    End Sub
+
+    <Test>
+    Public Sub CreazioneArchiviMud_CompletaIPesiADestinoEReinizializzaIlDatabaseMud()
+        Dim numero As Integer = F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 5, 10), m_Produttore, m_Impianto, m_Impianto, m_Rifiuto, 100, pesoDestino:=0)
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("CMUD", 5)
+        Dim messaggi As String = CreaMud(m_Produttore)
+        StringAssert.Contains("Peso Verificato a Destino", messaggi)
+        StringAssert.Contains("inconsistente", messaggi)
+        Assert.AreEqual(100, Val(F.Valore(VariabiliCostanti.FunzioniDatabase, "SELECT PESO_VERIFICA_DESTINO FROM RIGHE_MOVIMENTI WHERE NUMERO_MOVIMENTO=" & numero)))
+        Assert.AreEqual("1", Mud("SELECT CodiceMud FROM MUDRiassuntivo WHERE CodiceUnitaLocale=" & m_Produttore))
+        Assert.AreEqual(700, Val(Mud("SELECT RifiutoDR FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='120101'")))
+    End Sub
+
+    <Test>
+    Public Sub EsportazioneMud_RifiutaAnnoDiversoEPercorsoMancante()
+        CreaMud(m_Produttore)
+        Dim file As String = Path.Combine(m_Cartella, "Mud2025.000")
+        Dim exp As New Mud_Export
+        exp.Show()
+        m_Finestre.Messaggi.Clear()
+        exp.cmdExport.PerformClick()
+        StringAssert.Contains("Specificare percorso e nome del file", m_Finestre.Tutti())
+        exp.txtExportFile.Text = file
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2026")
+        exp.cmdExport.PerformClick()
+        StringAssert.Contains("diverso dall'anno attivo", m_Finestre.Tutti())
+        exp.Close()
+        Assert.IsFalse(IO.File.Exists(file))
     End Sub
 
 End Class

@@ -28,6 +28,9 @@ Public Class StrumentiTests
         End Sub
 
         Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
+            ' A dialog closed is only hidden, and may be shown again (default instances).
+            m_Viste.RemoveWhere(Function(x) x.IsDisposed OrElse Not x.Visible)
+            m_Aperte.RemoveWhere(Function(x) x.IsDisposed OrElse Not x.Visible)
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                 If Not f.Modal OrElse Not f.Visible OrElse m_Viste.Contains(f) Then Continue For
                 ' A window is answered on the tick after the one that first finds it, once it is shown.
@@ -41,7 +44,6 @@ Public Class StrumentiTests
                         If c.FieldType Is GetType(MessageBoxButtons) Then pulsanti = CType(c.GetValue(f), MessageBoxButtons)
                     Next
                     Messaggi.Add(testo)
-                    TestContext.Progress.WriteLine("MSG: " & testo)
                     Select Case pulsanti
                         Case MessageBoxButtons.YesNo, MessageBoxButtons.YesNoCancel
                             f.DialogResult = Risposta
@@ -51,7 +53,6 @@ Public Class StrumentiTests
                 ElseIf Gestisci Is Nothing OrElse Not Gestisci(f) Then
                     m_Viste.Add(f)
                     Messaggi.Add("[" & f.GetType().Name & "]")
-                    TestContext.Progress.WriteLine("FORM: " & f.GetType().Name)
                     f.Close()
                 Else
                     m_Viste.Add(f)
@@ -70,13 +71,13 @@ Public Class StrumentiTests
     End Class
 
     ''' <summary>A company with one local unit, saved through Azienda.Aggiorna; returns the unit.</summary>
-    Friend Shared Function NuovaUnita(nome As String, tipo As UnitàLocale.TipologiaAttività, Optional codiceFiscale As String = "12345678903", Optional autoCalc As Boolean = True, Optional autorizzazioni As Date() = Nothing) As Integer
+    Friend Shared Function NuovaUnita(nome As String, tipo As UnitàLocale.TipologiaAttività, Optional codiceFiscale As String = "12345678903", Optional autoCalc As Boolean = True, Optional autorizzazioni As Date() = Nothing, Optional istat As String = "016024") As Integer
         Dim ul As New UnitàLocale
         ul.Riferimento = -1
         ul.TipoAttività = tipo
         ul.NomeInsediamento = nome & " sede"
         ul.Indirizzo = "Via Roma" : ul.NumeroCivico = "1" : ul.Cap = "24121" : ul.Comune = "BERGAMO"
-        ul.Provincia = "BG" : ul.IstatComune = "016024" : ul.Nazione = "ITALIA" : ul.Telefono = "035111111"
+        ul.Provincia = "BG" : ul.IstatComune = istat : ul.Nazione = "ITALIA" : ul.Telefono = "035111111"
         Dim az As New Azienda
         az.RagioneSociale = nome
         az.Indirizzo = "Via Roma" : az.NumeroCivico = "1" : az.Cap = "24121" : az.Comune = "BERGAMO"
@@ -113,7 +114,7 @@ Public Class StrumentiTests
     End Function
 
     ''' <summary>A movement with one line, saved through Movimento.Aggiorna; returns its number.</summary>
-    Friend Shared Function NuovoMovimento(tipo As Movimento.TipologiaMovimento, data As Date, detentore As Integer, trasportatore As Integer, destinatario As Integer, rifiuto As Short, quantita As Double, Optional bolla As Boolean = False) As Integer
+    Friend Shared Function NuovoMovimento(tipo As Movimento.TipologiaMovimento, data As Date, detentore As Integer, trasportatore As Integer, destinatario As Integer, rifiuto As Short, quantita As Double, Optional bolla As Boolean = False, Optional pesoDestino As Double = -1) As Integer
         Dim m As New Movimento
         m.TipoMovimento = tipo
         m.Causale = Movimento.TipologiaCausale.CausaleStoccaggio
@@ -130,7 +131,7 @@ Public Class StrumentiTests
         If tipo <> Movimento.TipologiaMovimento.TipologiaProduzione Then
             riga.NumeroFormulario = "FIR" & data.ToString("MMdd")
             riga.DataFormulario = m.DataMovimento
-            riga.PesoVerificaDestino = quantita
+            riga.PesoVerificaDestino = If(pesoDestino < 0, quantita, pesoDestino)
         End If
         m.ListaRighe.Add(riga)
         Assert.IsTrue(m.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento), "Movimento.Aggiorna")
@@ -217,6 +218,38 @@ Public Class StrumentiTests
         Assert.AreEqual(600, Val(Valore(VariabiliCostanti.FunzioniDatabase, esistenza & impianto)))
         Assert.AreEqual("0", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM TESTATA_MOVIMENTI"))
         Assert.AreEqual("2", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM TESTATA_MOVIMENTI_STORICO WHERE ANNO=2025"))
+    End Sub
+
+    <Test>
+    Public Sub CambioAnno_RispettaLeEsistenzeBloccateETornaIndietroConIMovimenti()
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2025")
+        Dim bloccata As Integer = NuovaUnita("Officina Alfa", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        EsistenzeInizialiHelper.LockAll()
+        Dim libera As Integer = NuovaUnita("Officina Gamma", UnitàLocale.TipologiaAttività.AttivitàProduttore, "01234567897")
+        Dim rifiuto As Short = NuovoRifiuto("120101", 103)
+        NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 3, 10), bloccata, 0, 0, rifiuto, 500)
+        NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 3, 11), libera, 0, 0, rifiuto, 1000)
+        Dim esistente As New EsistenzaMagazzino
+        esistente.UnitàLocale = bloccata : esistente.Rifiuto = rifiuto : esistente.Esistenza = 77
+        Assert.IsTrue(esistente.Aggiorna(2026))
+        Dim avanti As New AnnoCompetenza
+        avanti.Show()
+        avanti.Anno.Value = 2026
+        avanti.ValoreSI.Checked = True
+        avanti.Conferma.PerformClick()
+        Dim esistenza As String = "SELECT QUANTITA FROM ESISTENZE_INIZIALI WHERE ANNO=2026 AND RIFIUTO=" & rifiuto & " AND UNITA_LOCALE="
+        Assert.AreEqual(77, Val(Valore(VariabiliCostanti.FunzioniDatabase, esistenza & bloccata)))
+        Assert.AreEqual(1000, Val(Valore(VariabiliCostanti.FunzioniDatabase, esistenza & libera)))
+        ' Back to 2025: no stock is recalculated and the movements of 2025 come back.
+        Dim indietro As New AnnoCompetenza
+        indietro.Show()
+        indietro.Anno.Value = 2025
+        Assert.IsTrue(indietro.ValoreNO.Checked)
+        indietro.Conferma.PerformClick()
+        Assert.AreEqual("2025", CStr(VariabiliCostanti.FunzioniParametri.LeggiParametro("ANNO_COMP")))
+        Assert.AreEqual("2", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM TESTATA_MOVIMENTI WHERE ANNO=2025"))
+        Assert.AreEqual("0", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM TESTATA_MOVIMENTI_STORICO"))
+        Assert.AreEqual(1000, Val(Valore(VariabiliCostanti.FunzioniDatabase, esistenza & libera)))
     End Sub
 
     <Test>
