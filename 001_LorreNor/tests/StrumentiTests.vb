@@ -35,6 +35,7 @@ Public Class StrumentiTests
                 If Not f.Modal OrElse Not f.Visible OrElse m_Viste.Contains(f) Then Continue For
                 ' A window is answered on the tick after the one that first finds it, once it is shown.
                 If m_Aperte.Add(f) Then Continue For
+                ' Mono's MsgBox/MessageBox is a form of its own, holding its text and buttons in fields.
                 If f.GetType().Name = "MessageBoxForm" Then
                     m_Viste.Add(f)
                     Dim testo As String = ""
@@ -164,6 +165,9 @@ Public Class StrumentiTests
         Dim prima As New HashSet(Of String)(Directory.GetFiles(cartellaBackup))
         Dim f As New BackupDatabase
         f.Show()
+        f.NomeDatabase.Text = CStr(VariabiliCostanti.FunzioniDatabase.NomeDatabase)
+        f.Conferma.PerformClick()
+        StringAssert.Contains("Scegliere un nome o un percorso di salvataggio diversi", m_Finestre.Tutti())
         f.NomeDatabase.Text = copia
         f.Conferma.PerformClick()
         StringAssert.Contains("conclusa con successo", m_Finestre.Tutti())
