@@ -536,7 +536,8 @@ Namespace DAO
                     If expanded IsNot Nothing AndAlso expanded.Count <> n Then expanded = Nothing
                     Dim shortNames As New List(Of String)
                     For k As Integer = 0 To n - 1
-                        shortNames.Add(r.GetName(k))
+                        ' SQLite tells apart the columns of a bracketed join as "AZIENDA:1"; Jet keeps the name.
+                        shortNames.Add(System.Text.RegularExpressions.Regex.Replace(r.GetName(k), ":\d+$", ""))
                     Next
                     For k As Integer = 0 To n - 1
                         Dim c As New JetColumn()
@@ -585,7 +586,8 @@ Namespace DAO
                             row(k) = FromStorage(ReadRaw(r, k), res.Columns(k).Kind)
                         Next
                         res.Rows.Add(row)
-                        If updatable Then res.RowIds.Add(Convert.ToInt64(r.GetValue(n)))
+                        ' An aggregate over no rows (SELECT MAX(..) FROM t) gives one row with no rowid.
+                        If updatable Then res.RowIds.Add(If(r.IsDBNull(n), -1L, Convert.ToInt64(r.GetValue(n))))
                     End While
                 End Using
             End Using

@@ -1,0 +1,164 @@
+' The MUD declaration (gaps/jobs.md 44 and 45): "Creazione Archivi per MUD" fills mud.mdb from the
+' movements of a unit, "Esportazione MUD" writes the declaration file from it. Both are off in the
+' demo, so each test starts behind that gate (VersioneDemo = False), and the MUD year (2025, fixed in
+' the forms) must be the active year, set through the program's parameter write.
+Imports System.Windows.Forms
+Imports LorreNor
+Imports F = LorreNor.Tests.StrumentiTests
+
+<TestFixture>
+Public Class MudTests
+
+    Private m_Cartella As String
+    Private m_Produttore As Integer
+    Private m_Impianto As Integer
+    Private m_Rifiuto As Short
+
+    Private m_Finestre As F.Finestre
+
+    <SetUp>
+    Public Sub Prepara()
+        m_Finestre = New F.Finestre
+        m_Cartella = Ambiente.Apri()
+        VariabiliCostanti.VersioneDemo = False
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", CStr(VariabiliCostanti.MUD_YEAR))
+        m_Produttore = F.NuovaUnita("Officina Alfa", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        m_Impianto = F.NuovaUnita("Recuperi Beta", UnitàLocale.TipologiaAttività.AttivitàStoccaggio, "01234567897")
+        m_Rifiuto = F.NuovoRifiuto("120101", 103)
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 3, 10), m_Produttore, 0, 0, m_Rifiuto, 1000)
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 4, 10), m_Produttore, m_Impianto, m_Impianto, m_Rifiuto, 600)
+    End Sub
+
+    <TearDown>
+    Public Sub Chiudi()
+        m_Finestre.Dispose()
+    End Sub
+
+    ''' <summary>Menu "Creazione Archivi per MUD": picks the unit in its search dialog and confirms.</summary>
+    Private Function CreaMud(unita As Integer, Optional risposta As DialogResult = DialogResult.Yes, Optional altra As Func(Of Form, Boolean) = Nothing) As String
+        m_Finestre.Messaggi.Clear()
+        m_Finestre.Risposta = risposta
+        m_Finestre.Gestisci = Function(frm As Form) F.ScegliUnita(unita)(frm) OrElse (altra IsNot Nothing AndAlso altra(frm))
+        Dim crea As New Mud_Automatico
+        crea.Show()
+        crea.CercaUnitàLocale.PerformClick()
+        crea.cmdOk.PerformClick()
+        crea.Close()
+        m_Finestre.Gestisci = Nothing
+        Return m_Finestre.Tutti()
+    End Function
+
+    Private Shared Function Mud(sql As String) As String
+        Return F.Valore(VariabiliCostanti.FunzioniDBMud, sql)
+    End Function
+
+    <Test>
+    Public Sub CreazioneArchiviMud_CompilaLaSchedaDelRifiuto()
+        Dim messaggi As String = CreaMud(m_Produttore)
+        StringAssert.Contains("Compilazione automatica completata con successo", messaggi)
+        Dim codice As String = Mud("SELECT CodiceMud FROM MUDRiassuntivo WHERE CodiceUnitaLocale=" & m_Produttore & " AND Anno='2025'")
+        Assert.AreEqual("1", codice)
+        Assert.AreEqual("1", CStr(VariabiliCostanti.FunzioniParametri.LeggiParametro("CMUD")))
+        Dim scheda As String = "FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='120101'"
+        Assert.AreEqual(1000, Val(Mud("SELECT RifiutoProdotto " & scheda)), messaggi)
+        Assert.AreEqual(600, Val(Mud("SELECT RifiutoDR " & scheda)))
+        Assert.AreEqual(400, Val(Mud("SELECT RifiutoStoccato " & scheda)))
+    End Sub
+
+    <Test>
+    Public Sub EsportazioneMud_ScriveIlFileDellaDichiarazione()
+        CreaMud(m_Produttore)
+        Dim file As String = Path.Combine(m_Cartella, "Mud2025.000")
+        m_Finestre.Messaggi.Clear()
+        Dim exp As New Mud_Export
+        exp.Show()
+        Assert.AreEqual(1, exp.lstUL.Items.Count)
+        exp.txtExportFile.Text = file
+        exp.cmdExport.PerformClick()
+        exp.Close()
+        StringAssert.Contains("[ExportMUDMsgBox]", m_Finestre.Tutti())
+        Dim righe As String() = IO.File.ReadAllLines(file)
+        Assert.AreEqual(1, righe.Count(Function(r) r.StartsWith("AA;2025;12345678903 ")))
+        Dim scheda As String = righe.Single(Function(r) r.StartsWith("BA;") AndAlso r.Contains(";120101;"))
+        StringAssert.Contains(";0001000,000;", scheda)
+        StringAssert.Contains(";0000400,000;", scheda)
+    End Sub
+
+    <Test>
+    Public Sub CreazioneArchiviMud_UnaSchedaPerRifiutoDellUnitaNellAnno()
+        Dim carta As Short = F.NuovoRifiuto("150101", 103)
+        Dim altro As Integer = F.NuovaUnita("Officina Gamma", UnitàLocale.TipologiaAttività.AttivitàProduttore, "02345678904")
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 6, 1), m_Produttore, 0, 0, carta, 200)
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2024, 12, 31), m_Produttore, 0, 0, m_Rifiuto, 50)
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 6, 1), altro, 0, 0, m_Rifiuto, 300)
+        CreaMud(m_Produttore)
+        Assert.AreEqual("2", Mud("SELECT COUNT(*) FROM MUDSchedaRif WHERE CodiceMud=1"))
+        Assert.AreEqual(1000, Val(Mud("SELECT RifiutoProdotto FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='120101'")))
+        Assert.AreEqual(200, Val(Mud("SELECT RifiutoProdotto FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='150101'")))
+        ' A second run for the same unit and year replaces the first, if confirmed, without adding up.
+        StringAssert.Contains("già stato elaborato", CreaMud(m_Produttore))
+        Assert.AreEqual("2", Mud("SELECT CodiceMud FROM MUDRiassuntivo WHERE CodiceUnitaLocale=" & m_Produttore))
+        Assert.AreEqual("1", Mud("SELECT COUNT(*) FROM MUDRiassuntivo"))
+        Assert.AreEqual(1000, Val(Mud("SELECT RifiutoProdotto FROM MUDSchedaRif WHERE CodiceMud=2 AND CodiceEuropeoRifiuto='120101'")))
+        CreaMud(m_Produttore, DialogResult.No)
+        Assert.AreEqual("2", Mud("SELECT CodiceMud FROM MUDRiassuntivo WHERE CodiceUnitaLocale=" & m_Produttore))
+    End Sub
+
+    <Test>
+    Public Sub CreazioneArchiviMud_RifiutaAnnoAziendaEUnitaNonValidi()
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2026")
+        StringAssert.Contains("diverso dall'anno attivo", CreaMud(m_Produttore))
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2025")
+        Dim trasportatore As Integer = F.NuovaUnita("Trasporti Delta", UnitàLocale.TipologiaAttività.AttivitàTrasporto, "02345678904", istat:="01602A")
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 5, 10), m_Produttore, trasportatore, m_Impianto, m_Rifiuto, 100)
+        Dim elenco As String = ""
+        CreaMud(m_Produttore, altra:=Function(frm As Form)
+                                         If TypeOf frm IsNot ControlloMud Then Return False
+                                         For Each voce As KeyValuePair(Of String, String) In CType(frm, ControlloMud).List1.Items
+                                             elenco &= voce.Value & "|"
+                                         Next
+                                         frm.Close()
+                                         Return True
+                                     End Function)
+        StringAssert.Contains("Trasporti Delta", elenco)
+        StringAssert.Contains("codice ISTAT comune", elenco)
+        StringAssert.DoesNotContain("Officina Alfa", elenco)
+        Dim az As Azienda = New UnitàLocale(m_Produttore).GetAzienda()
+        Assert.AreEqual(1, az.ListaUnitàLocali.Count)
+        az.Mud = False
+        az.TotaleAddetti = 0
+        Assert.IsTrue(az.Aggiorna(FrameDatabase.TipoAggiornamento.Modifica))
+        StringAssert.Contains("NON E' POSSIBILE eseguire la creazione", CreaMud(m_Produttore))
+        Assert.AreEqual("0", Mud("SELECT COUNT(*) FROM MUDRiassuntivo"))
+    End Sub
+
+    <Test>
+    Public Sub CreazioneArchiviMud_CompletaIPesiADestinoEReinizializzaIlDatabaseMud()
+        Dim numero As Integer = F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 5, 10), m_Produttore, m_Impianto, m_Impianto, m_Rifiuto, 100, pesoDestino:=0)
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("CMUD", 5)
+        Dim messaggi As String = CreaMud(m_Produttore)
+        StringAssert.Contains("Peso Verificato a Destino", messaggi)
+        StringAssert.Contains("inconsistente", messaggi)
+        Assert.AreEqual(100, Val(F.Valore(VariabiliCostanti.FunzioniDatabase, "SELECT PESO_VERIFICA_DESTINO FROM RIGHE_MOVIMENTI WHERE NUMERO_MOVIMENTO=" & numero)))
+        Assert.AreEqual("1", Mud("SELECT CodiceMud FROM MUDRiassuntivo WHERE CodiceUnitaLocale=" & m_Produttore))
+        Assert.AreEqual(700, Val(Mud("SELECT RifiutoDR FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='120101'")))
+    End Sub
+
+    <Test>
+    Public Sub EsportazioneMud_RifiutaAnnoDiversoEPercorsoMancante()
+        CreaMud(m_Produttore)
+        Dim file As String = Path.Combine(m_Cartella, "Mud2025.000")
+        Dim exp As New Mud_Export
+        exp.Show()
+        m_Finestre.Messaggi.Clear()
+        exp.cmdExport.PerformClick()
+        StringAssert.Contains("Specificare percorso e nome del file", m_Finestre.Tutti())
+        exp.txtExportFile.Text = file
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2026")
+        exp.cmdExport.PerformClick()
+        StringAssert.Contains("diverso dall'anno attivo", m_Finestre.Tutti())
+        exp.Close()
+        Assert.IsFalse(IO.File.Exists(file))
+    End Sub
+
+End Class
