@@ -112,7 +112,8 @@ Partial Friend Class Aziende
     Private Const DicDatiUnità As String = "DUT"
 
     Private Sub PreparaUnitàLocali()
-        Elenco.Items.Clear()
+        ' A virtual list holds no items of its own (Mono refuses Clear on it): the size below empties it.
+        If Not Elenco.VirtualMode Then Elenco.Items.Clear()
         ' The size is set from the collection count before virtual mode is turned on, so the list
         ' asks only for rows that exist.
         Elenco.VirtualListSize = VariabiliCostanti.UnitàLocaliAzienda.Count

@@ -8,6 +8,7 @@ Public Class Ambiente
 
     Private Shared m_Avvio As String
     Private Shared m_DbAvviato As String
+    Private Shared m_Aperto As Boolean
 
     ''' <summary>Folder of the first start, and its database after the start sequence.</summary>
     Friend Shared ReadOnly Property CartellaAvvio As String
@@ -95,10 +96,13 @@ Public Class Ambiente
             Assert.IsTrue(VariabiliCostanti.FunzioniDBStampe.ApriDatabase(.Leggi(.SezioneConfigurazione, "RiferimentoAreaLavoro", ""), False))
             VariabiliCostanti.FunzioniReports.PosizioneReportValida()
         End With
+        m_Aperto = True
         Return cartella
     End Function
 
     Friend Shared Sub Chiudi()
+        ' ChiudiDatabase fails on a database never opened: nothing is open before the first Apri.
+        If Not m_Aperto Then Return
         VariabiliCostanti.FunzioniDatabase.ChiudiDatabase()
         VariabiliCostanti.FunzioniDBMud.ChiudiDatabase()
         VariabiliCostanti.FunzioniDBStampe.ChiudiDatabase()
