@@ -776,8 +776,8 @@ Friend Class Movimento
         DATIDB = VariabiliCostanti.FunzioniDatabase.ApriTabella("TESTATA_MOVIMENTI")
         DATIDB.Index = "PrimaryKey"
 
-        ' Outside treatment, the header is deleted at once. For treatment, the header is deleted
-        ' only in the confirmed branches below.
+        ' Outside treatment, the header is deleted at once. A treatment tied to a sorting activity
+        ' is deleted only in the confirmed branches below; any other treatment after them.
         If TipoOperazione = FrameDatabase.TipoAggiornamento.Cancellazione Then
             If Me.m_TipoMovimento <> TipologiaMovimento.TipologiaTrattamento Then
                 DATIDB.Seek("=", GetAnnoCompetenza(), m_NumeroMovimento)
@@ -829,6 +829,10 @@ Friend Class Movimento
                 VariabiliCostanti.FunzioniDatabase.FineTransazione(False)
                 Return res = Windows.Forms.DialogResult.Yes
 
+            End If
+            If Me.m_TipoMovimento = TipologiaMovimento.TipologiaTrattamento Then
+                DATIDB.Seek("=", GetAnnoCompetenza(), m_NumeroMovimento)
+                DATIDB.Delete()
             End If
 
         Else

@@ -129,6 +129,32 @@ Public Class MovimentiTests
         Assert.AreEqual(CStr(automatico.NumeroMovimento), CType(scarico.ListaRighe(1), RigaMovimento).RiferimentiCarico)
         Assert.AreEqual(4, Conta("SELECT COUNT(*) FROM TESTATA_MOVIMENTI"))
     End Sub
+
+    <Test>
+    Public Sub Trattamento_Eliminato_NonLasciaLaTestata()
+        VariabiliCostanti.VersioneProduttore = False
+        ' The storage unit treats waste here.
+        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("UPDATE UNITA_LOCALI SET TIPO_ATTIVITA = 3 WHERE RIFERIMENTO = " & Archivio.Stoccaggio)
+        Dim frm As Movimenti
+        Using dialoghi As New Dialoghi(System.Windows.Forms.DialogResult.Yes)
+            With VariabiliCostanti.FileConfigurazione
+                .Scrivi(.SezioneConfigurazione, "DisabilitaControlloGiacenza", "S")
+            End With
+            frm = Archivio.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaTrattamento, Archivio.Stoccaggio)
+            Archivio.AggiungiRighe(frm, dialoghi, 100)
+            frm.Conferma.PerformClick()
+            Assert.IsTrue(frm.IsDisposed, String.Join(", ", dialoghi.Testi))
+            Dim numero As Integer = frm.DatiMovimento.NumeroMovimento
+
+            VariabiliCostanti.Sistema.ScambioDati = CStr(numero)
+            frm = New Movimenti
+            frm.Show()
+            frm.Elimina.PerformClick()
+            Assert.IsTrue(frm.IsDisposed, String.Join(", ", dialoghi.Testi))
+            Assert.AreEqual(0, Conta("SELECT COUNT(*) FROM TESTATA_MOVIMENTI WHERE NUMERO_MOVIMENTO = " & numero))
+            Assert.AreEqual(0, Conta("SELECT COUNT(*) FROM RIGHE_MOVIMENTI WHERE NUMERO_MOVIMENTO = " & numero))
+        End Using
+    End Sub
 End Class
 
 ''' <summary>
