@@ -165,7 +165,7 @@ Public Class BolleExporter
                             "[ADet].[CODICE_FISCALE], [RIF].[CODICE],  [RIF].[CODICE] & "" - "" & [RIF].[DESCRIZIONE] & "" # Formulario n.: "" & [Righe].[NUMERO_FORMULARIO] AS Descrizione, [Righe].[QUANTITA] " & _
                             " FROM (((REGISTRI AS REG INNER JOIN TESTATA_MOVIMENTI AS T ON REG.NUMERO_MOVIMENTO = T.NUMERO_MOVIMENTO) " & _
                             " INNER JOIN (RIGHE_MOVIMENTI AS [Righe] INNER JOIN RIFIUTI AS RIF ON Righe.RIFIUTO = RIF.RIFERIMENTO) " & _
-                            " ON T.NUMERO_MOVIMENTO = Righe.NUMERO_MOVIMENTO) " & _
+                            " ON T.NUMERO_MOVIMENTO = Righe.NUMERO_MOVIMENTO AND REG.NUMERO_RIGA = Righe.NUMERO_RIGA) " & _
                             " INNER JOIN (UNITA_LOCALI AS UDet INNER JOIN AZIENDE AS ADet ON UDet.AZIENDA = ADet.AZIENDA) ON T.DETENTORE = UDet.RIFERIMENTO) " & _
                             " INNER JOIN (UNITA_LOCALI AS U INNER JOIN AZIENDE AS A ON U.AZIENDA = A.AZIENDA) " & joinSelection & _
                             " {0} ORDER BY [REG].[NUMERO_REGISTRO]"
@@ -205,7 +205,7 @@ Public Class BolleExporter
         Dim sql As String = "SELECT [REG].[NUMERO_REGISTRO], [REG].[NUMERO_MOVIMENTO] " & _
                             " FROM (((REGISTRI AS REG INNER JOIN TESTATA_MOVIMENTI AS T ON REG.NUMERO_MOVIMENTO = T.NUMERO_MOVIMENTO) " & _
                             " INNER JOIN (RIGHE_MOVIMENTI AS [Righe] INNER JOIN RIFIUTI AS RIF ON Righe.RIFIUTO = RIF.RIFERIMENTO) " & _
-                            " ON T.NUMERO_MOVIMENTO = Righe.NUMERO_MOVIMENTO) " & _
+                            " ON T.NUMERO_MOVIMENTO = Righe.NUMERO_MOVIMENTO AND REG.NUMERO_RIGA = Righe.NUMERO_RIGA) " & _
                             " INNER JOIN (UNITA_LOCALI AS UDet INNER JOIN AZIENDE AS ADet ON UDet.AZIENDA = ADet.AZIENDA) ON T.DETENTORE = UDet.RIFERIMENTO) " & _
                             " INNER JOIN (UNITA_LOCALI AS U INNER JOIN AZIENDE AS A ON U.AZIENDA = A.AZIENDA) " & joinSelection & _
                             " {0} ORDER BY [REG].[NUMERO_REGISTRO]"

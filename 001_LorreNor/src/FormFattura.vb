@@ -420,7 +420,7 @@ Public Class FormFattura
             ' literals.
             Dim sqlValues As String = "VALUES ( {0}, {1}, '{2}', {3}, {4}, {5}, {6}, {7}, {8}, {9}, '{10}' ) "
             sqlValues = String.Format(sqlValues, existingRowID, rs.Fields("Riferimento").Value, Replace(Convert.ToString(rs.Fields("Numero_Formulario").Value), "'", "''"), _
-                                      VariabiliCostanti.FunzioniDatabase.DataSQL(rs.Fields("Data_Formulario")), _
+                                      VariabiliCostanti.FunzioniDatabase.DataSQL(rs.Fields("Data_Formulario").Value), _
                                       dbHelper.DecimalToDbNumberString((VariabiliCostanti.FunzioniArchivi.null2Decimal(rs.Fields("Peso_Verifica_Destino")))), _
                                       dbHelper.DecimalToDbNumberString((VariabiliCostanti.FunzioniArchivi.null2Decimal(rs.Fields("Costo_Kg")))), _
                                       dbHelper.DecimalToDbNumberString((VariabiliCostanti.FunzioniArchivi.null2Decimal(rs.Fields("Ricavo_Kg")))), _

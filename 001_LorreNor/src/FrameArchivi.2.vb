@@ -211,6 +211,7 @@ Partial Friend Class FrameArchivi
 
         If Detentore <> 0 Then sql = sql & "AND StatisticaContratti.ID_Unita_Locale = " & VariabiliCostanti.FunzioniDatabase.NumeroSQL(Detentore) & " "
         If Rifiuto <> 0 Then sql = sql & "AND StatisticaContratti.RIFIUTO = " & VariabiliCostanti.FunzioniDatabase.NumeroSQL(Rifiuto) & " "
+        sql = sql & "AND StatisticaContratti.DATA_MOVIMENTO >= " & VariabiliCostanti.FunzioniDatabase.DataSQL(DataInizio) & " AND StatisticaContratti.DATA_MOVIMENTO <= " & VariabiliCostanti.FunzioniDatabase.DataSQL(DataFine) & " "
 
         If TipoStampa = 0 Then
             sql = sql & "ORDER BY StatisticaContratti.ID_Unita_Locale, StatisticaContratti.RIFIUTO"

@@ -909,6 +909,7 @@ Friend Class UnitàLocale
         datidb.Fields("[TipologiaProduttore]").Value = m_idTipoProduttore
         datidb.Fields("[StampaRegistro]").Value = m_StampaRegistro
         datidb.Fields("[RemindStampaRegistro]").Value = m_RemindStampaRegistro
+        datidb.Fields("[IsGiacenzaLocked]").Value = m_IsGiacenzaLocked
         datidb.Update()
         datidb.Close()
         ' Runs after Update, so contacts are saved with the key just used, including a new one

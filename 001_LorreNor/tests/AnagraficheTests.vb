@@ -95,6 +95,7 @@ Public Class AnagraficheTests
                                                  u.Comune.Text = "Milano"
                                                  u.Provincia.Text = "MI"
                                                  u.IstatComune.Text = "015146"
+                                                 u.chkIsGiacenzaLocked.Checked = True
                                                  u.Conferma.PerformClick()
                                                  If u.Visible Then u.Close()
                                              End Sub)
@@ -113,6 +114,8 @@ Public Class AnagraficheTests
         Assert.AreEqual(1, unita.Azienda)
         Assert.AreEqual("Via Po", unita.Indirizzo)
         Assert.AreEqual(UnitàLocale.TipologiaAttività.AttivitàTrasporto, unita.TipoAttività)
+        ' "Proteggi Esistenze Iniziali" is saved with the unit.
+        Assert.IsTrue(CBool(Valore("SELECT IsGiacenzaLocked FROM UNITA_LOCALI WHERE RIFERIMENTO = " & id)))
     End Sub
 
     <Test>

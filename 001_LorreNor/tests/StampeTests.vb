@@ -548,8 +548,20 @@ Public Class StampeTests
         Assert.AreEqual(0, Richieste().Count)
         Assert.That(m_Messaggi.Last(), Does.Contain("Non ci sono movimenti"))
         ' What is saved afterwards reaches the file, where others read it.
-        NuovoRifiuto()
+        Dim rif As Rifiuto = NuovoRifiuto()
         Assert.AreEqual("1", Ambiente.Sqlite(Path.Combine(m_Cartella, "Ambiente2000.mdb"), "SELECT count(*) FROM RIFIUTI WHERE CODICE = '150101'"))
+
+        ' A client's contract for the year, with a movement inside the period printed and one after it.
+        Dim cliente As UnitàLocale = NuovaUnita("Cliente Omega", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Archivio.Aggiungi("CONTRATTI_T", "Cod_Contratto", "C1", "ID_Unita_Locale", cliente.Riferimento, "Data_Contratto", New Date(2025, 1, 1), "Data_Scadenza", New Date(2025, 12, 31))
+        Archivio.Aggiungi("CONTRATTI_D", "ID_Contratto", CInt(VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT MAX(ID_Contratto) FROM CONTRATTI_T")), "Riga", 1, "Id_Rifiuto", rif.Riferimento, "Ricavo_Kg", 0.1)
+        StrumentiTests.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 3, 10), cliente.Riferimento, 0, 0, rif.Riferimento, 500)
+        StrumentiTests.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 6, 10), cliente.Riferimento, 0, 0, rif.Riferimento, 300)
+        frm.DataSelezione.Value = New Date(2025, 3, 1)
+        frm.DataFineSelezione.Value = New Date(2025, 3, 31)
+        frm.Anteprima.PerformClick()
+        Assert.AreEqual(1, Richieste().Count, String.Join(" | ", m_Messaggi))
+        CollectionAssert.AreEqual({"150101|500|50"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT [Codice Rifiuto], [Quantità], [Ricavo] FROM [Statistica Redditività]"))
     End Sub
 
     <Test>

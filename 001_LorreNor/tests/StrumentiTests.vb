@@ -316,7 +316,21 @@ Public Class StrumentiTests
         Dim rifiuto As Short = NuovoRifiuto("120101", 103)
         NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, New Date(2025, 3, 10), produttore, 0, 0, rifiuto, 1000)
         NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 4, 10), produttore, trasportatore, impianto, rifiuto, 600, True)
-        NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 5, 12), produttore, trasportatore, impianto, rifiuto, 300)
+        Dim escluso As Integer = NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, New Date(2025, 5, 12), produttore, trasportatore, impianto, rifiuto, 300)
+        ' A load with two lines, only the first for delivery notes: register entries 3 and 4.
+        Dim carico As New Movimento
+        carico.TipoMovimento = Movimento.TipologiaMovimento.TipologiaCarico
+        carico.Causale = Movimento.TipologiaCausale.CausaleStoccaggio
+        carico.DataMovimento = "10/06/2025"
+        carico.Detentore = produttore : carico.Trasportatore = trasportatore : carico.Destinatario = impianto : carico.FatturareA = produttore
+        For Each r As Object() In {New Object() {rifiuto, 1250, True}, New Object() {NuovoRifiuto("170405", 103), 300, False}}
+            Dim riga As New RigaMovimento
+            riga.Rifiuto = r(0) : riga.Quantità = r(1) : riga.PesoVerificaDestino = r(1) : riga.UnitàMisura = 1 : riga.GeneraBolla = r(2)
+            riga.StatoFisico = "SOLIDO NON POLVERULENTO" : riga.FormularioAnnullato = False : riga.NumeroSerieSpedizione = ""
+            riga.NumeroFormulario = "FIR0610" : riga.DataFormulario = carico.DataMovimento
+            carico.ListaRighe.Add(riga)
+        Next
+        Assert.IsTrue(carico.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento), "Movimento.Aggiorna")
         Assert.IsTrue(VariabiliCostanti.FunzioniArchivi.AggiornaRegistro(CShort(impianto), New Date(2025, 1, 1), New Date(2025, 12, 31), 0))
         VariabiliCostanti.FileConfigurazione.Scrivi(BolleExporter.SECTION_KEY, BolleExporter.ENABLE_EXPORT_KEY, "True")
         Principale()
@@ -325,6 +339,13 @@ Public Class StrumentiTests
         f.Show()
         m_Finestre.Gestisci = ScegliUnita(impianto)
         f.cmdSelectUnitaLocale.PerformClick()
+        Dim escluse As String = Nothing
+        m_Finestre.Gestisci = Function(x As Form)
+                                  If TypeOf x IsNot ExportDatiBolleReport Then Return False
+                                  escluse = CType(x, ExportDatiBolleReport).txtElencoBolle.Text
+                                  x.Close()
+                                  Return True
+                              End Function
         f.txtDestPath.Text = csv
         f.cmdSaveSettings.PerformClick()
         f.optSearchByNumber.Checked = True
@@ -332,8 +353,10 @@ Public Class StrumentiTests
         f.txtFinalNumber.Text = "10"
         f.cmdExport.PerformClick()
         Assert.AreEqual("Export completato", f.lblStatus.Text, m_Finestre.Tutti())
-        Assert.AreEqual({"1;2025-04-10;12345678903;120101;120101 - Rifiuto 120101 # Formulario n.: FIR0410;600"}, File.ReadAllLines(csv))
-        StringAssert.Contains("[ExportDatiBolleReport]", m_Finestre.Tutti())
+        Assert.AreEqual({"1;2025-04-10;12345678903;120101;120101 - Rifiuto 120101 # Formulario n.: FIR0410;600",
+                         "3;2025-06-10;12345678903;120101;120101 - Rifiuto 120101 # Formulario n.: FIR0610;1250"}, File.ReadAllLines(csv))
+        ' Each register entry once, with its own line.
+        Assert.AreEqual("2 (mov. " & escluso & ")" & vbCrLf & "4 (mov. " & carico.NumeroMovimento & ")" & vbCrLf, escluse)
         f.Close()
     End Sub
 

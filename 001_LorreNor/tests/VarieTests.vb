@@ -1,5 +1,5 @@
-' Jobs of several windows (gaps/jobs.md): the invoice list (36), the check of the units' ISTAT codes
-' (54) and the About window (62), each opened the way the program opens it.
+' Jobs of several windows (gaps/jobs.md): the invoice list and the automatic invoice (36), the check of
+' the units' ISTAT codes (54) and the About window (62), each opened the way the program opens it.
 Imports LorreNor
 
 <TestFixture>
@@ -58,6 +58,50 @@ Public Class VarieTests
         End Using
         Assert.AreEqual(0, Conta("SELECT COUNT(*) FROM Fatture_T"))
         Assert.AreEqual(0, Conta("SELECT COUNT(*) FROM Fatture_D"))
+    End Sub
+
+    <Test>
+    Public Sub FatturaAutomatica_DalContrattoEDalloScarico()
+        ' Behind the operator edition and the invoicing plug-in, as FormFatture's Nuova opens it.
+        VariabiliCostanti.VersioneProduttore = False
+        Dim rifiuto As Short = Archivio.Carta
+        ' The storage site's contract with the producer: the waste at 0,15 per kg and a flat transport.
+        Archivio.Aggiungi("CONTRATTI_T", "Cod_Contratto", "C1", "ID_UnitaLocaleTitolare", CInt(Archivio.Stoccaggio), "ID_Unita_Locale", CInt(Archivio.Produttore),
+                          "Data_Contratto", Today.AddDays(-30), "Data_Scadenza", Today.AddDays(300), "Aliquota_IVA", 22)
+        Dim contratto As Integer = Conta("SELECT MAX(ID_Contratto) FROM CONTRATTI_T")
+        Archivio.Aggiungi("CONTRATTI_D", "ID_Contratto", contratto, "Riga", 1, "Id_Rifiuto", CInt(rifiuto), "Rifiuto_Servizio", "150101", "Ricavo_Kg", 0.15, "UM_Fatturazione", "Kg")
+        Archivio.Aggiungi("CONTRATTI_D", "ID_Contratto", contratto, "Riga", 2, "Id_Rifiuto", -1, "Rifiuto_Servizio", "Trasporto", "Ricavo_Forfait", 90)
+        StrumentiTests.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, Today, Archivio.Produttore, 0, 0, rifiuto, 1200)
+        StrumentiTests.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, Today, Archivio.Produttore, Archivio.Trasportatore, Archivio.Stoccaggio, rifiuto, 1200)
+
+        Using d As New Dialoghi, f As New FormFattura
+            f.Show()
+            Assert.AreEqual("1", f.txtNumeroFattura.Text)
+            f.dtpStartDate.Value = Today.AddDays(-7)
+            ' The unit search: the storage site heads the invoice.
+            Using t As Windows.Forms.Timer = LibreriaTests.AlProssimoDialogo(Of RicercaUnitàLocali)(Sub(r) VariabiliCostanti.Sistema.ScambioDati = CStr(Archivio.Stoccaggio))
+                f.cmdCercaUnitaLocale.PerformClick()
+            End Using
+            ' A click on the customer list offers the producer of the movement.
+            GetType(Windows.Forms.Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.cmbUnitaLocaleCliente, {EventArgs.Empty})
+            Assert.AreEqual(CInt(Archivio.Produttore), CInt(f.cmbUnitaLocaleCliente.SelectedValue), String.Join(" | ", d.Testi))
+            f.cmdSalva.PerformClick()
+            Assert.AreEqual("2", f.txtNumeroFattura.Text, String.Join(" | ", d.Testi))
+        End Using
+
+        Dim id As Integer = Conta("SELECT RowID FROM Fatture_T WHERE Numero = 1")
+        Assert.AreEqual(1, Conta("SELECT COUNT(*) FROM ContrattiFattura WHERE FatturaRowID = " & id & " AND ContrattoRowID = " & contratto))
+        Dim righe As List(Of FatturaDataRow) = New Fattura(id).Details.Values.ToList()
+        Assert.AreEqual(2, righe.Count)
+        Assert.AreEqual(CInt(rifiuto), righe(0).Rifiuto)
+        Assert.AreEqual(1200D, righe(0).QuantitaDestino)
+        Assert.AreEqual(0.15D, righe(0).RicavoUnitario)
+        Assert.AreEqual(Today, CDate(VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT DataFormulario FROM Fatture_D WHERE RowID = " & righe(0).RowID)))
+        Assert.AreEqual("Trasporto", righe(1).Descrizione)
+        Assert.AreEqual(90D, righe(1).RicavoForfait)
+        ' 1200 kg x 0,15 + 90, and 22% VAT.
+        Assert.AreEqual(270D, CDec(VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT Imponibile FROM Fatture_T WHERE RowID = " & id)))
+        Assert.AreEqual(329.4D, CDec(VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT Totale FROM Fatture_T WHERE RowID = " & id)))
     End Sub
 
     <Test>
