@@ -183,6 +183,7 @@ L0:
         Next i
 
         Cursor.Current = System.Windows.Forms.Cursors.Default
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
 
     End Sub
@@ -223,7 +224,7 @@ L0:
             stFilter = myFilter
 
             Me.ShowDialog()
-            ' Seleziona and Annulla only hide the form, which ends ShowDialog while keeping
+            ' Seleziona and Annulla end ShowDialog with a DialogResult and hide the form, keeping
             ' rsCurrent open for the caller.
             rsResult = rsCurrent
         End If

@@ -55,6 +55,14 @@ Public Class AnagraficheTests
                                                    d.Close()
                                                End Sub)
             frm.CercaComuneAzienda.PerformClick()
+            ' The ISTAT activity search ("..."): a code picked with Seleziona, and the form still answers.
+            dialoghi.Quando(Of frmRicerca)(Sub(r)
+                                                r.txtStringa.Text = "38.12"
+                                                r.cmdRicerca.PerformClick()
+                                                r.cmdSeleziona.PerformClick()
+                                            End Sub)
+            frm.cmdCercaCodice.PerformClick()
+            Assert.AreEqual("38.12.00", frm.txtCodiceISTAT.Text)
             frm.RagioneSociale.Text = "Beta Spa"
             frm.Indirizzo.Text = "Corso Italia"
             frm.NumeroCivico.Text = "7"
@@ -73,6 +81,7 @@ Public Class AnagraficheTests
         Assert.AreEqual("Corso Italia", letta.Indirizzo)
         Assert.AreEqual("MI", letta.Provincia)
         Assert.AreEqual("RSSMRA80A01F205X", letta.CodiceFiscale)
+        Assert.AreEqual("38.12.00", letta.IstatAttivita)
         ' The main site takes the company's name, address and municipality, as a producer.
         Assert.AreEqual(1, letta.ListaUnitàLocali.Count)
         Dim sede As UnitàLocale = letta.ListaUnitàLocali(1)
