@@ -32,7 +32,7 @@ Public Class RicercaRifiuti
     End Sub
 
     Private Sub ClearClassiPericolo()
-        For Each obj In Me.chkClassePericolo.CheckedIndices
+        For Each obj In Me.chkClassePericolo.CheckedIndices.Cast(Of Integer)().ToArray()
             Me.chkClassePericolo.SetItemChecked(obj, False)
         Next
     End Sub

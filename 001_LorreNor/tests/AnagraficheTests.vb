@@ -224,4 +224,19 @@ Public Class AnagraficheTests
         End Using
         Assert.AreEqual("0", Valore("SELECT COUNT(*) FROM GestioneRifiuti"))
     End Sub
+
+    <Test>
+    Public Sub RicercaRifiuti_AzzeraTogliLeClassiDiPericolo()
+        ' The waste search of the toolbar Trova: Azzera clears every ticked hazard class, and Cerca
+        ' then finds the wastes with no filter.
+        Dim frm As New RicercaRifiuti
+        frm.Show()
+        frm.chkClassePericolo.SetItemChecked(3, True)
+        frm.chkClassePericolo.SetItemChecked(4, True)
+        frm.cmdClear.PerformClick()
+        Assert.AreEqual(0, frm.chkClassePericolo.CheckedIndices.Count)
+        frm.cmdOK.PerformClick()
+        Assert.AreEqual("", frm.Filtro)
+        frm.Close()
+    End Sub
 End Class
