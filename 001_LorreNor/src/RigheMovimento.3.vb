@@ -359,7 +359,6 @@ Partial Public Class RigheMovimento
         ' Cancel is passed back unchanged, so closing is never blocked here.
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-        ListaRifiuti = Nothing
         eventArgs.Cancel = Cancel
     End Sub
     Private Sub Formulario_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles StampaFormularioTsmi.Click

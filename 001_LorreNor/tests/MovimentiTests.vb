@@ -31,6 +31,14 @@ Public Class MovimentiTests
         Dim numero As Integer
 
         Using dialoghi As New Dialoghi
+            ' A line given up with Annulla once its waste is chosen adds nothing.
+            dialoghi.Quando(Of RigheMovimento)(Sub(editor)
+                                                   editor.Rifiuto.SelectedIndex = 0
+                                                   editor._Quantità_0.Text = "50"
+                                                   editor.Annulla.PerformClick()
+                                               End Sub)
+            frm.NuovaRiga.PerformClick()
+            Assert.AreEqual(0, frm.Elenco.Items.Count)
             Archivio.AggiungiRighe(frm, dialoghi, 300, 200)
             frm.Conferma.PerformClick()
             Assert.IsEmpty(dialoghi.Testi)
