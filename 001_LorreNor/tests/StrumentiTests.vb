@@ -168,7 +168,19 @@ Public Class StrumentiTests
         f.NomeDatabase.Text = CStr(VariabiliCostanti.FunzioniDatabase.NomeDatabase)
         f.Conferma.PerformClick()
         StringAssert.Contains("Scegliere un nome o un percorso di salvataggio diversi", m_Finestre.Tutti())
-        f.NomeDatabase.Text = copia
+        ' The destination box is read-only: the copy is named through "..." and its Save dialog.
+        ' Mono's Save dialog is a form holding its SaveFileDialog in "owner": the name is typed in its
+        ' file name box, then Save is clicked.
+        m_Finestre.Gestisci = Function(frm As Form)
+                                  Dim dialogo As Object = frm.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(frm)
+                                  If TypeOf dialogo IsNot SaveFileDialog Then Return False
+                                  Dim campo = Function(nome As String) GetType(FileDialog).GetField(nome, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dialogo)
+                                  campo("fileNameComboBox").Text = copia
+                                  campo("openSaveButton").PerformClick()
+                                  Return True
+                              End Function
+        f.CercaDatabase.PerformClick()
+        Assert.AreEqual(copia, f.NomeDatabase.Text)
         f.Conferma.PerformClick()
         StringAssert.Contains("conclusa con successo", m_Finestre.Tutti())
         Assert.AreEqual(VariabiliCostanti.FunzioniParametri.LeggiParametro("VERSIONEDB"), Ambiente.Sqlite(copia, "SELECT VALORE FROM PARAMETRI__SISTEMA WHERE CHIAVE='VERSIONEDB'"))
