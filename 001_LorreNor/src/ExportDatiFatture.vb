@@ -343,13 +343,13 @@ Public Class ExportDatiFatture
                     dataMovimento = rsDich.Fields("Data_Movimento").Value
 
                     ' A positive destination verification weight takes priority. Otherwise the
-                    ' declared quantity is converted to kg for that site.
+                    ' declared quantity is converted to kg by the line's waste.
                     If CDec(rsDich.Fields("PESO_VERIFICA_DESTINO").Value) > 0 Then
                         ' Utilizzo il peso da verfica smaltimento
                         peso = rsDich.Fields("PESO_VERIFICA_DESTINO").Value
                     Else
                         ' Converto il peso in Kg dalle unità di misura diverse
-                        peso = VariabiliCostanti.FunzioniArchivi.ConvertiInKg(rsDich.Fields("UNITA_LOCALI.RIFERIMENTO").Value, rsDich.Fields("Quantita").Value)
+                        peso = VariabiliCostanti.FunzioniArchivi.ConvertiInKg(rsDich.Fields("RIFIUTI.RIFERIMENTO").Value, rsDich.Fields("Quantita").Value)
                     End If
 
                     ' Utilizzo la Partita IVA se il codice fiscale non è presente

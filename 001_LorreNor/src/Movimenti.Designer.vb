@@ -47,6 +47,10 @@
     Public WithEvents txtIntermediario2 As System.Windows.Forms.TextBox
     Public WithEvents cmdCercaIntermediario2 As System.Windows.Forms.Button
     Public WithEvents cmdAzzeraIntermediario2 As System.Windows.Forms.Button
+    Public WithEvents lblFatturareA As System.Windows.Forms.Label
+    Public WithEvents txtFatturareA As System.Windows.Forms.TextBox
+    Public WithEvents cmdCercaFatturareA As System.Windows.Forms.Button
+    Public WithEvents cmdAzzeraFatturareA As System.Windows.Forms.Button
     Public WithEvents lblRighe As System.Windows.Forms.Label
     Public WithEvents Elenco As System.Windows.Forms.ListView
     Public WithEvents colCodice As System.Windows.Forms.ColumnHeader
@@ -97,6 +101,10 @@
         Me.txtIntermediario2 = New System.Windows.Forms.TextBox()
         Me.cmdCercaIntermediario2 = New System.Windows.Forms.Button()
         Me.cmdAzzeraIntermediario2 = New System.Windows.Forms.Button()
+        Me.lblFatturareA = New System.Windows.Forms.Label()
+        Me.txtFatturareA = New System.Windows.Forms.TextBox()
+        Me.cmdCercaFatturareA = New System.Windows.Forms.Button()
+        Me.cmdAzzeraFatturareA = New System.Windows.Forms.Button()
         Me.lblRighe = New System.Windows.Forms.Label()
         Me.Elenco = New System.Windows.Forms.ListView()
         Me.colCodice = New System.Windows.Forms.ColumnHeader()
@@ -386,9 +394,48 @@
         Me.ToolTip1.SetToolTip(Me.cmdAzzeraIntermediario2, "Azzera")
         Me.cmdAzzeraIntermediario2.UseVisualStyleBackColor = True
         '
+        'lblFatturareA
+        '
+        Me.lblFatturareA.Location = New System.Drawing.Point(8, 209)
+        Me.lblFatturareA.Name = "lblFatturareA"
+        Me.lblFatturareA.Size = New System.Drawing.Size(100, 16)
+        Me.lblFatturareA.TabIndex = 49
+        Me.lblFatturareA.Text = "Fatturare a"
+        '
+        'txtFatturareA
+        '
+        Me.txtFatturareA.Location = New System.Drawing.Point(110, 206)
+        Me.txtFatturareA.Name = "txtFatturareA"
+        Me.txtFatturareA.ReadOnly = True
+        Me.txtFatturareA.Size = New System.Drawing.Size(440, 20)
+        Me.txtFatturareA.TabIndex = 50
+        Me.txtFatturareA.TabStop = False
+        '
+        'cmdCercaFatturareA
+        '
+        Me.cmdCercaFatturareA.Location = New System.Drawing.Point(555, 205)
+        Me.cmdCercaFatturareA.Name = "cmdCercaFatturareA"
+        Me.cmdCercaFatturareA.Size = New System.Drawing.Size(30, 22)
+        Me.cmdCercaFatturareA.TabIndex = 51
+        Me.cmdCercaFatturareA.Tag = "5"
+        Me.cmdCercaFatturareA.Text = "..."
+        Me.ToolTip1.SetToolTip(Me.cmdCercaFatturareA, "Ricerca Unità Locale")
+        Me.cmdCercaFatturareA.UseVisualStyleBackColor = True
+        '
+        'cmdAzzeraFatturareA
+        '
+        Me.cmdAzzeraFatturareA.Location = New System.Drawing.Point(590, 205)
+        Me.cmdAzzeraFatturareA.Name = "cmdAzzeraFatturareA"
+        Me.cmdAzzeraFatturareA.Size = New System.Drawing.Size(30, 22)
+        Me.cmdAzzeraFatturareA.TabIndex = 52
+        Me.cmdAzzeraFatturareA.Tag = "5"
+        Me.cmdAzzeraFatturareA.Text = "X"
+        Me.ToolTip1.SetToolTip(Me.cmdAzzeraFatturareA, "Azzera")
+        Me.cmdAzzeraFatturareA.UseVisualStyleBackColor = True
+        '
         'lblRighe
         '
-        Me.lblRighe.Location = New System.Drawing.Point(8, 210)
+        Me.lblRighe.Location = New System.Drawing.Point(8, 238)
         Me.lblRighe.Name = "lblRighe"
         Me.lblRighe.Size = New System.Drawing.Size(200, 16)
         Me.lblRighe.TabIndex = 40
@@ -400,10 +447,10 @@
         Me.Elenco.FullRowSelect = True
         Me.Elenco.GridLines = True
         Me.Elenco.HideSelection = False
-        Me.Elenco.Location = New System.Drawing.Point(8, 228)
+        Me.Elenco.Location = New System.Drawing.Point(8, 256)
         Me.Elenco.MultiSelect = False
         Me.Elenco.Name = "Elenco"
-        Me.Elenco.Size = New System.Drawing.Size(612, 200)
+        Me.Elenco.Size = New System.Drawing.Size(612, 172)
         Me.Elenco.TabIndex = 41
         Me.Elenco.UseCompatibleStateImageBehavior = False
         Me.Elenco.View = System.Windows.Forms.View.Details
@@ -537,6 +584,10 @@
         Me.Controls.Add(Me.txtIntermediario2)
         Me.Controls.Add(Me.cmdCercaIntermediario2)
         Me.Controls.Add(Me.cmdAzzeraIntermediario2)
+        Me.Controls.Add(Me.lblFatturareA)
+        Me.Controls.Add(Me.txtFatturareA)
+        Me.Controls.Add(Me.cmdCercaFatturareA)
+        Me.Controls.Add(Me.cmdAzzeraFatturareA)
         Me.Controls.Add(Me.lblRighe)
         Me.Controls.Add(Me.Elenco)
         Me.Controls.Add(Me.NuovaRiga)

@@ -14,10 +14,11 @@ Partial Friend Class Movimenti
     Private Inserimento As Boolean
     ''' <summary>
     ''' Units of the movement in the order of VariabiliCostanti.UnitàLocaleMovimento: 0 holder,
-    ''' 1 carrier, 2 destination, 3 intermediary, 4 second intermediary. The Tag of each search and
-    ''' clear button is its index here.
+    ''' 1 carrier, 2 destination, 3 intermediary, 4 second intermediary; then 5 the unit billed
+    ''' (Fatturare a, -1 when the movement has none). The Tag of each search and clear button is its
+    ''' index here.
     ''' </summary>
-    Private m_Unità(4) As Integer
+    Private m_Unità(5) As Integer
 
     Friend ReadOnly Property DatiMovimento() As Movimento
         Get
@@ -72,7 +73,8 @@ Partial Friend Class Movimenti
         m_Unità(2) = m_Movimento.Destinatario
         m_Unità(3) = m_Movimento.Intermediario
         m_Unità(4) = m_Movimento.Intermediario2
-        For Indice = 0 To 4
+        m_Unità(5) = m_Movimento.FatturareA
+        For Indice = 0 To 5
             ImpostaUnitàLocale(Indice, m_Unità(Indice))
         Next
 
@@ -129,14 +131,14 @@ Partial Friend Class Movimenti
     End Sub
 
     ''' <summary>
-    ''' Sets the unit of one role (index as in m_Unità) and shows its description; 0 clears it.
+    ''' Sets the unit of one role (index as in m_Unità) and shows its description; 0 (or -1) clears it.
     ''' </summary>
     Friend Sub ImpostaUnitàLocale(ByVal Indice As Integer, ByVal Codice As Integer)
         Dim UL As UnitàLocale
         Dim Descrizione As String = ""
 
         m_Unità(Indice) = Codice
-        If Codice <> 0 Then
+        If Codice > 0 Then
             UL = New UnitàLocale()
             UL.Riferimento = Codice
             If UL.Esiste() Then
@@ -157,11 +159,13 @@ Partial Friend Class Movimenti
                 txtIntermediario.Text = Descrizione
             Case 4
                 txtIntermediario2.Text = Descrizione
+            Case 5
+                txtFatturareA.Text = Descrizione
         End Select
     End Sub
 
     Private Sub CercaUnitàLocale_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCercaDetentore.Click, _
-                cmdCercaTrasportatore.Click, cmdCercaDestinatario.Click, cmdCercaIntermediario.Click, cmdCercaIntermediario2.Click
+                cmdCercaTrasportatore.Click, cmdCercaDestinatario.Click, cmdCercaIntermediario.Click, cmdCercaIntermediario2.Click, cmdCercaFatturareA.Click
         Dim Indice As Integer = CInt(CType(eventSender, System.Windows.Forms.Button).Tag)
         Dim Ricerca As RicercaUnitàLocali
 
@@ -182,6 +186,8 @@ Partial Friend Class Movimenti
                 Else
                     VariabiliCostanti.FunzioniArchivi.FiltroAttività = " AND (TIPO_ATTIVITA = 2 OR TIPO_ATTIVITA = 3 OR TIPO_ATTIVITA = 4) "
                 End If
+            Case 5 ' Fatturare a: any activity
+                VariabiliCostanti.FunzioniArchivi.FiltroAttività = ""
             Case Else ' Intermediari
                 VariabiliCostanti.FunzioniArchivi.FiltroAttività = " AND TIPO_ATTIVITA = 5 "
         End Select
@@ -203,7 +209,7 @@ Partial Friend Class Movimenti
     End Sub
 
     Private Sub AzzeraUnitàLocale_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAzzeraDetentore.Click, _
-                cmdAzzeraTrasportatore.Click, cmdAzzeraDestinatario.Click, cmdAzzeraIntermediario.Click, cmdAzzeraIntermediario2.Click
+                cmdAzzeraTrasportatore.Click, cmdAzzeraDestinatario.Click, cmdAzzeraIntermediario.Click, cmdAzzeraIntermediario2.Click, cmdAzzeraFatturareA.Click
         ImpostaUnitàLocale(CInt(CType(eventSender, System.Windows.Forms.Button).Tag), 0)
     End Sub
 
@@ -222,6 +228,7 @@ Partial Friend Class Movimenti
         m_Movimento.Destinatario = CShort(m_Unità(2))
         m_Movimento.Intermediario = CShort(m_Unità(3))
         m_Movimento.Intermediario2 = CShort(m_Unità(4))
+        m_Movimento.FatturareA = m_Unità(5)
         If Causale.Enabled AndAlso Causale.SelectedIndex >= 0 Then
             m_Movimento.Causale = CType(Causale.SelectedIndex, Movimento.TipologiaCausale)
         End If

@@ -342,8 +342,45 @@ Public Class StrumentiTests
         VariabiliCostanti.FunzioniParametri.ScriviParametro("ANNO_COMP", "2025")
         Dim produttore As Integer = NuovaUnita("Officina Alfa", UnitàLocale.TipologiaAttività.AttivitàProduttore)
         Dim impianto As Integer = NuovaUnita("Recuperi Beta", UnitàLocale.TipologiaAttività.AttivitàStoccaggio, "01234567897")
-        Dim rifiuto As Short = NuovoRifiuto("120101", 103)
-        Dim numero As Integer = NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 4, 10), produttore, impianto, impianto, rifiuto, 600)
+        NuovoRifiuto("120101", 103)
+        ' A waste in litres at 0,9 kg each, beside one in kg: each line is converted by its own waste.
+        Dim liquido As New Rifiuto(NuovoRifiuto("200108", 103))
+        liquido.UnitàMisura = 3 : liquido.FattoreLTKG = 0.9 : liquido.FattoreLTMC = 0.001
+        Assert.IsTrue(liquido.Aggiorna(FrameDatabase.TipoAggiornamento.Modifica))
+        ' The movement is entered in Gestione Movimenti, where "Fatturare a" names the client billed.
+        Archivio.FinestraPrincipale()
+        VariabiliCostanti.TipoMovSelezionato = Movimento.TipologiaMovimento.TipologiaCarico
+        VariabiliCostanti.Sistema.ScambioDati = ""
+        Dim mov As New Movimenti
+        mov.Show()
+        mov.DataMovimento.Value = New Date(2025, 4, 10)
+        mov.ImpostaUnitàLocale(0, produttore) : mov.ImpostaUnitàLocale(1, impianto) : mov.ImpostaUnitàLocale(2, impianto)
+        m_Finestre.Gestisci = ScegliUnita(produttore)
+        mov.cmdCercaFatturareA.PerformClick()
+        Dim dati As New Queue(Of String)({"120101;600;FIR0410", "200108;1250;FIR0411"})
+        m_Finestre.Gestisci = Function(frm As Form)
+                                  Dim editor As RigheMovimento = TryCast(frm, RigheMovimento)
+                                  If editor Is Nothing Then Return False
+                                  Dim riga As String() = dati.Dequeue().Split(";"c)
+                                  editor.Rifiuto.SelectedIndex = editor.Rifiuto.FindString(riga(0))
+                                  editor._Quantità_0.Text = riga(1)
+                                  editor.NumeroFormulario.Text = riga(2)
+                                  editor.Recupero.Checked = True
+                                  editor.CodiceRecupero.SelectedIndex = 0
+                                  editor.Conferma.PerformClick()
+                                  Return True
+                              End Function
+        mov.NuovaRiga.PerformClick()
+        mov.NuovaRiga.PerformClick()
+        mov.Conferma.PerformClick()
+        Assert.IsTrue(mov.IsDisposed, m_Finestre.Tutti())
+        Dim numero As Integer = mov.DatiMovimento.NumeroMovimento
+        ' Opened again and saved, it keeps its client.
+        VariabiliCostanti.Sistema.ScambioDati = CStr(numero)
+        mov = New Movimenti
+        mov.Show()
+        mov.Conferma.PerformClick()
+        Assert.IsTrue(mov.IsDisposed, m_Finestre.Tutti())
         Dim csv As String = Path.Combine(m_Cartella, "Fatture.csv")
         Dim f As New ExportDatiFatture
         f.Show()
@@ -356,10 +393,11 @@ Public Class StrumentiTests
         carica.PerformClick()
         Assert.AreEqual(1, f.lvAziende.Items.Count, m_Finestre.Tutti())
         f.cmdEsporta.PerformClick()
-        StringAssert.Contains("Esportate 1 righe in 1 fatture", m_Finestre.Tutti())
+        StringAssert.Contains("Esportate 2 righe in 1 fatture", m_Finestre.Tutti())
         Dim righe As String() = File.ReadAllLines(csv)
-        Assert.AreEqual(2, righe.Length)
+        Assert.AreEqual(3, righe.Length)
         StringAssert.StartsWith("01234567897;;;Fattura articoli da import;" & Today.ToString("yyyyMMdd") & ";1;;12345678903;120101-Rifiuto 120101;600;;Formulario FIR0410 del 10-04-2025;Kg;", righe(1))
+        StringAssert.StartsWith("01234567897;;;Fattura articoli da import;" & Today.ToString("yyyyMMdd") & ";1;;12345678903;200108-Rifiuto 200108;1125;;Formulario FIR0411 del 10-04-2025;Kg;", righe(2))
         Assert.AreEqual("1", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM ContabExportLogDetails WHERE Anno=2025 AND idULEmittente=" & impianto & " AND idMovimento=" & numero))
         Assert.AreEqual("1", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM ContabExportLog WHERE idULEmittente=" & impianto))
         ' A movement already exported is not offered again unless forced.
