@@ -84,13 +84,15 @@ Partial Friend Class Configurazione
         For Each Imp As Impostazione In Impostazioni
             Imp.ValoreLetto = FileConfigurazione.Leggi(Imp.Sezione, Imp.Chiave, Imp.Predefinito)
 
-            Riga = dgvImpostazioni.Rows(dgvImpostazioni.Rows.Add(Imp.Sezione, Imp.Chiave, Imp.ValoreLetto, Imp.Descrizione))
+            Riga = New DataGridViewRow
+            Riga.CreateCells(dgvImpostazioni, Imp.Sezione, Imp.Chiave, Imp.ValoreLetto, Imp.Descrizione)
             Riga.Tag = Imp
             ' Flags, printers and form models get their own kind of cell in the value column,
-            ' given once the row is in the grid.
+            ' put in place of the text cell before the row is added to the grid.
             Select Case Imp.Tipo
                 Case TipoFlagSN, TipoFlagBool
-                    Riga.Cells(2) = New DataGridViewCheckBoxCell
+                    Riga.Cells.RemoveAt(2)
+                    Riga.Cells.Insert(2, New DataGridViewCheckBoxCell)
                     Riga.Cells(2).Value = StatoFlag(Imp.Tipo, Imp.ValoreLetto)
                 Case TipoStampante, TipoModello
                     Combo = New DataGridViewComboBoxCell
@@ -106,9 +108,11 @@ Partial Friend Class Configurazione
                     End If
                     ' A value not in the list (a printer no longer installed) stays selectable.
                     If Not Combo.Items.Contains(Imp.ValoreLetto) Then Combo.Items.Add(Imp.ValoreLetto)
-                    Riga.Cells(2) = Combo
+                    Riga.Cells.RemoveAt(2)
+                    Riga.Cells.Insert(2, Combo)
                     Riga.Cells(2).Value = Imp.ValoreLetto
             End Select
+            dgvImpostazioni.Rows.Add(Riga)
         Next
 
         Cursor.Current = Cursors.Default

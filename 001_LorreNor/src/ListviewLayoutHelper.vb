@@ -39,6 +39,11 @@ Public Class ListviewLayoutHelper
         End Get
     End Property
 
+    ' The width each column had when a helper first met it, before a saved layout was applied: its
+    ' default. Kept by column, as a helper is made again on a list left as it was (a dialog opened
+    ' from one of its rows).
+    Private Shared s_DefaultWidths As New System.Runtime.CompilerServices.ConditionalWeakTable(Of ColumnHeader, Object)
+
     Private m_IsLoadedCustomLayout As Boolean
     Public Property IsLoadedCustomLayout() As Boolean
         Get
@@ -50,14 +55,17 @@ Public Class ListviewLayoutHelper
     End Property
 
     ''' <summary>
-    ''' The saved layout is applied before the handlers are attached. Restoring it therefore does
-    ''' not set the changed flag, and SaveLayout writes nothing until the user resizes or reorders a
-    ''' column.
+    ''' The widths the list was built with are kept first as its default layout. The saved layout is
+    ''' applied before the handlers are attached. Restoring it therefore does not set the changed
+    ''' flag, and SaveLayout writes nothing until the user resizes or reorders a column.
     ''' </summary>
     Public Sub New(ByVal viewName As String, ByRef control As ListView)
         m_ViewName = viewName
         m_Control = control
         m_IsLayoutChanged = False
+        For Each col As ColumnHeader In control.Columns
+            s_DefaultWidths.GetValue(col, Function(c) c.Width)
+        Next
         LoadLayout()
         AddHandler control.ColumnWidthChanged, AddressOf control_ColumnWidthChanged
         AddHandler control.ColumnReordered, AddressOf control_ColumnReordered
@@ -75,8 +83,8 @@ Public Class ListviewLayoutHelper
         RestoreLayout(ViewName, Control)
     End Sub
     ''' <summary>
-    ''' Empties both stored strings and clears the changed flag. Save is followed by Reload so that
-    ''' the in-memory values match what was written.
+    ''' Empties both stored strings, shows the default layout and clears the changed flag. Save is
+    ''' followed by Reload so that the in-memory values match what was written.
     ''' </summary>
     Public Sub RestoreLayout(ByVal viewName As String, ByRef listViewControl As ListView)
         m_IsLoadedCustomLayout = False
@@ -88,8 +96,8 @@ Public Class ListviewLayoutHelper
             My.Settings.Save()
             My.Settings.Reload()
 
-            ResetLayoutChanged(viewName, listViewControl)
             ReloadDefaultLayout(viewName, listViewControl)
+            ResetLayoutChanged(viewName, listViewControl)
             listViewControl.Refresh()
         Catch ex As Exception
 
@@ -101,17 +109,12 @@ Public Class ListviewLayoutHelper
     End Sub
     Public Sub ReloadDefaultLayout(ByVal viewName As String, ByRef listViewControl As ListView)
         m_IsLoadedCustomLayout = False
-        Dim x As String
-        Select Case viewName
-
-            Case Else
-
-
-                x = viewName
-
-        End Select
-
-
+        ' Columns in the order they were created, with the widths the list was built with.
+        Dim col As ColumnHeader
+        For Each col In listViewControl.Columns
+            col.DisplayIndex = col.Index
+            col.Width = s_DefaultWidths.GetValue(col, Function(c) c.Width)
+        Next
     End Sub
 
     Public Sub SaveLayout()

@@ -203,7 +203,7 @@ Public Class FormTests
     ''' <summary>
     ''' Job 58: a list of the main window (here the summaries list) keeps the columns the user moved
     ''' or widened in My.Settings when it is left, applies them when it is shown again, and
-    ''' "Ripristina layout" drops them.
+    ''' "Ripristina layout" drops them and shows the default layout at once.
     ''' </summary>
     <Test>
     Public Sub Layout_SalvatoERipristinato()
@@ -222,8 +222,14 @@ Public Class FormTests
             Assert.AreEqual(150, ancora.Columns(1).Width)
             Assert.AreEqual(0, ancora.Columns(2).DisplayIndex)
 
+            ' Made again on the list as it is, as after a dialog opened from one of its rows.
+            helper = New ListviewLayoutHelper("RIE", ancora)
             helper.RestoreLayout()
             Assert.IsFalse(helper.IsLoadedCustomLayout)
+            ' The list shown takes its default layout at once, and leaving it stores nothing.
+            Assert.AreEqual(120, ancora.Columns(1).Width)
+            Assert.AreEqual(2, ancora.Columns(2).DisplayIndex)
+            helper.SaveLayout()
             Assert.IsFalse(New ListviewLayoutHelper("RIE", NuovaLista(f)).IsLoadedCustomLayout)
         End Using
     End Sub

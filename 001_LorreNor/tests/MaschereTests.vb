@@ -109,6 +109,11 @@ Public Class MaschereTests
         Dim f As New Configurazione
         f.Show()
         Dim riga = Function(chiave As String) f.dgvImpostazioni.Rows.Cast(Of Windows.Forms.DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = chiave)
+        ' A check-box row and a combo row show the value in the value column and the description beside it.
+        Assert.AreEqual(False, riga("CaricoAutomatico").Cells(2).Value)
+        StringAssert.StartsWith("Un nuovo scarico è preceduto", CStr(riga("CaricoAutomatico").Cells(3).Value))
+        Assert.AreEqual("Grafiche Maspero Fontana", riga("Formulario").Cells(2).Value)
+        Assert.AreEqual("Modello di formulario proposto in stampa", riga("Formulario").Cells(3).Value)
         riga("CaricoAutomatico").Cells(2).Value = True
         riga(VerificaAutorizzazioni.KEY_GIORNI_PROMEMORIA_SCADENZA).Cells(2).Value = "abc"
         ' A number that is none is refused, and nothing is written.
