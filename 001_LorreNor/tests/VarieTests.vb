@@ -1,5 +1,5 @@
 ' Jobs of several windows (gaps/jobs.md): the invoice list (36), the check of the units' ISTAT codes
-' (54) and the About window (62), each opened the way the program opens it.
+' (54), the About window (62) and the log pack (63), each opened the way the program opens it.
 Imports LorreNor
 
 <TestFixture>
@@ -99,5 +99,28 @@ Public Class VarieTests
         Dim db As String = CStr(VariabiliCostanti.FunzioniParametri.LeggiParametro("VERSIONEDB"))
         Assert.AreEqual(VariabiliCostanti.Sistema.Versione & "." & LorreNor.My.MyProject.Application.Info.Version.Revision & " (db " & db & ")", versione)
         Assert.AreEqual("VERSIONE OPERATORE", edizione)
+    End Sub
+
+    <Test>
+    Public Sub CreaLogPack_ImpacchettaDatabaseELog()
+        ' The pack goes to the Documents folder (under Mono the home folder), made by the 7za.exe beside the program.
+        Dim pacchetto As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "LorreNor_Logpack.zip")
+        Logger.WriteLog("Log pack", "VarieTests", False)
+        Dim menu As New MenuPrincipale
+        Try
+            Dim messaggi As List(Of String) = Ambiente.Rispondi(
+                Sub() GetType(MenuPrincipale).GetMethod("CreaLogPackToolStripMenuItem_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu, {menu, EventArgs.Empty}))
+            Assert.AreEqual(1, messaggi.Count)
+            StringAssert.Contains("è stato creato", messaggi(0))
+            Using zip As New IO.Compression.ZipArchive(File.OpenRead(pacchetto))
+                Assert.IsNotNull(zip.GetEntry("AmbienteDebug.log"))
+                Dim copia As IO.Compression.ZipArchiveEntry = zip.Entries.Single(Function(e) e.Name.EndsWith("_Ambiente2000.mdb"))
+                Assert.AreEqual(New FileInfo(CStr(VariabiliCostanti.FunzioniDatabase.NomeDatabase)).Length, copia.Length)
+                Assert.IsFalse(File.Exists(Path.Combine(Path.GetTempPath(), copia.Name)))
+            End Using
+        Finally
+            menu.Dispose()
+            File.Delete(pacchetto)
+        End Try
     End Sub
 End Class
