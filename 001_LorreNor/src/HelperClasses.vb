@@ -274,7 +274,7 @@ Friend Class ClassiPericoloHelper
         checkedItemsArr = DeserializeClassiPericolo(serializedClassiPericolo)
 
         Dim indx As Integer
-        For Each indx In checkedListBoxControl.CheckedIndices
+        For Each indx In checkedListBoxControl.CheckedIndices.Cast(Of Integer)().ToArray()
             checkedListBoxControl.SetItemChecked(indx, False)
         Next
 

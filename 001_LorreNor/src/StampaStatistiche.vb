@@ -286,7 +286,7 @@ Friend Class StampaStatistiche
     End Sub
 
     Private Sub ClearClassiPericolo()
-        For Each indexChecked As Object In Me.chkClassePericolo.CheckedIndices
+        For Each indexChecked As Object In Me.chkClassePericolo.CheckedIndices.Cast(Of Integer)().ToArray()
             Me.chkClassePericolo.SetItemChecked(CInt(indexChecked), False)
         Next
     End Sub

@@ -766,7 +766,7 @@ Friend Class StampaStatisticheExt
     ''' </summary>
     Private Sub ClearClassiPericolo()
         Dim i As Object
-        For Each i In Me.chkClassePericolo.CheckedIndices
+        For Each i In Me.chkClassePericolo.CheckedIndices.Cast(Of Integer)().ToArray()
             Me.chkClassePericolo.SetItemChecked(i, False)
         Next
     End Sub

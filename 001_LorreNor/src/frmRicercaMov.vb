@@ -629,7 +629,7 @@ Friend Class frmRicercaMov
     End Sub
 
     Private Sub cmdClearClassiPericolo_Click(sender As Object, e As EventArgs) Handles cmdClearClassiPericolo.Click
-        For Each vselectedElement In chkClassePericolo.CheckedIndices
+        For Each vselectedElement In chkClassePericolo.CheckedIndices.Cast(Of Integer)().ToArray()
             chkClassePericolo.SetItemChecked(vselectedElement, False)
         Next
     End Sub
