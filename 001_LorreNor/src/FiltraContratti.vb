@@ -115,7 +115,9 @@ Public Class FiltraContratti
             m_CRFilter = String.Empty
         End If
 
-        ' Hiding keeps the instance, so the selections remain for the next opening.
+        ' Hiding keeps the instance, so the selections remain for the next opening; the DialogResult
+        ' ends ShowDialog with the window that opened it enabled again.
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
 
     End Sub

@@ -110,7 +110,9 @@ Public Class FiltraOfferte
             m_Filter = " WHERE " & Filter
         End If
 
-        ' Hiding keeps the instance, so the selections remain for the next opening.
+        ' Hiding keeps the instance, so the selections remain for the next opening; the DialogResult
+        ' ends ShowDialog with the window that opened it enabled again.
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
 
     End Sub

@@ -160,6 +160,12 @@ Public Class ContrattiTests
         Assert.IsTrue(rs.EOF)
         rs.Close()
         f.Close()
+        ' OK ends the dialog opened from a window, which answers again.
+        Using principale As New Windows.Forms.Form, dialogo As New FiltraContratti
+            principale.Show()
+            Ambiente.Rispondi(Sub() dialogo.ShowDialog(principale), altra:=Sub(d) If d Is dialogo Then dialogo.cmdOK.PerformClick())
+            Assert.IsTrue(principale.Enabled)
+        End Using
     End Sub
 
 End Class
