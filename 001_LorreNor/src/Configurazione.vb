@@ -80,6 +80,9 @@ Partial Friend Class Configurazione
         Sistema.PosizionaFinestra(Me, 0, 0, clsSistema.PosizioneForm.Centro)
 
         DefinisciImpostazioni()
+        ' Mono makes the form's BindingContext when a combo cell begins editing, and the grid bound again
+        ' then ends that edit with an empty value; made here, before the user acts, a click keeps the value.
+        Dim Contesto As BindingContext = Me.BindingContext
 
         For Each Imp As Impostazione In Impostazioni
             Imp.ValoreLetto = FileConfigurazione.Leggi(Imp.Sezione, Imp.Chiave, Imp.Predefinito)

@@ -399,6 +399,8 @@ Public Class FormFattura
           unitaMisuraFatturazioneS = rs.Fields("UM_Fatturazione").Value.ToString
           If Not String.IsNullOrEmpty(unitaMisuraFatturazioneS) Then
             unitaMisuraFatturazione = System.Enum.Parse(GetType(Rifiuto.UnitaMisuraEnum), unitaMisuraFatturazioneS, True)
+          Else
+            unitaMisuraFatturazione = Rifiuto.UnitaMisuraEnum.Kg
           End If
           If rifiuto.Esiste Then
 

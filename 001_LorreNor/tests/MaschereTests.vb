@@ -122,11 +122,15 @@ Public Class MaschereTests
         Assert.AreEqual("", VariabiliCostanti.FileConfigurazione.Leggi("Configurazione", "CaricoAutomatico", ""))
 
         riga(VerificaAutorizzazioni.KEY_GIORNI_PROMEMORIA_SCADENZA).Cells(2).Value = "30"
+        ' A click on the model's value begins editing its combo, which keeps the value.
+        f.dgvImpostazioni.CurrentCell = riga("Formulario").Cells(2)
+        f.dgvImpostazioni.BeginEdit(True)
         f.Conferma.PerformClick()
         Assert.IsTrue(f.IsDisposed, "confirmed and closed")
         Dim ini = File.ReadAllText(VariabiliCostanti.FileConfigurazione.FileINI.Replace("\", "/"))
         StringAssert.Contains("CaricoAutomatico=S", ini)
         StringAssert.Contains(VerificaAutorizzazioni.KEY_GIORNI_PROMEMORIA_SCADENZA & "=30", ini)
+        StringAssert.Contains("Formulario=Grafiche Maspero Fontana", ini)
         Assert.IsTrue(VariabiliCostanti.CaricoAutomatico, "read again at once")
     End Sub
 

@@ -65,11 +65,11 @@ Public Class VarieTests
         ' Behind the operator edition and the invoicing plug-in, as FormFatture's Nuova opens it.
         VariabiliCostanti.VersioneProduttore = False
         Dim rifiuto As Short = Archivio.Carta
-        ' The storage site's contract with the producer: the waste at 0,15 per kg and a flat transport.
+        ' The storage site's contract with the producer: the waste at 0,15 per kg, its U.M. left blank as the line editor leaves it, and a flat transport.
         Archivio.Aggiungi("CONTRATTI_T", "Cod_Contratto", "C1", "ID_UnitaLocaleTitolare", CInt(Archivio.Stoccaggio), "ID_Unita_Locale", CInt(Archivio.Produttore),
                           "Data_Contratto", Today.AddDays(-30), "Data_Scadenza", Today.AddDays(300), "Aliquota_IVA", 22)
         Dim contratto As Integer = Conta("SELECT MAX(ID_Contratto) FROM CONTRATTI_T")
-        Archivio.Aggiungi("CONTRATTI_D", "ID_Contratto", contratto, "Riga", 1, "Id_Rifiuto", CInt(rifiuto), "Rifiuto_Servizio", "150101", "Ricavo_Kg", 0.15, "UM_Fatturazione", "Kg")
+        Archivio.Aggiungi("CONTRATTI_D", "ID_Contratto", contratto, "Riga", 1, "Id_Rifiuto", CInt(rifiuto), "Rifiuto_Servizio", "150101", "Ricavo_Kg", 0.15, "UM_Fatturazione", "")
         Archivio.Aggiungi("CONTRATTI_D", "ID_Contratto", contratto, "Riga", 2, "Id_Rifiuto", -1, "Rifiuto_Servizio", "Trasporto", "Ricavo_Forfait", 90)
         StrumentiTests.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, Today, Archivio.Produttore, 0, 0, rifiuto, 1200)
         StrumentiTests.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, Today, Archivio.Produttore, Archivio.Trasportatore, Archivio.Stoccaggio, rifiuto, 1200)
