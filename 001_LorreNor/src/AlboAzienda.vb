@@ -147,32 +147,34 @@ Friend Class AlboAzienda
     End Property
 
     ''' <summary>
-    ''' Unlike ListaUnitàLocali there is no loaded flag. Every read runs the query and adds its rows
-    ''' to m_ListaCer, one AlboCER per row, ordered by code.
+    ''' Unlike ListaUnitàLocali there is no loaded flag. A read runs the query only while m_ListaCer
+    ''' is empty and adds its rows to it, one AlboCER per row, ordered by code.
     ''' </summary>
     Public Property ListaCer() As Microsoft.VisualBasic.Collection
         Get
             Dim sql As String
             Dim RS As DAO.Recordset
 
-            sql = "SELECT * "
-            sql = sql & "FROM CODICICER "
-            sql = sql & "WHERE IDImpresa = " & VariabiliCostanti.FunzioniDatabase.NumeroSQL(m_IDImpresa) & " "
-            sql = sql & "ORDER BY CODICECER;"
+            If m_ListaCer.Count = 0 Then
+                sql = "SELECT * "
+                sql = sql & "FROM CODICICER "
+                sql = sql & "WHERE IDImpresa = " & VariabiliCostanti.FunzioniDatabase.NumeroSQL(m_IDImpresa) & " "
+                sql = sql & "ORDER BY CODICECER;"
 
-            RS = VariabiliCostanti.FunzioniDBAlbo.EseguiQuery(sql, CType(0, DAO.RecordsetTypeEnum))
+                RS = VariabiliCostanti.FunzioniDBAlbo.EseguiQuery(sql, CType(0, DAO.RecordsetTypeEnum))
 
-            If Not RS.EOF Then
-                Dim c As AlboCER
-                Do
-                    c = New AlboCER
-                    c.LeggiDati(RS)
-                    m_ListaCer.Add(c)
-                    c = Nothing
-                    RS.MoveNext()
-                Loop Until RS.EOF
+                If Not RS.EOF Then
+                    Dim c As AlboCER
+                    Do
+                        c = New AlboCER
+                        c.LeggiDati(RS)
+                        m_ListaCer.Add(c)
+                        c = Nothing
+                        RS.MoveNext()
+                    Loop Until RS.EOF
+                End If
+                RS.Close()
             End If
-            RS.Close()
 
             ListaCer = m_ListaCer
         End Get
