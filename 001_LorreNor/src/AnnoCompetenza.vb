@@ -116,17 +116,17 @@ Friend Class AnnoCompetenza
                 If Not EOWHelper.CambioAnno(currentYear, newYear, False) Then
                     MsgBox("Impossibile completare procedura di cambio anno." & ControlChars.CrLf & "Contattare l'assistenza.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "EOW - Errore cambio anno")
                     VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
-                    Exit Function
+                    Return currentYear
                 End If
                 'Cancella le giacenze per quell'anno se esistono.
                 If Not VariabiliCostanti.FunzioniDatabase.DeleteGiacenze(CShort(newYear)) Then
                     VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
-                    Exit Function
+                    Return currentYear
                 End If
                 'Ricalcola le giacenze relative all'ultimo anno in questione
                 If Not VariabiliCostanti.FunzioniDatabase.RicalcolaGiacenze(currentYear) Then
                     VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
-                    Exit Function
+                    Return currentYear
                 End If
             End If
 
