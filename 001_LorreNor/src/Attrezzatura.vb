@@ -143,6 +143,7 @@ Public Class Attrezzatura
 					If IsDBNull(.Fields("Data_Ritiro").Value) = False Then m_DataRitiro = Date.Parse(TNullo(.Fields("Data_Ritiro")))
 					m_IsRitirata = TNullo(.Fields("Ritirata")) = "S"
 				End If
+				.Close()
 			End With
 		End With
 	End Sub
@@ -153,7 +154,9 @@ Public Class Attrezzatura
 	Public Shared Function Exists(id As Integer) As Boolean
 		With VariabiliCostanti.FunzioniArchivi
 			With .LeggiAttrezzatura(id)
-				Return .EOF = False
+				Dim trovato As Boolean = .EOF = False
+				.Close()
+				Return trovato
 			End With
 		End With
 	End Function
