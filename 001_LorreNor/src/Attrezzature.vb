@@ -281,12 +281,14 @@ Friend Class Attrezzature
 
                 Movimenti.Update()
                 Movimenti.Close()
+                Movimenti = Nothing
 
             End If
 
             .Update()
             .Close()
         End With
+        Attrezzature = Nothing
 
         FunzioniDatabase.FineTransazione(False)
 
@@ -304,6 +306,8 @@ errSalva:
         ' Any failure in the steps above lands here. The caller treats -1 as "not saved".
         FunzioniDatabase.GestioneErrore(False)
         MsgBox("Errore durante il salvataggio dell'attrezzatura." & vbCrLf & Err.Number & " " & Err.Description, CShort(MsgBoxStyle.Critical))
+        If Not Movimenti Is Nothing Then Movimenti.Close()
+        If Not Attrezzature Is Nothing Then Attrezzature.Close()
         SalvaAttrezzatura = -1
     End Function
 
@@ -371,6 +375,7 @@ errSalva:
             chkRitiro.CheckState = IIf(TNullo(Attrezzatura.Fields.Item("Ritirata")) = "S", CheckState.Checked, CheckState.Unchecked)
 
         End If
+        Attrezzatura.Close()
 
         ua = Nothing
 
@@ -384,6 +389,7 @@ errSalva:
         optColl0.Checked = True
 
         Text3.Text = ""
+        CodUnitàLocale = 0
 
         DataConsegna.Checked = False
         chkConsegna.CheckState = CheckState.Unchecked
