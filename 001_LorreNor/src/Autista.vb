@@ -92,7 +92,11 @@ Friend Class Autista
     End Property
     Property DataNascita() As String
         Get
-            DataNascita = m_DataNascita
+            If IsDBNull(m_DataNascita) Then
+                DataNascita = ""
+            Else
+                DataNascita = m_DataNascita
+            End If
         End Get
         Set(ByVal _value As String)
             m_DataNascita = _value
@@ -108,7 +112,11 @@ Friend Class Autista
     End Property
     Property DataRilascio() As String
         Get
-            DataRilascio = m_DataRilascio
+            If IsDBNull(m_DataRilascio) Then
+                DataRilascio = ""
+            Else
+                DataRilascio = m_DataRilascio
+            End If
         End Get
         Set(ByVal _value As String)
             m_DataRilascio = _value
@@ -209,7 +217,9 @@ Friend Class Autista
 
         '   Cancella elemento
         DATIDB.Seek("=", m_Riferimento)
-        DATIDB.Delete()
+        If Not DATIDB.NoMatch Then
+            DATIDB.Delete()
+        End If
         '
         DATIDB.Close()
     End Sub
