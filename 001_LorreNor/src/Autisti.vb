@@ -15,9 +15,9 @@ Friend Class Autisti
             ' A new driver starts with Riferimento -1; an edited one keeps its existing value.
             Autista.Riferimento = -1
         Else
-            ' In edit mode the fields below are written onto the item read from AutistiUnitàLocale
-            ' at SavPosizione.
-            Autista = CType(AutistiUnitàLocale.Item(CInt(SavPosizione)), Autista)
+            ' In edit mode the fields below are checked on a new item carrying the Riferimento of the
+            ' item in AutistiUnitàLocale at SavPosizione, and copied onto that item once valid.
+            Autista.Riferimento = CType(AutistiUnitàLocale.Item(CInt(SavPosizione)), Autista).Riferimento
         End If
         Autista.Nominativo = Me.Nominativo.Text
         ' Dates are stored as text with CStr and read back with CDate in Load, so both use the
@@ -36,9 +36,19 @@ Friend Class Autisti
         If Autista.ControllaDati() = False Then Exit Sub
         ' INSERIMENTO
         If Inserimento = True Then
-            ' Only a new driver is added; in edit mode nothing further is written to the list
-            ' here.
+            ' A new driver is added; in edit mode the checked values are copied onto the existing
+            ' item.
             AutistiUnitàLocale.Add(Autista)
+        Else
+            With CType(AutistiUnitàLocale.Item(CInt(SavPosizione)), Autista)
+                .Nominativo = Autista.Nominativo
+                .DataNascita = Autista.DataNascita
+                .NumeroPatente = Autista.NumeroPatente
+                .DataRilascio = Autista.DataRilascio
+                .Scadenza = Autista.Scadenza
+                .CategoriaPatente = Autista.CategoriaPatente
+                .CertificatoAbilitazione = Autista.CertificatoAbilitazione
+            End With
         End If
         ' PULISCE E RILEGGE
         Autista = Nothing
@@ -70,9 +80,9 @@ Friend Class Autisti
             SavPosizione = CShort(Sistema.ScambioDati)
             Autista = CType(AutistiUnitàLocale.Item(CInt(SavPosizione)), Autista)
             Nominativo.Text = Autista.Nominativo
-            Me.DataNascita.Value = CDate(Autista.DataNascita)
+            If Autista.DataNascita <> "" Then Me.DataNascita.Value = CDate(Autista.DataNascita)
             NumeroPatente.Text = Autista.NumeroPatente
-            Me.DataRilascio.Value = CDate(Autista.DataRilascio)
+            If Autista.DataRilascio <> "" Then Me.DataRilascio.Value = CDate(Autista.DataRilascio)
             Me.Scadenza.Value = CDate(Autista.Scadenza)
             ' If no item matches the stored category, nothing is selected and confirming saves an
             ' empty category.
