@@ -9,6 +9,7 @@ Friend Class Autorizzazioni
     Dim SavPosizione As Short
     Dim m_AziendaIsMudEnabled As Boolean
     Dim m_IsImpianto As Boolean
+    Dim tt As New Windows.Forms.ToolTip
 
     Public Property AziendaIsMudEnabled() As Boolean
         Get
@@ -30,6 +31,10 @@ Friend Class Autorizzazioni
 
     Private Sub Annulla_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Annulla.Click
         Me.Close()
+    End Sub
+
+    Private Sub Autorizzazioni_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        tt.Dispose()
     End Sub
 
     Private Sub Conferma_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Conferma.Click
@@ -120,10 +125,9 @@ Friend Class Autorizzazioni
         Exit Sub
 
 errore:
-        ' Resume Next continues with the statement after the one that failed. After the message,
-        ' execution therefore carries on toward Me.Close.
+        ' After the message the procedure ends and the form stays open.
         MsgBox(Err.Description & vbCrLf & Err.Number, MsgBoxStyle.OkOnly, "")
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub Autorizzazioni_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -316,7 +320,6 @@ errore:
     End Sub
 
     Private Sub cmbTipoAutorizzazione_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTipoAutorizzazione.SelectedIndexChanged
-        Dim tt As New Windows.Forms.ToolTip
         tt.AutoPopDelay = 2000
         tt.ReshowDelay = 0
         tt.SetToolTip(Me.cmbTipoAutorizzazione, cmbTipoAutorizzazione.Text)
