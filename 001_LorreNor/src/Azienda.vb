@@ -768,7 +768,7 @@ Friend Class Azienda
         Dim _m_StampaReg As Boolean = False
         ' m_StampaReg stays False unless the text of ST_REG parses as a boolean, so Null or any
         ' other text gives False.
-        Boolean.TryParse(CStr(DATIDB.Fields("[ST_REG]").Value), _m_StampaReg)
+        Boolean.TryParse(Convert.ToString(DATIDB.Fields("[ST_REG]").Value), _m_StampaReg)
         m_StampaReg = _m_StampaReg
     End Sub
 
@@ -1069,6 +1069,7 @@ Friend Class Azienda
             Rec.Update()
         End If
         Rec.Close()
+        Rec = Nothing
         ' The DAO workspace count is logged before and after the site cleanup.
         WriteLog("Workspaces count: " & UpgradeSupport.DAODBEngine_definst.Workspaces.Count.ToString(), "Azienda.Aggiorna", False)
         WriteLog("Aggiornamento tabella Aziende completato.", "Azienda.Aggiorna", True)
@@ -1078,8 +1079,11 @@ Friend Class Azienda
             ' The existing sites are read through a fresh Azienda with the same id. What gets
             ' cleared is therefore what the database holds now, not the edited m_ListaUnitàLocali
             ' that is inserted afterwards. That getter applies the temporary and activity filters,
-            ' so only sites passing them are found and cleared here.
+            ' so on Modifica only sites passing them are cleared, the same ones the form loaded and
+            ' inserts again. On Cancellazione the sites are loaded through GetUnitaLocali, without
+            ' the filters, so every stored site is cleared.
             LAzi.aa = m_Azienda
+            If TipoOperazione = FrameDatabase.TipoAggiornamento.Cancellazione Then LAzi.GetUnitaLocali(m_Azienda)
             Lista = LAzi.ListaUnitàLocali
             ' Each permit, vehicle and driver is removed before the site it belongs to.
             For Each Unità In Lista
@@ -1186,6 +1190,7 @@ ErroreAggiorna:
         VariabiliCostanti.FunzioniDatabase.GestioneErrore(False)
         Aggiorna = False
         MsgBox("Errore durante la memorizzazione dati su database" & vbCrLf & "Error: " & Err.Number & " " & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
+        If Not Rec Is Nothing Then Rec.Close()
         Exit Function
 
     End Function
