@@ -284,7 +284,6 @@ Partial Friend Class Aziende
 					Case Else
 						AutorAbilit.TipoRifiuto = 102
 				End Select
-				AutorAbilit.TipoRifiuto = 102
 				AutorAbilit.Regione = "LOMBARDIA"
 				AutorAbilit.QuantitàMassima = 0
 				AutorAbilit.Inserisci()
