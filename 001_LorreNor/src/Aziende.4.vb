@@ -168,7 +168,8 @@ Partial Friend Class Aziende
         Select Case KeyAscii
             ' Keys.D0 to Keys.D9 have the same values as the character codes of "0" to "9", and
             ' Keys.Back matches the backspace character, so these codes pass and everything else
-            ' is dropped.
+            ' is dropped. Keys.Delete has the code of the full stop, so the dots of a code such as
+            ' 38.12.0 pass too.
             Case Keys.D0 To Keys.D9, Keys.Delete, Keys.Back
 
             Case Else
@@ -261,6 +262,7 @@ Partial Friend Class Aziende
         Comune = New Comune
         Ricerca = New RicercaComuni
         Ricerca.ShowDialog()
+        Ricerca.Dispose()
 
         ' The search dialog hands back the chosen municipality code through ScambioDati; an empty
         ' value means nothing was chosen and the fields are left as they were.
@@ -313,7 +315,7 @@ Partial Friend Class Aziende
     Private Function ulAttivitaSorter(ByVal x As UnitàLocale, ByVal y As UnitàLocale) As Integer
         Dim dir_factor As Integer = 1
         If sort_order = SortOrder.Descending Then dir_factor = -1
-        Return x.Riferimento.CompareTo(y.Riferimento) * dir_factor
+        Return x.TipoAttivitaDecodificata.CompareTo(y.TipoAttivitaDecodificata) * dir_factor
     End Function
 
     Private Function ulIndirizzoSorter(ByVal x As UnitàLocale, ByVal y As UnitàLocale) As Integer
@@ -385,6 +387,7 @@ Partial Friend Class Aziende
         UnitàLocali.NazioneAzienda = Me.Nazione.Text
         UnitàLocali.AziendaIsMudEnabled = Me.Mud.Checked
         UnitàLocali.ShowDialog()
+        UnitàLocali.Dispose()
         ' The list is rebuilt afterwards so its virtual size includes any unit added in the
         ' dialog.
         Me.PreparaUnitàLocali()
