@@ -75,7 +75,7 @@ Friend Class BackupDatabase
 
         strBackupPath = LorreNor.BackupHelper.EnsureBackupPath()
         ' The name is a 14-digit year-to-second prefix followed by "_Backup.gzip".
-        strDatabaseViaggi = IO.Path.Combine(strBackupPath, Format(Now, "yyyyMMddhhmmss") & "_Backup.gzip")
+        strDatabaseViaggi = IO.Path.Combine(strBackupPath, Format(Now, "yyyyMMddHHmmss") & "_Backup.gzip")
 
         ' The copy just written to the user's destination is what gets compressed, so the archive
         ' matches the file handed to the user.
