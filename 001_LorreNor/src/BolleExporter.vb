@@ -110,6 +110,7 @@ Public Class BolleExporter
                 ' The dialog is modal even when the export was started automatically after
                 ' printing.
                 elencoReport.ShowDialog()
+                elencoReport.Dispose()
             End If
             Return True
         Else
