@@ -204,7 +204,7 @@ Friend Class Calendario
             ' Highlights the record whose id was passed in through ScambioDati.
             If SavNumeroAgenda <> -1 Then
                 If CDbl(TNullo(Rec.Fields("Id_Agenda"))) = SavNumeroAgenda Then
-                    gridAgenda2(Colonna, Riga).Selected = True  'setto la selezione di colore
+                    gridAgenda2.CurrentCell = gridAgenda2(Colonna, Riga)  'setto la selezione di colore
                 End If
             End If
 
@@ -230,7 +230,7 @@ Friend Class Calendario
             Colonna = Weekday(CDate(DataAgenda), FirstDayOfWeek.Monday) - 1
             If Colonna = 6 Then Colonna = 5
             Riga = 1
-            gridAgenda2(Colonna, Riga).Selected = True
+            gridAgenda2.CurrentCell = gridAgenda2(Colonna, Riga)
         End If
 
         ' "SiClick" loads the selected slot into the panel. After a save or delete, "NoClick"
@@ -345,6 +345,7 @@ Errori:
         Dim IdAge As Integer, UnitàLocale As Integer
         Dim Cliente As String
         Dim Mese As String
+        Dim Anno As String
 
         ' Clicks on headers give index -1.
         If Col < 0 Then Exit Sub
@@ -366,22 +367,25 @@ Errori:
         PulisciAttività()
 
         'Caso in cui il giorno indicato non appartiene alla prima settimana
+        Anno = VB6.Format(MonthView1.Value, "YYYY")
         If Val(Strings.Right(gridAgenda2.Columns(0).HeaderCell.Value, 2)) < Val(Strings.Right(gridAgenda2.Columns(5).HeaderCell.Value, 2)) Then
             Mese = Strings.Right("00" & Trim(Str(MonthView1.Value.Month)), 2)
         Else
             If Val(Strings.Right(Giorno, 2)) < 6 And MonthView1.Value.Day < 6 Or Val(Strings.Right(Giorno, 2)) > 6 And MonthView1.Value.Day > 6 Then
                 Mese = Strings.Right("00" & Trim(Str(MonthView1.Value.Month)), 2)
             ElseIf Val(Strings.Right(Giorno, 2)) < 6 Then
-                Mese = Strings.Right("00" & Trim(Str(MonthView1.Value.Month + 1)), 2)
+                Mese = VB6.Format(DateAdd(Microsoft.VisualBasic.DateInterval.Month, 1, MonthView1.Value), "MM")
+                Anno = VB6.Format(DateAdd(Microsoft.VisualBasic.DateInterval.Month, 1, MonthView1.Value), "YYYY")
             Else
-                Mese = Strings.Right("00" & Trim(Str(MonthView1.Value.Month - 1)), 2)
+                Mese = VB6.Format(DateAdd(Microsoft.VisualBasic.DateInterval.Month, -1, MonthView1.Value), "MM")
+                Anno = VB6.Format(DateAdd(Microsoft.VisualBasic.DateInterval.Month, -1, MonthView1.Value), "YYYY")
             End If
         End If
 
         ' An empty cell parses to id 0 and starts a new activity at that slot.
         If IdAge = 0 Then
-            ' The year is always taken from MonthView1.
-            Text1(0).Text = Strings.Right("00" & Trim(Str(Val(Strings.Right(Giorno, 2)))), 2) & "/" & Mese & "/" & VB6.Format(MonthView1.Value, "YYYY")
+            ' The year follows the month chosen above.
+            Text1(0).Text = Strings.Right("00" & Trim(Str(Val(Strings.Right(Giorno, 2)))), 2) & "/" & Mese & "/" & Anno
             ' The row header text, such as " 8:00", is kept as shown and formatted to "HH:MM" on
             ' save.
             Text1(1).Text = Ora
@@ -599,6 +603,7 @@ Errori:
 
 Errori2:
         MsgBox("Esiste già una attività in data " & VB6.Format(TNullo(RS.Fields("Data")), "DD/MM/YYYY") & " alle ore " & VB6.Format(TNullo(RS.Fields("Ora")), "HH:MM") & vbCrLf & "Impossibile generare queste attività.", MsgBoxStyle.Critical)
+        RS.Close()
         Call VariabiliCostanti.FunzioniDatabase.GestioneErrore(False)
 
         Exit Sub
