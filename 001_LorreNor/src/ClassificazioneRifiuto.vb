@@ -39,14 +39,16 @@ Friend Class ClassificazioneRifiuto
 
         Dim DATI As DAO.Recordset = FunzioniDatabase.EseguiQuery(strSQL, 0)
 
+        Try
         If DATI.EOF Then
             Esiste = False
         Else
             Me.LeggiDati(DATI)
             Esiste = True
         End If
-
+        Finally
         DATI.Close()
+        End Try
     End Function
 
     Public Sub LeggiDati(ByRef DATIDB As DAO.Recordset)
