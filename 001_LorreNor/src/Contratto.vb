@@ -237,7 +237,11 @@ Public Class Contratto
             ' New rows get IDs of -100 or below, based on the last two digits of the existing
             ' keys. For keys 57 and -101, the values are 57 and 1, the maximum is 57, and the
             ' result is -158.
-            Return -100 - ((From s In m_ScadenzeRitiro Select Math.Abs(s.Value.RowID Mod 100)).Max + 1)
+            Dim newID As Integer = -100 - ((From s In m_ScadenzeRitiro Select Math.Abs(s.Value.RowID Mod 100)).Max + 1)
+            Do While m_ScadenzeRitiro.ContainsKey(newID)
+                newID -= 1
+            Loop
+            Return newID
         Else
             Return -100
         End If
@@ -272,7 +276,8 @@ Public Class Contratto
 
         ' Dates are written as yyyy/MM/dd inside the # literals. The contract's own ID is excluded
         ' so it is not compared with itself.
-        sSql1 = String.Format(sSql1, "CONTRATTI_T", Me.m_idULTitolare, Me.m_idULCliente, Me.m_DataContratto.ToString("yyyy/MM/dd"), Me.m_DataScadenza.ToString("yyyy/MM/dd"), Me.m_IDContratto)
+        Dim dataFine As Date = If(Me.m_DataScadenza = Date.MinValue, Date.MaxValue, Me.m_DataScadenza)
+        sSql1 = String.Format(sSql1, "CONTRATTI_T", Me.m_idULTitolare, Me.m_idULCliente, Me.m_DataContratto.ToString("yyyy/MM/dd"), dataFine.ToString("yyyy/MM/dd"), Me.m_IDContratto)
 
         Dim rsContratto As DAO.Recordset = VariabiliCostanti.FunzioniDatabase.EseguiQuery(sSql1)
 
