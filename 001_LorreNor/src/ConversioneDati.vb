@@ -39,8 +39,8 @@ Friend Class ConversioneDati
     End Sub
 
     ''' <summary>
-    ''' Runs the whole transfer in one pass. Only opening the database is guarded; any error after
-    ''' that is not trapped here.
+    ''' Runs the whole transfer in one pass. Any error after opening the database closes it and
+    ''' its recordsets, restores the cursor and is then passed on to the caller.
     ''' </summary>
     Private Sub Conferma_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Conferma.Click
         Dim DbAmbiente As DAO.Database
@@ -65,7 +65,7 @@ Friend Class ConversioneDati
             MsgBox("Non è possibile aprire il database selezionato, l'operazione di trasferimento dati verrà interrotta !", MsgBoxStyle.Critical, Me.Text)
             Exit Sub
         End If
-        On Error GoTo 0
+        On Error GoTo ErroreTrasferimento
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
@@ -242,6 +242,19 @@ Friend Class ConversioneDati
         MsgBox("Il trasferimento dei dati si è concluso con successo !", MsgBoxStyle.Exclamation, Me.Text)
         System.Windows.Forms.Cursor.Current = Cursors.Default
         Me.Close()
+        Exit Sub
+
+ErroreTrasferimento:
+        Dim ErroreOriginale As System.Exception = Err.GetException()
+        On Error GoTo -1
+        On Error Resume Next
+        If Not RsRappresentanti Is Nothing Then RsRappresentanti.Close()
+        If Not RsUl Is Nothing Then RsUl.Close()
+        If Not TsAziende Is Nothing Then TsAziende.Close()
+        If Not DbAmbiente Is Nothing Then DbAmbiente.Close()
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+        On Error GoTo 0
+        Throw ErroreOriginale
     End Sub
 
 End Class
