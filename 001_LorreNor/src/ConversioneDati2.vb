@@ -52,7 +52,7 @@ Friend Class ConversioneDati2
 			Exit Sub
 		End If
 		
-		On Error GoTo 0
+		On Error GoTo ErroreTrasferimento
 		System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 		
 		TbRifiuti = DbInUso.OpenRecordset("Rifiuti", DAO.RecordsetTypeEnum.dbOpenTable)
@@ -178,6 +178,16 @@ Friend Class ConversioneDati2
 		
 		System.Windows.Forms.Cursor.Current = Cursors.Default
 		Me.Close()
+		Exit Sub
+		
+ErroreTrasferimento:
+		Dim DescrizioneErrore As String = Err.Description
+		On Error Resume Next
+		If Not IntegritaTB Is Nothing Then IntegritaTB.Close()
+		If Not TbRifiuti Is Nothing Then TbRifiuti.Close()
+		DbInUso.Close()
+		System.Windows.Forms.Cursor.Current = Cursors.Default
+		MsgBox("Il trasferimento dei dati è stato interrotto: " & DescrizioneErrore, MsgBoxStyle.Critical, Me.Text)
 	End Sub
 	
 	Private Sub ConversioneDati2_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
