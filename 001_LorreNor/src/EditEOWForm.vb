@@ -59,9 +59,10 @@ Public Class EditEOWForm
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
 
+            If Not rst Is Nothing Then rst.Close()
             rst = Nothing
 
         End Try
@@ -75,9 +76,10 @@ Public Class EditEOWForm
     Private Function ValidateInput() As Boolean
 
         Dim boolReturn As Boolean = True
+        Dim decValue As Decimal
 
 
-        If Not IsNumeric(txtGiacenza.Text) Then
+        If Not Decimal.TryParse(txtGiacenza.Text, decValue) Then
             MessageBox.Show("Valore inatteso nel campo Giancenza Kg", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             boolReturn = False
         End If
@@ -95,6 +97,10 @@ Public Class EditEOWForm
 
 
         If item Is Nothing Then
+            If cmbMateriali.SelectedValue Is Nothing Then
+                MessageBox.Show("Selezionare un materiale", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
+            End If
             strSQL = "INSERT INTO tEndOfWaste (ID_Materiale, Quantita, Anno) VALUES({0},{1},{2})"
             ' Invariant culture keeps a dot as the decimal separator in the SQL text, so 12,5
             ' typed under an Italian locale becomes 12.5.
@@ -105,9 +111,10 @@ Public Class EditEOWForm
         End If
 
         Try
-            VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(strSQL)
+            If Not VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(strSQL) Then Exit Sub
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         Me.Close()
