@@ -93,9 +93,9 @@ Friend Class EsistenzaMagazzino
     Friend Sub ReadSerializedRiferimentiCarico(ByVal serializedRiferimentiCarico As String)
 
         If Not String.IsNullOrEmpty(serializedRiferimentiCarico) Then
-            ' Splits on a comma alone, so text written by the serializers below, joined with ", ",
-            ' gives items after the first that keep their leading space.
-            Me.RiferimentiCarico = serializedRiferimentiCarico.Split(",").ToList()
+            ' Splits on a comma and trims each item, so text written by the serializers below,
+            ' joined with ", ", reads back to the same items.
+            Me.RiferimentiCarico = serializedRiferimentiCarico.Split(",").Select(Function(s) s.Trim()).ToList()
         End If
 
     End Sub
@@ -103,7 +103,7 @@ Friend Class EsistenzaMagazzino
     Friend Sub ReadSerializedRiferimentiRegistroCarico(ByVal serializedRiferimentiRegistroCarico As String)
 
         If Not String.IsNullOrEmpty(serializedRiferimentiRegistroCarico) Then
-            Me.RiferimentiRegistroCarico = serializedRiferimentiRegistroCarico.Split(",").ToList()
+            Me.RiferimentiRegistroCarico = serializedRiferimentiRegistroCarico.Split(",").Select(Function(s) s.Trim()).ToList()
         End If
 
     End Sub
