@@ -55,14 +55,14 @@ Friend Class EsistenzeIniziali
 
         i = GetAnnoCompetenza()
 
-        ' When the competence year differs from the last one loaded, the chosen site and the list
-        ' are reset so stock from another year is not shown.
+        ' When the competence year differs from the last one loaded, the chosen site is reset so
+        ' stock from another year is not shown.
         If LoadedYear <> i Then
             LoadedYear = i
             SavRiferimento = 0
             Me.UnitàLocale.Text = String.Empty
-            Me.Elenco.Items.Clear()
         End If
+        Me.Elenco.Items.Clear()
 		
 		Call Sistema.PosizionaFinestra(Me, 0, 0, clsSistema.PosizioneForm.Centro)
         Rifiuti = FunzioniArchivi.ListaRifiuti()
@@ -85,6 +85,7 @@ Friend Class EsistenzeIniziali
             End If
         Next
 
+        If SavRiferimento <> 0 Then Call LeggiEsistenze()
         Rifiuti = Nothing
 		R = Nothing
 
