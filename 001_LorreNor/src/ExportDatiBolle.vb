@@ -92,7 +92,7 @@ Public Class ExportDatiBolle
     End Sub
 
     Private Sub cmdSelectUnitaLocale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectUnitaLocale.Click
-        selectedUL = New UnitàLocale()
+        Dim pickedUL As UnitàLocale = New UnitàLocale()
         ' The flag is set only while the search dialog is open.
         FunzioniArchivi.FiltroCessate = True
         RicercaUnitàLocali.Nuova = False
@@ -101,8 +101,9 @@ Public Class ExportDatiBolle
         ' An empty exchange value means no site was picked in the dialog. A non-empty value must
         ' fit in a Short.
         If Sistema.ScambioDati <> "" Then
-            selectedUL.Riferimento = CShort(Sistema.ScambioDati)
-            If selectedUL.Esiste Then
+            pickedUL.Riferimento = CShort(Sistema.ScambioDati)
+            If pickedUL.Esiste Then
+                selectedUL = pickedUL
                 txtUnitaLocale.Text = selectedUL.GetDescription(True)
                 If Not String.IsNullOrEmpty(txtDestPath.Text) Then
                     txtDestPath.Text = IO.Path.Combine(IO.Path.GetDirectoryName(txtDestPath.Text), String.Format("DatiBolle_{0}.csv", selectedUL.TipoAttivitaDecodificata))
@@ -147,7 +148,7 @@ Public Class ExportDatiBolle
         saveDialog = New OpenFileDialog
         With saveDialog
             .Title = "Impostare il percorso di esportazione delle Bolle"
-            .InitialDirectory = IIf(String.IsNullOrEmpty(txtDestPath.Text), Environment.GetFolderPath(Environment.SpecialFolder.MyComputer), txtDestPath.Text)
+            .InitialDirectory = If(String.IsNullOrEmpty(txtDestPath.Text), Environment.GetFolderPath(Environment.SpecialFolder.MyComputer), IO.Path.GetDirectoryName(txtDestPath.Text))
             .Filter = "CSV (*.csv)|*.csv|Tutti i file (*.*)|*.*"
             If selectedUL IsNot Nothing Then
                 .FileName = String.Format("DatiBolle_{0}.csv", selectedUL.TipoAttivitaDecodificata)
