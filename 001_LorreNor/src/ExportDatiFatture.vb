@@ -1,4 +1,5 @@
 Imports System.Text
+Imports System.Collections.Generic
 Imports DAO
 
 ''' <summary>
@@ -174,9 +175,10 @@ Public Class ExportDatiFatture
         Dim dlgExportFile As New SaveFileDialog
         Dim DestFile As String
         Dim sqlUlList As New StringBuilder
-        Dim rsDich As Recordset
+        Dim rsDich As Recordset = Nothing
 
         Dim recordAlreadyExists As Boolean = False
+        Dim movimentiDaRegistrare As New List(Of String)
 
 
         '
@@ -393,15 +395,15 @@ Public Class ExportDatiFatture
 
                     ' ExecuteScalar yields the text 'True' only when a log detail already exists.
                     ' On any other result Boolean.TryParse sets recordAlreadyExists to False, so
-                    ' the flag is reset on every row. This stops a forced export, or a movement
-                    ' with several rows, from writing duplicate details.
+                    ' the flag is reset on every row. This stops a forced export from writing
+                    ' duplicate details; the list below does the same for a movement with several
+                    ' rows.
                     Boolean.TryParse(VariabiliCostanti.FunzioniDatabase.ExecuteScalar(String.Format(sqlSelectCheck, annoContab, selectedUL.Riferimento, rsDich.Fields("NUMERO_MOVIMENTO").Value)), recordAlreadyExists)
 
-                    If Not recordAlreadyExists Then
-                        ' Details are written while rows are read, before the file is generated.
-                        ' If ToCSV or a later step fails, these movements stay logged and later
-                        ' exports skip them unless the already-exported box is ticked.
-                        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(String.Format(sqlInsertLogDetails, annoContab, selectedUL.Riferimento, rsDich.Fields("NUMERO_MOVIMENTO").Value))
+                    If Not recordAlreadyExists AndAlso Not movimentiDaRegistrare.Contains(rsDich.Fields("NUMERO_MOVIMENTO").Value.ToString()) Then
+                        ' Details are collected while rows are read and written only after the
+                        ' file has been generated.
+                        movimentiDaRegistrare.Add(rsDich.Fields("NUMERO_MOVIMENTO").Value.ToString())
                     End If
 
 
@@ -414,8 +416,12 @@ Public Class ExportDatiFatture
 
                 ' Genero il file
                 rsDich.Close()
+                rsDich = Nothing
                 ' The file uses a semicolon as the field separator.
-                objExport.ToCSV(dt, DestFile, ";", True)
+                If Not objExport.ToCSV(dt, DestFile, ";", True) Then Exit Sub
+                For Each idMovimento As String In movimentiDaRegistrare
+                    VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(String.Format(sqlInsertLogDetails, annoContab, selectedUL.Riferimento, idMovimento))
+                Next
                 ' The summary log entry is written only after the file has been generated.
                 sqlInsertLog = String.Format(sqlInsertLog, selectedUL.Riferimento, Date.Now.ToString("yyyy/MM/dd HH:mm"), dtpStartDate.Value.ToString("yyyy/MM/dd"), dtpEndDate.Value.ToString("yyyy/MM/dd"))
                 VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(sqlInsertLog)
@@ -438,6 +444,7 @@ Public Class ExportDatiFatture
             cmdEsporta.Enabled = True
             Me.UseWaitCursor = False
             Me.Cursor = Cursors.Default
+            If rsDich IsNot Nothing Then rsDich.Close()
             rsDich = Nothing
         End Try
     End Sub
@@ -449,7 +456,7 @@ Public Class ExportDatiFatture
     Private Sub cmdSelectUnitaLocale_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSelectUnitaLocale.Click
         ' Ho bisogno di selezionare un'unità operativa per estrarre alcuni dati
         ' dell'azienda (es. intestazione, codice fiscale, ...)
-        selectedUL = New UnitàLocale ' Creo una unità locale di servizio
+        Dim nuovaUL As New UnitàLocale ' Creo una unità locale di servizio
 
         ' The shared archive filter is switched on only while the search dialog is open, and reset
         ' straight after it closes.
@@ -466,8 +473,9 @@ Public Class ExportDatiFatture
         ' The search returns its choice through the shared ScambioDati string, which is empty when
         ' nothing was chosen. Site ids must fit in a Short.
         If VariabiliCostanti.Sistema.ScambioDati <> "" Then 'se provengo dalla ricerca e ho trovato un ul 
-            selectedUL.Riferimento = CShort(VariabiliCostanti.Sistema.ScambioDati) 'carico l'ul
-            If selectedUL.Esiste Then 'Verifico che esista
+            nuovaUL.Riferimento = CShort(VariabiliCostanti.Sistema.ScambioDati) 'carico l'ul
+            If nuovaUL.Esiste Then 'Verifico che esista
+                selectedUL = nuovaUL
                 txtUnitaLocale.Text = selectedUL.NomeInsediamento & " - " & selectedUL.Indirizzo & " - " & selectedUL.Comune
             End If
         End If
@@ -478,9 +486,9 @@ Public Class ExportDatiFatture
         Dim dialog As New OpenFileDialog
         With dialog
             .Title = "Impostare il percorso di esportazione"
-            .InitialDirectory = IIf(String.IsNullOrEmpty(txtDestPath.Text),
+            .InitialDirectory = If(String.IsNullOrEmpty(txtDestPath.Text),
                                     Environment.GetFolderPath(Environment.SpecialFolder.MyComputer),
-                                    txtDestPath.Text)
+                                    IO.Path.GetDirectoryName(txtDestPath.Text))
             .Filter = "CSV (*.csv)|*.csv|Tutti i file (*.*)|*.*"
             .FileName = "DatiFatture.csv"
             .CheckPathExists = True

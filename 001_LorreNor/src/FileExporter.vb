@@ -6,7 +6,7 @@ Public Class FileExporter
     ''' Writes every row with no header line. Values are written as they are, without quoting, and
     ''' joined by the separator.
     ''' </summary>
-    Friend Sub ToCSV(ByVal data As DataTable, ByVal fileName As String, Optional ByVal separator As String = ";", Optional ByVal preserveLastSeparator As Boolean = False)
+    Friend Function ToCSV(ByVal data As DataTable, ByVal fileName As String, Optional ByVal separator As String = ";", Optional ByVal preserveLastSeparator As Boolean = False) As Boolean
         Dim outString As String
         Dim writer As System.IO.StreamWriter = Nothing
         Dim rowBuild As StringBuilder
@@ -35,6 +35,7 @@ Public Class FileExporter
                 End If
             Next
             writer.Flush()
+            ToCSV = True
         Catch ex As IO.IOException
             MessageBox.Show(ex.Message, "Errore nella creazione del file", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex2 As Exception
@@ -45,6 +46,6 @@ Public Class FileExporter
                 writer.Close()
             End If
         End Try
-    End Sub
+    End Function
 
 End Class
