@@ -26,6 +26,8 @@ Public Class FiltraOfferte
         RicercaUnitàLocali.Nuova = False
         RicercaUnitàLocali.ShowDialog()
 
+        textControl.Text = ""
+
         If Not Sistema.ScambioDati = "" Then
 
             unitaLocale.Riferimento = CShort(Sistema.ScambioDati)
