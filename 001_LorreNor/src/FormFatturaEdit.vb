@@ -74,9 +74,9 @@ Public Class FormFatturaEdit
         ' When the editor's Save returns False, neither Details nor the list is touched.
         If Not Me.ucDatiRigaEditor.Save() Then Exit Sub
         Dim dr As FatturaDataRow = Me.ucDatiRigaEditor.DataRow
-        ' Only a row with a positive RowID, one already in Details, is replaced under its own key.
+        ' A row whose RowID is already a key in Details is replaced under its own key.
         ' Any other row is treated as new.
-        If dr.RowID > 0 Then
+        If m_Fattura.Details.ContainsKey(dr.RowID) Then
             m_Fattura.Details(dr.RowID) = dr
         Else
             ' A row not yet saved to the database gets a negative key built from the detail count.
@@ -252,6 +252,12 @@ Public Class FormFatturaEdit
     End Function
 
     Private Sub cmdOK_Click(sender As System.Object, e As System.EventArgs) Handles cmdOK.Click
+        Dim sconto As Decimal
+        Dim aliquotaIVA As Decimal
+        If Not Decimal.TryParse(Me.txtSconto.Text, sconto) OrElse Not Decimal.TryParse(Me.txtAliquotaIVA.Text, aliquotaIVA) Then
+            MessageBox.Show("Valore non valido per sconto o aliquota IVA.")
+            Exit Sub
+        End If
         ' Rimuove come dettaglio tutto ciò che viene deselezionato.
         For Each item As ListViewItem In Me.lvDettaglioFattura.Items
             ' Any row the user has unchecked is removed from the invoice here, before the new
@@ -263,8 +269,8 @@ Public Class FormFatturaEdit
         Next
         m_Fattura.Data = dtpDataFattura.Value
         ' Aggiunta dello sconto sui totali.
-        m_Fattura.Sconto = CDec(Me.txtSconto.Text)
-        m_Fattura.AliquotaIVA = CDec(Me.txtAliquotaIVA.Text)
+        m_Fattura.Sconto = sconto
+        m_Fattura.AliquotaIVA = aliquotaIVA
         m_Fattura.SaveToDB()
         ' The whole form is rebound from m_Fattura, so the lists show the saved state.
         LoadData()
@@ -293,6 +299,9 @@ Public Class FormFatturaEdit
             ' -100 and -101 give 0 and 1, so the new key is -102. An existing key of 57 would give
             ' -158.
             m_CurrentScadenza.RowID = -100 - (m_Fattura.ScadenzePagamento.Max(Function(s) Math.Abs(s.Value.RowID Mod 100)) + 1)
+            Do While m_Fattura.ScadenzePagamento.ContainsKey(m_CurrentScadenza.RowID)
+                m_CurrentScadenza.RowID -= 1
+            Loop
         Else
             m_CurrentScadenza.RowID = -100
         End If
