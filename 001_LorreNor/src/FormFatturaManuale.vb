@@ -90,7 +90,7 @@ Public Class FormFatturaManuale
         ' Also fires when LoadClienti binds the DataSource, so the first client's contracts load
         ' without a user selection.
         LoadContrattiCliente(CInt(cmbUnitaLocaleCliente.SelectedValue))
-        cmbRiferimentoContratto.Enabled = True
+        cmbRiferimentoContratto.Enabled = (cmbRiferimentoContratto.Items.Count > 0)
     End Sub
 
 
@@ -140,6 +140,7 @@ Public Class FormFatturaManuale
                     End If
                     rsContratto.MoveNext()
                 End While
+                rsContratto.Close()
             Next
 
             If dt.Rows.Count > 0 Then
@@ -148,6 +149,7 @@ Public Class FormFatturaManuale
                 cmbRiferimentoContratto.DataSource = dt
                 cmbRiferimentoContratto.Refresh()
             Else
+                cmbRiferimentoContratto.DataSource = Nothing
                 MessageBox.Show("Nessun contratto per l'azienda selezionata.", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
@@ -327,6 +329,7 @@ Public Class FormFatturaManuale
         ' Se un contratto non esiste->errore e rollback
         ' Inserisco il dettaglio fattura che ha le info su contratto, numero documento e data inizio smaltimento
         Dim idFattura As Integer
+        Dim salvata As Boolean = False
         Try
             ' IsManual = -1 is the Access/DAO value for True. StartDate and EndDate are both set
             ' to the invoice date.
@@ -384,6 +387,7 @@ Public Class FormFatturaManuale
             sql = "UPDATE Fatture_T SET Imponibile = {0}, Totale = {1} WHERE Fatture_T.Numero = {2} AND Fatture_T.Anno = {3}"
             sql = String.Format(sql, dbHelper.DecimalToDbNumberString(TotaleImponibile), dbHelper.DecimalToDbNumberString(TotaleIvato), progressivoFattura, AnnoComp)
             VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(sql)
+            salvata = True
 
             UpdateCounter()
             'apertura dettaglio fattura appena salvata
@@ -396,6 +400,10 @@ Public Class FormFatturaManuale
             fe.ShowDialog()
 
         Catch ex As Exception
+            If salvata Then
+                MessageBox.Show("Fattura salvata. Errore successivo: " & ex.Message, "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
             Dim sqlDeleteCitazione As String
             Dim sqlDeleteFatturaManuale As String
             Dim sqlDeleteFatturaContratto As String
@@ -412,6 +420,7 @@ Public Class FormFatturaManuale
             VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(sqlDeleteCitazione)
             VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(sqlDeleteFatturaManuale)
             VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(sqlDeleteFatturaContratto)
+            MessageBox.Show("Impossibile salvare la fattura. " & ex.Message, "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
