@@ -64,6 +64,8 @@ Public Class FormFatture
             rs.MoveNext()
         Loop
 
+        rs.Close()
+
         dgvHeader.DataSource = dt
         dgvHeader.Refresh()
 
@@ -118,7 +120,11 @@ Public Class FormFatture
                 ' riabbina al grid
                 dgvDetails.DataSource = dt
                 dgvDetails.Refresh()
+            Else
+                dgvDetails.DataSource = Nothing
+                dgvDetails.Refresh()
             End If
+            rs.Close()
 
         End If
     End Sub
@@ -212,7 +218,11 @@ Public Class FormFatture
             FunzioniDatabase.EseguiQueryNoRs(SQLstr)
             FunzioniDatabase.EseguiQueryNoRs(SQLstrC)
 
-            LoadData()
+            If m_filterBuilder IsNot Nothing AndAlso Not String.IsNullOrEmpty(m_filterBuilder.Filter) Then
+                LoadData(m_filterBuilder.Filter)
+            Else
+                LoadData()
+            End If
         End If
     End Sub
 
