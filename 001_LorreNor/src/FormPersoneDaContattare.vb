@@ -51,7 +51,7 @@ Public Class FormPersoneDaContattare
         ' currentContact is set only by double-clicking a row, so Edit does nothing before that.
         If currentContact Is Nothing Then Exit Sub
 
-        Dim currentLVItem As New ListViewItem
+        Dim currentLVItem As ListViewItem = Nothing
 
         ' The selected row is tried first, else all rows are scanned; if several share a
         ' DisplayName, the last one wins.
@@ -64,6 +64,8 @@ Public Class FormPersoneDaContattare
                 End If
             Next
         End If
+
+        If currentLVItem Is Nothing Then Exit Sub
 
         ' This changes the Persona held in the Tag, so the edit stays even after Cancel.
         currentContact.Nome = txtNome.Text
