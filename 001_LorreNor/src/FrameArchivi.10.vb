@@ -44,7 +44,7 @@ Partial Friend Class FrameArchivi
                     ",Sum([RIGHE_MOVIMENTI].[PESO_VERIFICA_DESTINO]) AS TotDestino " & _
                     "FROM REGISTRI INNER JOIN RIGHE_MOVIMENTI ON (REGISTRI.ANNO = RIGHE_MOVIMENTI.ANNO) " & _
                     "AND (REGISTRI.NUMERO_MOVIMENTO = RIGHE_MOVIMENTI.NUMERO_MOVIMENTO) AND (REGISTRI.NUMERO_RIGA = RIGHE_MOVIMENTI.NUMERO_RIGA)  " & _
-                    "WHERE RIGHE_MOVIMENTI.FormularioAnnullato=0 " & _
+                    "WHERE RIGHE_MOVIMENTI.FormularioAnnullato=0 AND REGISTRI.ANNO = " & GetAnnoCompetenza() & " " & _
                     "GROUP BY REGISTRI.UNITA_LOCALE, REGISTRI.CARICO, RIGHE_MOVIMENTI.RIFIUTO " & _
                     "HAVING (((REGISTRI.UNITA_LOCALE)=" & FunzioniDatabase.NumeroSQL(NumUnità) & " ) AND ((REGISTRI.CARICO)=-1) AND ((RIGHE_MOVIMENTI.RIFIUTO)=" & FunzioniDatabase.NumeroSQL(Rifiuto) & "));"
         ' Loads are register rows with CARICO true, which Jet stores as -1. The GROUP BY and
@@ -65,7 +65,7 @@ Partial Friend Class FrameArchivi
         ",Sum([RIGHE_MOVIMENTI].[PESO_VERIFICA_DESTINO]) AS TotDestino " & _
         "FROM REGISTRI INNER JOIN RIGHE_MOVIMENTI ON (REGISTRI.ANNO = RIGHE_MOVIMENTI.ANNO) " & _
         "AND (REGISTRI.NUMERO_MOVIMENTO = RIGHE_MOVIMENTI.NUMERO_MOVIMENTO) AND (REGISTRI.NUMERO_RIGA = RIGHE_MOVIMENTI.NUMERO_RIGA)  " & _
-        "WHERE RIGHE_MOVIMENTI.FormularioAnnullato=0 "
+        "WHERE RIGHE_MOVIMENTI.FormularioAnnullato=0 AND REGISTRI.ANNO = " & GetAnnoCompetenza() & " "
 
         ' Only the unload sums honour the exclusion, so loads from the same movement still count.
         ' The value -1 means nothing is excluded.
