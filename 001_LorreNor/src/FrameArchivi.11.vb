@@ -13,22 +13,24 @@ Friend Partial Class FrameArchivi
     Private Sub RicalcolaGiacenzeMovMagAllaData(ByRef Anno As String, Optional ByRef Periodo As Object = Nothing)
         Dim DataInizialeSQL, DataFinaleSQL As String
         Dim Quantita As New Collection
+        Dim TabWRKQuantita As DAO.Recordset = Nothing
+        Dim RstStatoIdentificativoRifiuto As DAO.Recordset = Nothing
         On Error GoTo ErrHandler
 
         VariabiliCostanti.FunzioniDatabase.InizioTransazione()
 
         With VariabiliCostanti.FunzioniDatabase
-            Dim TabWRKQuantita As DAO.Recordset = .ApriTabella("WRK_QUANTITA")
+            TabWRKQuantita = .ApriTabella("WRK_QUANTITA")
             TabWRKQuantita.Index = "PrimaryKey"
             Dim SQL As String
-            Dim RstStatoIdentificativoRifiuto As DAO.Recordset
             Dim Filtro As String = String.Empty
             If Not String.IsNullOrEmpty(Periodo) Then
                 Dim DataDa, DataA As String
                 ' Periodo is read as "from-to". The text before the first "-" is the start date,
-                ' and an empty start leaves the date range out.
+                ' and an empty start is 1 January of Anno, so nothing is subtracted.
                 DataDa = Trim(Microsoft.VisualBasic.Left(Periodo, InStr(Periodo, "-") - 1))
                 DataA = Trim(Microsoft.VisualBasic.Mid(Periodo, InStr(Periodo, "-") + 1))
+                If DataDa = "" Then DataDa = "01/01/" & CInt(Anno)
                 If DataDa <> "" Then
                     ' The upper bound is strict, so movements on the start date itself are not
                     ' subtracted. The lower bound is 1 January of Anno. Dates go out as
@@ -109,6 +111,16 @@ Friend Partial Class FrameArchivi
 ErrHandler:
 
         VariabiliCostanti.FunzioniDatabase.GestioneErrore(True)
+        ChiudiRecordset(RstStatoIdentificativoRifiuto)
+        ChiudiRecordset(TabWRKQuantita)
+    End Sub
+
+    Private Sub ChiudiRecordset(ByVal rst As DAO.Recordset)
+        If rst Is Nothing Then Exit Sub
+        Try
+            rst.Close()
+        Catch
+        End Try
     End Sub
 
     Public Function GetMagazzinoEOW() As DAO.Recordset
