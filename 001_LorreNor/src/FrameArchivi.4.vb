@@ -122,6 +122,7 @@ Partial Friend Class FrameArchivi
 
 		'carico il recordset
 		rscModuloV3 = FunzioniDatabase.EseguiQuery(strQuery, 0)
+		Try
 
 		'aggiorno l'array con dati stampabili
 		m_UnitaLocale = New UnitàLocale()
@@ -240,6 +241,7 @@ Partial Friend Class FrameArchivi
 					Catch eNotExist As Exception
 						localeProduttore = New UnitàLocale(contatore)
 						ListaULinv3.Add(contatore, localeProduttore)
+						If Not ListaAziende.ContainsKey(localeProduttore.Azienda) Then ListaAziende.Add(localeProduttore.Azienda, localeProduttore.GetAzienda)
 					End Try
 					If Not localeProduttore Is Nothing Then
 						mRegistro.Produttore = localeProduttore.NomeInsediamento
@@ -264,6 +266,7 @@ Partial Friend Class FrameArchivi
 					Catch eNotExist As Exception
 						localeTrasportatore = New UnitàLocale(contatore)
 						ListaULinv3.Add(contatore, localeTrasportatore)
+						If Not ListaAziende.ContainsKey(localeTrasportatore.Azienda) Then ListaAziende.Add(localeTrasportatore.Azienda, localeTrasportatore.GetAzienda)
 					End Try
 					If Not localeTrasportatore Is Nothing Then
 						mRegistro.Trasportatore = localeTrasportatore.NomeInsediamento
@@ -282,6 +285,7 @@ Partial Friend Class FrameArchivi
 					Catch eNotExist As Exception
 						localeDestinatario = New UnitàLocale(contatore)
 						ListaULinv3.Add(contatore, localeDestinatario)
+						If Not ListaAziende.ContainsKey(localeDestinatario.Azienda) Then ListaAziende.Add(localeDestinatario.Azienda, localeDestinatario.GetAzienda)
 					End Try
 					If Not localeDestinatario Is Nothing Then
 						mRegistro.Destinatario = localeDestinatario.NomeInsediamento
@@ -301,6 +305,7 @@ Partial Friend Class FrameArchivi
 					Catch eNotExist As Exception
 						localeIntermediario = New UnitàLocale(contatore)
 						ListaULinv3.Add(contatore, localeIntermediario)
+						If Not ListaAziende.ContainsKey(localeIntermediario.Azienda) Then ListaAziende.Add(localeIntermediario.Azienda, localeIntermediario.GetAzienda)
 					End Try
 					If Not localeIntermediario Is Nothing Then
 						mRegistro.Intermediario = localeIntermediario.NomeInsediamento
@@ -408,7 +413,9 @@ Partial Friend Class FrameArchivi
 		End If
 
 		m_UnitaLocale = Nothing
-		rscModuloV3.Close()
+		Finally
+			rscModuloV3.Close()
+		End Try
 
 		Return result
 
