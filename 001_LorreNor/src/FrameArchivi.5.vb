@@ -38,6 +38,7 @@ Partial Friend Class FrameArchivi
             Carico = Nothing
             Registro1.MoveNext()
         End While
+        Registro1.Close()
 
         NumeroRegistro = InizioRegistro
 
