@@ -370,10 +370,12 @@ errore:
         RS = VariabiliCostanti.FunzioniDatabase.EseguiQuery(sqlQuery)
 
         Do While Not RS.EOF
-            Dim Ul As New UnitàLocale(Integer.Parse(RS.Fields("ID").Value))
+            If Not IsDBNull(RS.Fields("ID").Value) Then
+                Dim Ul As New UnitàLocale(Integer.Parse(RS.Fields("ID").Value))
 
-            Dizionario.Add(Ul.Riferimento, Ul)
-            Ul = Nothing
+                Dizionario.Add(Ul.Riferimento, Ul)
+                Ul = Nothing
+            End If
             RS.MoveNext()
         Loop
 
