@@ -117,6 +117,7 @@ Partial Friend Class FrameArchivi
         FunzioniDatabase.EseguiQueryNoRs(query)
         query = String.Format("DELETE * FROM MAGAZZINO_T {0}", str)
         FunzioniDatabase.EseguiQueryNoRs(query)
+        Return True
 
     End Function
 
@@ -572,7 +573,7 @@ Partial Friend Class FrameArchivi
                 Case 2 ' tonnellate
                     ConvertiQuantità = Quantità * 1000
                 Case 3, 4 ' densità in litri
-                    If IsDBNull(Quantità1) Then
+                    If Quantità1 = 0 Then
                         ConvertiQuantità = Rifiuto.QuantitàAlternativa1(Quantità)
                     Else
                         ConvertiQuantità = Quantità1
