@@ -15,8 +15,8 @@ Friend Class FrameDatabase
 
     ''' <summary>
     ''' TransactionCounter goes up by one in InizioTransazione. It goes down by one only when
-    ''' FineTransazione commits or RollbackTransazione rolls back; GestioneErrore rolls back
-    ''' without changing it. After a commit, IsInTransaction stays True while the counter is
+    ''' FineTransazione commits or RollbackTransazione or GestioneErrore rolls back. After a
+    ''' commit, IsInTransaction stays True while the counter is
     ''' above zero, but RollbackTransazione always sets it to False.
     ''' </summary>
     Public TransactionCounter As Integer
@@ -163,19 +163,29 @@ Friend Class FrameDatabase
 ' GestioneErrore(True) rolls back without a message when no transaction is active and leaves
 ' TransactionCounter unchanged.
 LocalError:
+        ChiudiRecordset(RsQt)
+        ChiudiRecordset(RsLavoro)
         VariabiliCostanti.FunzioniDatabase.GestioneErrore(True)
+    End Sub
+
+    Private Sub ChiudiRecordset(ByVal Rs As DAO.Recordset)
+        If Rs Is Nothing Then Exit Sub
+        Try
+            Rs.Close()
+        Catch ex As Exception
+        End Try
     End Sub
 
     ''' <summary>
     ''' Deletes the initial stock of year Anno only for sites whose stock is not locked.
-    ''' EseguiQueryNoRs reports SQL errors itself and returns False instead of raising; its
-    ''' result is not checked here.
+    ''' EseguiQueryNoRs reports SQL errors itself and returns False instead of raising; a False
+    ''' result is returned to the caller.
     ''' </summary>
     Public Function DeleteGiacenze(ByVal Anno As Short) As Boolean
         Try
             'Elimina record da esitenze iniziali non bloccate
             Dim s As String = String.Format("DELETE E.* FROM ESISTENZE_INIZIALI AS E INNER JOIN UNITA_LOCALI AS U  ON E.UNITA_LOCALE = U.RIFERIMENTO  WHERE E.ANNO = {0} AND U.IsGiacenzaLocked = 0", Anno)
-            VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(s)
+            If Not VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(s) Then Return False
 
 
             Return True
@@ -220,7 +230,7 @@ LocalError:
             RsQt.Close()
             Return True
         Catch exc As Exception
-            Dim ex As Runtime.InteropServices.COMException = exc
+            Dim ex As Runtime.InteropServices.COMException = If(TryCast(exc, Runtime.InteropServices.COMException), New Runtime.InteropServices.COMException(exc.Message, exc))
             ' The two codes handled get a message asking the user to retry. Any other code
             ' shows up to 700 characters of the stack trace.
             If ex.ErrorCode = -2146824868 Then
@@ -322,29 +332,29 @@ LocalError:
 
         '**** Modifiche alla Tabella RIGHE_MOVIMENTI
         Dati = Db.TableDefs("RIGHE_MOVIMENTI")
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "Articolo_13" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
 
         Dati = Db.TableDefs("RIGHE_MOVIMENTI")
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "QUANTITA_1" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "QUANTITA_2" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "PESO_VERIFICA_DESTINO" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
 
-        Dati = Nothing
+        Dati = New DAO.TableDefClass()
         ' This first form of ESISTENZE_INIZIALI is keyed by site and waste only.
         ' AggiornaVersione3 later replaces that key with one led by ANNO.
         Dati.Name = "ESISTENZE_INIZIALI"
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "UNITA_LOCALE" : Campi.Type = DAO.DataTypeEnum.dbInteger : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "RIFIUTO" : Campi.Type = DAO.DataTypeEnum.dbInteger : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "QUANTITA" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
 
-        Indici = Nothing
+        Indici = New DAO.IndexClass()
         Indici.Name = "PrimaryKey"
         Indici.Fields = "+UNITA_LOCALE;+RIFIUTO"
         Indici.Primary = True
@@ -355,12 +365,12 @@ LocalError:
 
         Dati = Db.TableDefs("RIFIUTI")
         Dati.Fields.Delete("CLASSE_PERICOLO")
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "CLASSE_PERICOLO" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 30 : Dati.Fields.Append(Campi)
 
         Dati = Db.TableDefs("RIGHE_MOVIMENTI")
         Dati.Fields.Delete("CLASSE_PERICOLO")
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "CLASSE_PERICOLO" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 30 : Dati.Fields.Append(Campi)
 
         VariabiliCostanti.FunzioniParametri.ScriviParametro("VERSIONEDB", 1, False)
@@ -386,13 +396,13 @@ LocalError:
 
         'Modifiche e aggiunte su righe movimenti
         Dati = Db.TableDefs("RIGHE_MOVIMENTI")
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "Articolo_13" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "4Copia" : Campi.Type = DAO.DataTypeEnum.dbInteger : Dati.Fields.Append(Campi)
 
         Dati = Db.TableDefs("AZIENDE")
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "IDAlbo" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
 
         VariabiliCostanti.FunzioniParametri.ScriviParametro("VERSIONEDB", 2, False)
@@ -441,21 +451,21 @@ LocalError:
         'Modifiche e aggiunte su testata movimenti documenti
         Dati = Db.TableDefs("TESTATA_MOVIMENTI")
 
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "ANNO" : Campi.Type = DAO.DataTypeEnum.dbLong : Dati.Fields.Append(Campi)
 
         ' AggiornaTabellaTestataMovimenti shows its own message on failure, so the GoTo skips
         ' the LocalError message and goes straight to the rollback.
         If Not (AggiornaTabellaTestataMovimenti()) Then GoTo GestioneErrore
 
-        Indici = Nothing
+        Indici = New DAO.IndexClass()
         Indici.Name = "PrimaryKey"
         Indici.Fields = "+ANNO;+NUMERO_MOVIMENTO"
         Indici.Primary = True
         Indici.Unique = True
         Dati.Indexes.Append(Indici)
 
-        Indici = Nothing
+        Indici = New DAO.IndexClass()
         Indici.Name = "RiferimentoTipologia"
         Indici.Fields = "+ANNO;+TIPO_MOVIMENTO;+NUMERO_MOVIMENTO"
         Indici.Primary = False
@@ -465,11 +475,11 @@ LocalError:
         'Modifiche e aggiunte su righe movimenti
         Dati = Db.TableDefs("RIGHE_MOVIMENTI")
 
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "ANNO" : Campi.Type = DAO.DataTypeEnum.dbLong : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "BAS_CODE" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 5 : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "CEE_CODE" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 10 : Dati.Fields.Append(Campi)
 
 
@@ -477,7 +487,7 @@ LocalError:
         ' header table having been filled in the step above.
         If Not (AggiornaTabellaRigheMovimenti()) Then GoTo GestioneErrore
 
-        Indici = Nothing
+        Indici = New DAO.IndexClass()
         Indici.Name = "PrimaryKey"
         Indici.Fields = "+ANNO;+NUMERO_MOVIMENTO;+NUMERO_RIGA"
         Indici.Primary = True
@@ -487,12 +497,12 @@ LocalError:
         'Modifiche e aggiunte su Esistenze iniziali
         Dati = Db.TableDefs("ESISTENZE_INIZIALI")
 
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "ANNO" : Campi.Type = DAO.DataTypeEnum.dbLong : Dati.Fields.Append(Campi)
 
         If Not (AggiornaTabellaEsistenzeIniziali()) Then GoTo GestioneErrore
 
-        Indici = Nothing
+        Indici = New DAO.IndexClass()
         Indici.Name = "PrimaryKey"
         Indici.Fields = "+ANNO;+UNITA_LOCALE;+RIFIUTO"
         Indici.Primary = True
@@ -502,12 +512,12 @@ LocalError:
         'Modifiche e aggiunte su Registri
         Dati = Db.TableDefs("REGISTRI")
 
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "ANNO" : Campi.Type = DAO.DataTypeEnum.dbLong : Dati.Fields.Append(Campi)
 
         If Not (AggiornaTabellaRegistri()) Then GoTo GestioneErrore
 
-        Indici = Nothing
+        Indici = New DAO.IndexClass()
         Indici.Name = "RiferimentoMovimento"
         Indici.Fields = "+ANNO;+NUMERO_MOVIMENTO;+NUMERO_RIGA"
         Indici.Primary = False
@@ -523,12 +533,12 @@ LocalError:
         'Nuovo campo in aziende
         Dati = Db.TableDefs("AZIENDE")
 
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "AUTO_CALC" : Campi.Type = DAO.DataTypeEnum.dbBoolean : Dati.Fields.Append(Campi)
 
         'Nuovo indice su Codici Recupero
         Dati = Db.TableDefs("CODICI_RECUPERO")
-        Indici = Nothing
+        Indici = New DAO.IndexClass()
         Indici.Name = "Codice"
         Indici.Fields = "+CODICE"
         Indici.Primary = False
@@ -537,7 +547,7 @@ LocalError:
 
         'Nuovo indice su Codici Smaltimenti
         Dati = Db.TableDefs("CODICI_SMALTIMENTO")
-        Indici = Nothing
+        Indici = New DAO.IndexClass()
         Indici.Name = "Codice"
         Indici.Fields = "+CODICE"
         Indici.Primary = False
@@ -584,29 +594,29 @@ GestioneErrore:
 
         Dati = Db.TableDefs("AZIENDE")
 
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "ST_REG" : Campi.Type = DAO.DataTypeEnum.dbBoolean : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "CESSATA" : Campi.Type = DAO.DataTypeEnum.dbBoolean : Dati.Fields.Append(Campi)
 
         'Modifiche e aggiunte su Unita Locali
         Dati = Db.TableDefs("UNITA_LOCALI")
 
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "ALBO_TRASPORTO" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 50 : Campi.AllowZeroLength = True : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "EMAIL" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 100 : Campi.AllowZeroLength = True : Dati.Fields.Append(Campi)
 
         'Modifiche e aggiunte su righe movimenti
         Dati = Db.TableDefs("RIGHE_MOVIMENTI")
 
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "NUMERO_AUTORIZZAZIONE_T" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 20 : Campi.AllowZeroLength = True : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "DATA_INIZIO_VALIDITA_T" : Campi.Type = DAO.DataTypeEnum.dbDate : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "NUMERO_AUTORIZZAZIONE_D" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 20 : Campi.AllowZeroLength = True : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "DATA_INIZIO_VALIDITA_D" : Campi.Type = DAO.DataTypeEnum.dbDate : Dati.Fields.Append(Campi)
 
         'Modifiche e aggiunte su righe movimenti _STORICO
@@ -614,23 +624,23 @@ GestioneErrore:
 
         ' The same four columns go on RIGHE_MOVIMENTI_STORICO so the SELECT * copies in
         ' CambioAnnoCompetenza keep matching.
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "NUMERO_AUTORIZZAZIONE_T" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 20 : Campi.AllowZeroLength = True : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "DATA_INIZIO_VALIDITA_T" : Campi.Type = DAO.DataTypeEnum.dbDate : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "NUMERO_AUTORIZZAZIONE_D" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 20 : Campi.AllowZeroLength = True : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "DATA_INIZIO_VALIDITA_D" : Campi.Type = DAO.DataTypeEnum.dbDate : Dati.Fields.Append(Campi)
 
         'Modifiche e aggiunte su comuni
         Dati = Db.TableDefs("COMUNI")
 
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "CodiceRegione" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 2 : Campi.AllowZeroLength = True : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "CodiceProvincia" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 3 : Campi.AllowZeroLength = True : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "CodiceComune" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 3 : Campi.AllowZeroLength = True : Dati.Fields.Append(Campi)
 
         ' COMUNI and PROVINCIE are reloaded after the new columns are added, so the copied
@@ -709,7 +719,7 @@ LocalError:
             ' The Refresh after each change makes the Fields collection reflect the rename
             ' before the next step uses the name NOTE again.
             Campi.Name = "NOTE_OLD" : Dati.Fields.Refresh()
-            Campi = Nothing
+            Campi = New DAO.FieldClass()
             Campi.Name = "NOTE" : Campi.Type = DAO.DataTypeEnum.dbText : Campi.Size = 250 : Dati.Fields.Append(Campi) : Dati.Fields.Refresh()
             Dim strSQL As String = "UPDATE RIGHE_MOVIMENTI SET RIGHE_MOVIMENTI.NOTE = RIGHE_MOVIMENTI.NOTE_OLD"
             Db.Execute(strSQL, DAO.RecordsetOptionEnum.dbSeeChanges) : Dati.Fields.Delete("NOTE_OLD") : Dati.Fields.Refresh()
@@ -792,8 +802,8 @@ SkipUpdate:
     End Function
 
     ''' <summary>
-    ''' Rolls back one transaction level. Unlike RollbackTransazione, it leaves
-    ''' TransactionCounter and IsInTransaction unchanged and does not raise.
+    ''' Rolls back one transaction level; a successful rollback decrements TransactionCounter.
+    ''' Unlike RollbackTransazione, it does not raise.
     ''' </summary>
     Public Sub GestioneErrore(Optional ByVal Silent As Boolean = False)
         Dim logSource As String = "FrameDatabase.GestioneErrore"
@@ -803,6 +813,8 @@ SkipUpdate:
                    "Contattare il supporto tecnico."
         Try
             DAODBEngine_definst.Rollback()
+            TransactionCounter -= 1
+            IsInTransaction = TransactionCounter > 0
         Catch ex As Runtime.InteropServices.COMException
             ' Only this error code can be silenced by Silent. Every other COM failure always
             ' shows a message.
@@ -1014,6 +1026,7 @@ GestisciErrore:
             End If
         End If
 
+        Rs.Close()
         Return Nothing
     End Function
 
@@ -1031,11 +1044,14 @@ GestisciErrore:
 
         Try
             Dim cmd As OleDbCommand
-            Dim connection As New OleDbConnection(connectionString)
-            cmd = New OleDbCommand(cmdText, connection)
-            connection.Open()
-            Dim dataAdapter As New OleDbDataAdapter(cmd)
-            dataAdapter.Fill(tempTable)
+            Using connection As New OleDbConnection(connectionString)
+                cmd = New OleDbCommand(cmdText, connection)
+                connection.Open()
+                Using dataAdapter As New OleDbDataAdapter(cmd)
+                    dataAdapter.Fill(tempTable)
+                End Using
+                cmd.Dispose()
+            End Using
 
         Catch ex As Exception
             dv.Log.Logger.WriteLog(ex)
@@ -1058,25 +1074,26 @@ GestisciErrore:
         Dim dList As New List(Of Object)
 
         Try
-            Dim connection As New OleDbConnection(connectionString)
+            Using connection As New OleDbConnection(connectionString)
 
-            Dim cmd As New OleDbCommand(cmdText, connection)
-            connection.Open()
+                Dim cmd As New OleDbCommand(cmdText, connection)
+                connection.Open()
 
-            Dim dataAdapter As New OleDbDataAdapter(cmd)
-            dataAdapter.Fill(tempTable)
+                Dim dataAdapter As New OleDbDataAdapter(cmd)
+                dataAdapter.Fill(tempTable)
 
-            For Each r As DataRow In tempTable.Rows
-                dList.Add(r)
-            Next
-            tempTable.Dispose()
+                For Each r As DataRow In tempTable.Rows
+                    dList.Add(r)
+                Next
+                tempTable.Dispose()
 
-            dataAdapter.Dispose()
+                dataAdapter.Dispose()
 
-            connection.Close()
-            connection.Dispose()
+                connection.Close()
+                connection.Dispose()
 
-            Return dList
+                Return dList
+            End Using
 
         Catch ex As Exception
             dv.Log.Logger.WriteLog(ex)
@@ -1315,6 +1332,7 @@ LocalError:
 
         TempPassword = "<DB_PASSWORD>"
 
+        On Error Resume Next
         Db = DAODBEngine_definst.OpenDatabase(m_NomeDatabase, False, False, ";PWD=" & TempPassword)
 
 
@@ -1745,26 +1763,26 @@ LocalError:
 
         On Error GoTo LocalError
         '***** Creazione Tabella WRK_QUANTITA ***
-        Dati = Nothing
+        Dati = New DAO.TableDefClass()
         Dati.Name = "WRK_QUANTITA"
         'Descrizione del Record
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "UNITA_LOCALE" : Campi.Type = DAO.DataTypeEnum.dbInteger : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "RIFIUTO" : Campi.Type = DAO.DataTypeEnum.dbInteger : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "QTA_INIZIALE" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "QTA_CARICO" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "QTA_SCARICO" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "QTA_FINALE" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "QTA_RECUP" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
-        Campi = Nothing
+        Campi = New DAO.FieldClass()
         Campi.Name = "QTA_NONCER" : Campi.Type = DAO.DataTypeEnum.dbDouble : Dati.Fields.Append(Campi)
-        Indici = Nothing
+        Indici = New DAO.IndexClass()
         Indici.Name = "PrimaryKey"
         Indici.Fields = "+UNITA_LOCALE;+RIFIUTO"
         Indici.Primary = True
@@ -2021,7 +2039,7 @@ LocalError:
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("BASILEA")
         'Indice Primario Chiave Stringa Codice Basilea
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+BasCod" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2037,7 +2055,7 @@ LocalError:
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("CEE")
         'Indice Primario Chiave Stringa Codice CEE
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+CeeCod" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2053,7 +2071,7 @@ LocalError:
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("NAZIONI")
         'Indice Primario Chiave Stringa Codice NAZIONI
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+NazID" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2066,10 +2084,10 @@ LocalError:
         '***** Creazione Indici del la tabella CONTRATTI_T *****
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("CONTRATTI_T")
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+ID_Contratto" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "ID_Unita_Locale" : CmpIndex.Fields = "+ID_Unita_Locale" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2082,13 +2100,13 @@ LocalError:
         '***** Creazione Indici del la tabella CONTRATTI_D *****
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("CONTRATTI_D")
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+ID_Dettaglio" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "Contratto" : CmpIndex.Fields = "+ID_Contratto;+Riga" : CmpIndex.Primary = False
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "Id_Rifiuto" : CmpIndex.Fields = "+Id_Rifiuto" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2101,10 +2119,10 @@ LocalError:
         '***** Creazione Indici del la tabella RIGHE_MOVIMENTI_EXT *****
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("RIGHE_MOVIMENTI_EXT")
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+ID_RIGA_EXT" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "MOVIMENTO" : CmpIndex.Fields = "+NUMERO_MOVIMENTO;+NUMERO_RIGA" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2117,14 +2135,14 @@ LocalError:
         '***** Creazione Indici del la tabella AGENDA *****
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("AGENDA")
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+ID_AGENDA" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
 
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "ID_PADRE" : CmpIndex.Fields = "+ID_PADRE" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "ID_Unita_Locale" : CmpIndex.Fields = "+ID_Unita_Locale" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2136,13 +2154,13 @@ LocalError:
         '***** Creazione Indici del la tabella ATTREZZATURE *****
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("ATTREZZATURE")
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+ID_Attrezzatura" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "Attrezzatura" : CmpIndex.Fields = "+Cod_Attrezzatura" : CmpIndex.Primary = False
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "ID_Unita_Locale" : CmpIndex.Fields = "+ID_Unita_Locale" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2155,7 +2173,7 @@ LocalError:
         '***** Creazione Indici del la tabella TIPO_ATTREZZATURE *****
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("TIPO_ATTREZZATURE")
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+Codice" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2168,13 +2186,13 @@ LocalError:
         '***** Creazione Indici del la tabella ATTREZZATURE_MOV *****
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("ATTREZZATURE_MOV")
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+Id_Mov_Attrezzatura" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "ID_Attrezzatura" : CmpIndex.Fields = "+ID_Attrezzatura" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "ID_Unita_Locale" : CmpIndex.Fields = "+ID_Unita_Locale" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2187,7 +2205,7 @@ LocalError:
         '***** Creazione Indici del la tabella MATERIALI *****
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("MATERIALI")
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+Id_Materiale" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2200,15 +2218,15 @@ LocalError:
         '***** Creazione Indici del la tabella MAGAZZINO_T *****
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("MAGAZZINO_T")
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         ' The key includes Anno, so the same ID_Magazzino can appear once per year. Joins and
         ' deletes on MAGAZZINO_T match on both columns.
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+ID_Magazzino;+Anno" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "Id_Rifiuto" : CmpIndex.Fields = "+Id_Rifiuto" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "ID_Unita_Locale" : CmpIndex.Fields = "+ID_Unita_Locale" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
@@ -2221,17 +2239,17 @@ LocalError:
         '***** Creazione Indici del la tabella MAGAZZINO_D *****
         Db.TableDefs.Refresh()
         MyTableDef = Db.TableDefs("MAGAZZINO_D")
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "PrimaryKey" : CmpIndex.Fields = "+ID_Magazzino;+Anno;+Riga" : CmpIndex.Primary = True
         CmpIndex.Unique = True : MyTableDef.Indexes.Append(CmpIndex)
-        CmpIndex = Nothing
+        CmpIndex = New DAO.IndexClass()
         CmpIndex.Name = "Id_Materiale" : CmpIndex.Fields = "+Id_Materiale" : CmpIndex.Primary = False
         CmpIndex.Unique = False : MyTableDef.Indexes.Append(CmpIndex)
         MyTableDef = Nothing
 
         'Creazione delle Quary
 
-        MyQueryDef = Nothing
+        MyQueryDef = New DAO.QueryDefClass()
         MyQueryDef.Name = "StatisticaContratti"
         ' Matches each contract to the movements where the contract's site is the holder and
         ' whose date lies between Data_Contratto and Data_Scadenza, both ends included.
