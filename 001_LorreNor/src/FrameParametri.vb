@@ -189,6 +189,7 @@ Class FrameParametri
         End Select
 
         Parametri = FunzioniDatabase.ApriTabella("PARAMETRI__SISTEMA")
+        On Error GoTo EtichettaErrore
         With Parametri
 
             ' Seek uses the PrimaryKey index with the key alone, so that index must start with
@@ -209,6 +210,7 @@ Class FrameParametri
             .Close()
 
         End With
+        Parametri = Nothing
 
         If GestioneTransazione Then
             ' Reached only after Update and Close succeed.
@@ -218,10 +220,15 @@ Class FrameParametri
 
         Exit Sub
 
-' Reached only when GestioneTransazione is True, since the handler is set only then.
+' Reached from any error once the transaction starts, or without it from the open table.
 EtichettaErrore:
         If GestioneTransazione Then
             FunzioniDatabase.GestioneErrore(False)
+            If Not Parametri Is Nothing Then Parametri.Close()
+        Else
+            Dim Eccezione As Exception = Err.GetException()
+            If Not Parametri Is Nothing Then Parametri.Close()
+            Throw Eccezione
         End If
 
     End Sub
