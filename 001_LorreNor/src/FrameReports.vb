@@ -24,8 +24,8 @@ Class FrameReports
             Exit Sub
         End If
 
-        ' Collapses doubled backslashes, e.g. C:\Rep\\A.rpt becomes C:\Rep\A.rpt.
-        ModuloStampa.ReportFileName = Replace(ModuloStampa.ReportFileName, "\\", "\")
+        ' Collapses doubled backslashes, e.g. C:\Rep\\A.rpt becomes C:\Rep\A.rpt; a leading network prefix is kept.
+        ModuloStampa.ReportFileName = If(Left(ModuloStampa.ReportFileName, 2) = "\\", "\", "") & Replace(ModuloStampa.ReportFileName, "\\", "\")
 
         If Stampante Then
             ModuloStampa.Destination = Crystal.DestinationConstants.crptToPrinter
@@ -140,8 +140,9 @@ Errore:
         End With
 
         'Verifica la presenza della cartella dei reports
+        On Error Resume Next
         FileRicerca = Dir(m_DirectoryReports & "\*.*")
-        If Err.Number Then
+        If Err.Number <> 0 OrElse Not System.IO.Directory.Exists(m_DirectoryReports) Then
             Beep()
             MsgBox("La locazione delle strutture reports utilizzata per le stampe non esiste oppure non è accessibile, controllare il file di inizializzazione " & _
                     "locale per l'avvio dell'applicazione !", MsgBoxStyle.Critical, "Procedura di Inizializzazione")
