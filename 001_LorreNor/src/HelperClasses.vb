@@ -30,9 +30,9 @@ Public Class BackupHelper
         Dim dbFullFileName As String = CStr(VariabiliCostanti.FunzioniDatabase.NomeDatabase)
 
         backupFolder = EnsureBackupPath()
-        ' With suffix MUD the name is the 14-digit timestamp, then MUD_Ambiente2000.gzip. hh is
-        ' the 12-hour clock with no AM/PM part.
-        Dim backupFileName As String = currentDateTime.ToString("yyyyMMddhhmmss") & nameSuffix & "_Ambiente2000.gzip"
+        ' With suffix MUD the name is the 14-digit timestamp, then MUD_Ambiente2000.gzip. HH is
+        ' the 24-hour clock.
+        Dim backupFileName As String = currentDateTime.ToString("yyyyMMddHHmmss") & nameSuffix & "_Ambiente2000.gzip"
         Dim zipFileName As String = Path.Combine(backupFolder, backupFileName)
 
         Try
@@ -78,8 +78,7 @@ Public Class BackupHelper
                 tempFileName = sourceFileName
             End If
 
-            Dim fs As Stream = File.OpenWrite(zipFileName)
-            Dim zs As New GZipStream(fs, CompressionMode.Compress)
+            Using fs As Stream = File.Create(zipFileName), zs As New GZipStream(fs, CompressionMode.Compress)
 
             Dim Buffer() As Byte 'declare a buffer
             Buffer = File.ReadAllBytes(tempFileName) 'write the file to the buffer 
@@ -90,6 +89,7 @@ Public Class BackupHelper
             ' check comes after it.
             zs.Close()
             zs.Dispose() 'dispose the stream object
+            End Using
 
             Return File.Exists(zipFileName)
         Catch ex As Exception
@@ -110,12 +110,13 @@ Public Class BackupHelper
     Friend Shared Sub CleanUpBackupFolder()
         ' Every file in the backup folder is a candidate, not only .gzip backups. Age is compared
         ' by calendar year of creation. With 1 year kept, in year N files from N-2 or earlier are
-        ' deleted and all of N-1 stays. The default is 1; an unparsable setting leaves 0, which
-        ' removes everything from before the current year.
+        ' deleted and all of N-1 stays. The default is 1, also used for an unparsable setting.
         Dim backupFolder As New IO.DirectoryInfo(EnsureBackupPath())
         Dim allFiles = backupFolder.GetFiles
         Dim bkpMaxYears As Integer
-        Integer.TryParse(VariabiliCostanti.FileConfigurazione.Leggi(VariabiliCostanti.FileConfigurazione.SezioneConfigurazione, KEY_BKP_ANNI_SCADENZA, 1), bkpMaxYears)
+        If Not Integer.TryParse(VariabiliCostanti.FileConfigurazione.Leggi(VariabiliCostanti.FileConfigurazione.SezioneConfigurazione, KEY_BKP_ANNI_SCADENZA, 1), bkpMaxYears) Then
+            bkpMaxYears = 1
+        End If
 
         For Each fi As IO.FileInfo In allFiles
             Dim fileModified As DateTime = fi.CreationTime
@@ -184,16 +185,22 @@ Public Class BackupHelper
             Dim psi As New ProcessStartInfo(zip7ExtFile)
             psi.Arguments = " a """ & zipFileNamePath & """ " & sb1.ToString
             psi.WindowStyle = ProcessWindowStyle.Hidden
-            ' After 30 seconds the method goes on and deletes the temp DB copy whether or not 7za
-            ' has finished. True means the process was started, not that the archive was written;
-            ' the exit code is not read.
-            System.Diagnostics.Process.Start(psi).WaitForExit(30000) 'add a timeout to prevent indefinite waiting for 7za.exe shutdown
+            ' After 30 seconds 7za is stopped, then the temp DB copy is deleted. True means 7za
+            ' exited with code 0.
+            Dim packed As Boolean
+            Using p As System.Diagnostics.Process = System.Diagnostics.Process.Start(psi)
+                If Not p.WaitForExit(30000) Then 'add a timeout to prevent indefinite waiting for 7za.exe shutdown
+                    p.Kill()
+                    p.WaitForExit()
+                End If
+                packed = (p.ExitCode = 0)
+            End Using
 
             If File.Exists(tmpDbDestinationFilename) Then
                 File.Delete(tmpDbDestinationFilename)
             End If
 
-            Return True
+            Return packed
 
 
         Catch ex As Exception
@@ -396,7 +403,7 @@ Public Class dbHelper
 
     Public Shared Function DateToDbDateString(value As DateTime) As String
         ' In a custom format, "/" is the current culture's date separator, not a literal slash.
-        DateToDbDateString = value.ToString("yyyy/MM/dd")
+        DateToDbDateString = value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture)
     End Function
 
     Public Shared Function BoolToDbBitString(value As Boolean) As String
