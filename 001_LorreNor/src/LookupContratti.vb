@@ -64,6 +64,7 @@ Public Class LookupContratti
             rs = FunzioniDatabase.EseguiQuery(SQL, CType(0, DAO.RecordsetTypeEnum))
 
             If rs.EOF Then
+                rs.Close()
                 rs = Nothing
                 MessageBox.Show("Nessun contratto valido individuato", "Ricerca contratti", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
@@ -94,6 +95,7 @@ Public Class LookupContratti
                     MyUnitaL = Nothing
                     rs.MoveNext()
                 Loop
+                rs.Close()
 
             End If
         End If
