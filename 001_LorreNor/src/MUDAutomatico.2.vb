@@ -47,7 +47,7 @@ Partial Module MUDAutomatico
             UnitaLocaleAttuale = RsRowsetDett.Fields("Destinatario").Value
             ' The classification comes only from the first row of the whole result and is used for
             ' every new row.
-            Classif = FunzioniArchivi.null2String(RsRowsetDett.Fields("Classificazione"))
+            Classif = CInt(FunzioniArchivi.null2Decimal(RsRowsetDett.Fields("Classificazione")))
         End If
         'Scorro
         Do While RsRowsetDett.EOF = False
@@ -78,9 +78,9 @@ Partial Module MUDAutomatico
                         ' Codes are matched with surrounding commas so that D1 does not match
                         ' inside D10, D11 or D12. For example "D1" goes to landfill and "D10" goes
                         ' to incineration.
-                        If ",D10,D11,".Contains("," & CStr(RsRowsetDett.Fields("CODICE_SMALTIMENTO").Value) & ",") Then
+                        If ",D10,D11,".Contains("," & FunzioniArchivi.null2String(RsRowsetDett.Fields("CODICE_SMALTIMENTO")) & ",") Then
                             QtaIncenerimento += FunzioniArchivi.null2Decimal(RsRowsetDett.Fields("qta"))
-                        ElseIf ",D1,D5,D12,".Contains("," & CStr(RsRowsetDett.Fields("CODICE_SMALTIMENTO").Value) & ",") Then
+                        ElseIf ",D1,D5,D12,".Contains("," & FunzioniArchivi.null2String(RsRowsetDett.Fields("CODICE_SMALTIMENTO")) & ",") Then
                             QtaDiscarica += FunzioniArchivi.null2Decimal(RsRowsetDett.Fields("qta"))
                         Else
                             QtaSmaltimento += FunzioniArchivi.null2Decimal(RsRowsetDett.Fields("qta"))
