@@ -30,6 +30,7 @@ Partial Module MUDAutomatico
 		Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 		
 		gt_Rs = VariabiliCostanti.FunzioniDBMud.EseguiQuery("MudAnaliticoRif", DAO.RecordsetTypeEnum.dbOpenDynaset)
+		Try
 		
 		' Acquisizione dati degli impianti
 		LocaleCorrente = New UnitàLocale(CodUL)
@@ -86,7 +87,7 @@ Partial Module MUDAutomatico
 		' Classificazione is read only here and is used for every new record.
 		If Not gt_Rs1.EOF Then
             Detentore = CInt(gt_Rs1.Fields("Detentore").Value)
-            Classificazione = VariabiliCostanti.FunzioniArchivi.null2String(gt_Rs1.Fields("Classificazione"))
+            Classificazione = CInt(VariabiliCostanti.FunzioniArchivi.null2Decimal(gt_Rs1.Fields("Classificazione")))
 		End If
 		
         Do While Not gt_Rs1.EOF
@@ -123,9 +124,9 @@ Partial Module MUDAutomatico
                             ' The commas around each code stop partial matches. For example,
                             ' ",D1," is not found in ",D10,D11,", so D1 falls through to the
                             ' landfill list.
-                            If ",D10,D11,".Contains("," & CStr(gt_Rs1.Fields("CODICE_SMALTIMENTO").Value) & ",") Then
+                            If ",D10,D11,".Contains("," & Libreria.TNullo(gt_Rs1.Fields("CODICE_SMALTIMENTO")) & ",") Then
                                 qtaIncenerimento = qtaIncenerimento + VariabiliCostanti.FunzioniArchivi.null2Decimal(gt_Rs1.Fields("qta"))
-                            ElseIf ",D1,D5,D12,".Contains("," & CStr(gt_Rs1.Fields("CODICE_SMALTIMENTO").Value) & ",") Then
+                            ElseIf ",D1,D5,D12,".Contains("," & Libreria.TNullo(gt_Rs1.Fields("CODICE_SMALTIMENTO")) & ",") Then
                                 qtaDiscarica = qtaDiscarica + VariabiliCostanti.FunzioniArchivi.null2Decimal(gt_Rs1.Fields("qta"))
                             Else
                                 qtaSmaltimento = qtaSmaltimento + VariabiliCostanti.FunzioniArchivi.null2Decimal(gt_Rs1.Fields("qta"))
@@ -180,11 +181,16 @@ Partial Module MUDAutomatico
             If Not gt_Rs1.EOF Then gt_Rs1.MoveNext()
         Loop
 		
-		gt_Rs1.Close()
-		gt_Rs1 = Nothing
+		Finally
+		If gt_Rs1 IsNot Nothing Then
+			gt_Rs1.Close()
+			gt_Rs1 = Nothing
+		End If
 		
 		gt_Rs.Close()
 		gt_Rs = Nothing
+		Cursor.Current = System.Windows.Forms.Cursors.Default
+		End Try
 		
 	End Sub
 End Module
