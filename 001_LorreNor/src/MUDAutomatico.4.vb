@@ -243,7 +243,7 @@ Partial Module MUDAutomatico
         ' none.
         If rs2.NoMatch = True Then
             rs2.FindLast("CodiceEuropeoRifiuto = '" & Replace(CodiceEuropeo, "'", "''") & "'")
-            If rs2.EOF Then
+            If rs2.NoMatch Then
                 rs2.AddNew()
                 progr = 1
             Else
