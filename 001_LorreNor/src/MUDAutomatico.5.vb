@@ -273,6 +273,7 @@ Partial Module MUDAutomatico
         End If
 
         ragione_sociale = rs.Fields("NOME_INSEDIAMENTO").Value
+        rs.Close()
 
         Dim sb1 As New StringBuilder
         ' Yes wipes the MUD data and counters, No compiles anyway, and Cancel returns False.
@@ -303,6 +304,7 @@ Partial Module MUDAutomatico
         If rs.RecordCount > 0 Then
             rs.Delete()
         End If
+        rs.Close()
         rs = VariabiliCostanti.FunzioniDBMud.EseguiQuery("MUDRiassuntivo", DAO.RecordsetTypeEnum.dbOpenDynaset)
         ' An existing MUD for the same local unit and year is replaced only if the user confirms.
         ' Otherwise the run stops and returns False.
@@ -359,7 +361,7 @@ Partial Module MUDAutomatico
         i = 1
         While Not rs.EOF
             ' The physical-state description is trimmed and upper-cased before it is looked up.
-            Descr = UCase(Trim(rs.Fields("Stato_Fisico").Value) & "")
+            Descr = UCase(Trim(rs.Fields("Stato_Fisico").Value & ""))
             Sfisico = Rifiuto.GetStatoFisicoFromDescription(Descr)
 
             If SoloIntermediario Then
