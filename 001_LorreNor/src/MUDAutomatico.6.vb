@@ -28,6 +28,7 @@ Partial Module MUDAutomatico
             If rsT.RecordCount > 0 Then
                 LastIdRiassunti = FunzioniArchivi.null2Integer(rsT.Fields("LastId"))
             End If
+            rsT.Close()
         End If
 
         sSql = "SELECT max(CodiceSchedaRif) as LastId FROM MUDSchedaRif"
@@ -36,6 +37,7 @@ Partial Module MUDAutomatico
             If rsT.RecordCount > 0 Then
                 LastIdRif = FunzioniArchivi.null2Integer(rsT.Fields("LastId"))
             End If
+            rsT.Close()
         End If
 
         sSql = "SELECT max(CodiceMudAnal) as LastId FROM MUDAnaliticoRif"
@@ -44,6 +46,7 @@ Partial Module MUDAutomatico
             If rsT.RecordCount > 0 Then
                 LastIdAnali = FunzioniArchivi.null2Integer(rsT.Fields("LastId"))
             End If
+            rsT.Close()
         End If
 
         If (CodAGG <> LastIdRiassunti) Or (CodAnno <> LastIdRif) Or (CodAnal <> LastIdAnali) Then
