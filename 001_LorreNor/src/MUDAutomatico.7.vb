@@ -156,6 +156,7 @@ Partial Module MUDAutomatico
 			SQL_MudAnaliticoRif = SQL_MudAnaliticoRif & "GROUP BY TESTATA_MOVIMENTI.Destinatario, RIGHE_MOVIMENTI.CODICE_SMALTIMENTO, RIGHE_MOVIMENTI.CODICE_RECUPERO, RIFIUTI.UNITA_MISURA, RIGHE_MOVIMENTI.BAS_CODE, RIGHE_MOVIMENTI.CEE_CODE "
 			SQL_MudAnaliticoRif = SQL_MudAnaliticoRif & "ORDER BY TESTATA_MOVIMENTI.Destinatario, RIGHE_MOVIMENTI.CODICE_SMALTIMENTO, RIGHE_MOVIMENTI.CODICE_RECUPERO"
 			
+			rec_Movimenti.Close()
 			rec_Movimenti = FunzioniDatabase.EseguiQuery(SQL_MudAnaliticoRif, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 			
 			' Destino starts empty, so it is never carried over from the first pass.
@@ -267,14 +268,14 @@ Partial Module MUDAutomatico
 		Do While Not rec_Movimenti.EOF
 			Detentore = rec_Movimenti.Fields("Detentore").Value
 			QtaTot = 0
-			' Detentore is read from the first row of each group and not compared again while the
-			' group is summed.
+			' Detentore is read from the first row of each group and compared with each following
+			' row while the group is summed.
 			CodTemp = IIf(Trim(Libreria.TNullo(rec_Movimenti.Fields("CODICE_SMALTIMENTO"))) = "", Libreria.TNullo(rec_Movimenti.Fields("CODICE_RECUPERO")), Libreria.TNullo(rec_Movimenti.Fields("CODICE_SMALTIMENTO")))
 			
 			Do While Not rec_Movimenti.EOF
 				QtaTot = QtaTot + FunzioniArchivi.null2Decimal(rec_Movimenti.Fields("qta"))
 				' CodTemp is set before moving on, so after the inner loop it holds the code of
-				' the last row summed. The break compares that code with the next row's code.
+				' the last row summed. The break compares that code and the holder with the next row's.
 				CodTemp = IIf(Trim(Libreria.TNullo(rec_Movimenti.Fields("CODICE_SMALTIMENTO"))) = "", Libreria.TNullo(rec_Movimenti.Fields("CODICE_RECUPERO")), Libreria.TNullo(rec_Movimenti.Fields("CODICE_SMALTIMENTO")))
 				rec_Movimenti.MoveNext()
 				' At EOF the inner loop ends and the outer loop then stops as well.
@@ -285,7 +286,7 @@ Partial Module MUDAutomatico
 				'Verifico che le condizioni per la rottura siano soddisfatte
 				'--------------------------------
 				
-				If CodTemp <> IIf(Trim(Libreria.TNullo(rec_Movimenti.Fields("CODICE_SMALTIMENTO"))) = "", Libreria.TNullo(rec_Movimenti.Fields("CODICE_RECUPERO")), Libreria.TNullo(rec_Movimenti.Fields("CODICE_SMALTIMENTO"))) Then
+				If CodTemp <> IIf(Trim(Libreria.TNullo(rec_Movimenti.Fields("CODICE_SMALTIMENTO"))) = "", Libreria.TNullo(rec_Movimenti.Fields("CODICE_RECUPERO")), Libreria.TNullo(rec_Movimenti.Fields("CODICE_SMALTIMENTO"))) Or rec_Movimenti.Fields("Detentore").Value <> Detentore Then
 					Exit Do
 				End If
 			Loop
@@ -336,5 +337,10 @@ Partial Module MUDAutomatico
 			'--------------------------------
 			
 		Loop
+		
+		rec_Movimenti.Close()
+		rec_Movimenti = Nothing
+		rec_MudAnaliticoRif.Close()
+		rec_MudAnaliticoRif = Nothing
 	End Sub
 End Module
