@@ -224,6 +224,7 @@ Partial Module MUDAutomatico
             sSQL = sSQL & "AND      (RIGHE_MOVIMENTI.FormularioAnnullato = 0 OR RIGHE_MOVIMENTI.FormularioAnnullato is null) "
             sSQL = sSQL & "GROUP BY TESTATA_MOVIMENTI.Destinatario, RIGHE_MOVIMENTI.CODICE_SMALTIMENTO, RIGHE_MOVIMENTI.CODICE_RECUPERO, RIFIUTI.UNITA_MISURA "
             sSQL = sSQL & "ORDER BY TESTATA_MOVIMENTI.Destinatario, RIGHE_MOVIMENTI.CODICE_SMALTIMENTO, RIGHE_MOVIMENTI.CODICE_RECUPERO"
+            rsQuery.Close()
             rsQuery = FunzioniDatabase.EseguiQuery(sSQL, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
             destino = ""
