@@ -51,14 +51,15 @@ Partial Module MUDAutomatico
             istat = rs.Fields("Detentore").Value
             qta = 0
             cod_s_r = IIf(Trim(TNullo(rs.Fields.Item("CODICE_SMALTIMENTO"))) = "", TNullo(rs.Fields.Item("CODICE_RECUPERO")), TNullo(rs.Fields.Item("CODICE_SMALTIMENTO")))
-            ' Sums consecutive rows while the effective code (disposal code, else recovery code)
-            ' stays the same; the holder comes from the group's first row.
+            ' Sums consecutive rows while the holder and the effective code (disposal code,
+            ' else recovery code) stay the same.
             Do Until rs.EOF
                 qta += FunzioniArchivi.null2Decimal(rs.Fields("qta"))
                 cod_s_r = IIf(Trim(TNullo(rs.Fields.Item("CODICE_SMALTIMENTO"))) = "", TNullo(rs.Fields.Item("CODICE_RECUPERO")), TNullo(rs.Fields.Item("CODICE_SMALTIMENTO")))
 
                 rs.MoveNext()
                 If rs.EOF Then Exit Do
+                If istat <> rs.Fields("Detentore").Value Then Exit Do
                 If cod_s_r <> IIf(Trim(TNullo(rs.Fields.Item("CODICE_SMALTIMENTO"))) = "", TNullo(rs.Fields.Item("CODICE_RECUPERO")), TNullo(rs.Fields.Item("CODICE_SMALTIMENTO"))) Then Exit Do
             Loop
 
@@ -94,6 +95,9 @@ Partial Module MUDAutomatico
             Rs1.Fields("Giacenza").Value = gciniziale / 1000
             Rs1.Update()
         Loop
+
+        rs.Close()
+        Rs1.Close()
 
     End Sub
 
