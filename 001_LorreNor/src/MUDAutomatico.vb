@@ -308,6 +308,9 @@ Partial Module MUDAutomatico
 
         Catch ex As Exception
             MsgBox("Errore AutoModuloGestione. " & vbCrLf & ex.Message, , "Errore preparazione MUD")
+            RSAutoMod.Close()
+            RSAutoMod = Nothing
+            Exit Sub
         End Try
 
         _SQL = "SELECT Detentore, CODICE_SMALTIMENTO, CODICE_RECUPERO, SUM(QuantitaKg) AS Qta, STATO_FISICO "
@@ -326,9 +329,8 @@ Partial Module MUDAutomatico
             qta_tot = 0
             Dim codiceSmalt_restituito As String = IIf(Trim(TNullo(Recordset.Fields("CODICE_SMALTIMENTO"))) = "", TNullo(Recordset.Fields("CODICE_RECUPERO")), TNullo(Recordset.Fields("CODICE_SMALTIMENTO")))
 
-            ' Sums consecutive rows while the effective code stays the same. The effective code is
-            ' the disposal code, or the recovery code when that is blank. A run is keyed only by
-            ' that code, so the holder written is the one from the run's first row.
+            ' Sums consecutive rows while the holder and the effective code stay the same. The
+            ' effective code is the disposal code, or the recovery code when that is blank.
             Do While Not Recordset.EOF
 
                 qta_tot += FunzioniArchivi.null2Decimal(Recordset.Fields("qta"))
@@ -336,8 +338,9 @@ Partial Module MUDAutomatico
 
                 Recordset.MoveNext()
                 If Recordset.EOF Then Exit Do
-                ' Leaves the cursor on the first row with a different code, so the outer loop
-                ' starts the next run there without moving again.
+                If detentore <> Recordset.Fields("Detentore").Value Then Exit Do
+                ' Leaves the cursor on the first row with a different holder or code, so the outer
+                ' loop starts the next run there without moving again.
                 If codiceSmalt_restituito <> IIf(Trim(TNullo(Recordset.Fields("CODICE_SMALTIMENTO"))) = "", TNullo(Recordset.Fields("CODICE_RECUPERO")), TNullo(Recordset.Fields("CODICE_SMALTIMENTO"))) Then
                     Exit Do
                 End If
@@ -393,6 +396,9 @@ Partial Module MUDAutomatico
             FunzioniDatabase.CurrentDB.Execute("DROP TABLE tmpAutoModuloGestione")
         Catch ex As Exception
         End Try
+
+        RSAutoMod.Close()
+        RSAutoMod = Nothing
 
     End Sub
 #End Region
