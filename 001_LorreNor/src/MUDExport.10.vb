@@ -23,6 +23,7 @@ Partial Module MUDExport
         Dim e As Integer
         Dim talboi As String
         Dim wh As String
+        Dim condTratt As String = "0=1"
 
         TotAU = 0
         talboi = ""
@@ -44,10 +45,12 @@ Partial Module MUDExport
                 sql = "SELECT CodiceUnitaLocale FROM MUDRiassuntivo " & _
                     " WHERE CodiceMUD = " & VB6.GetItemData(lstMudUL, a)
                 ' CodiceUL is module-level and is overwritten for each selected entry. After the
-                ' loop it holds the local unit of the last selected entry, and the RAEE treatment
-                ' check further down reads it from there.
+                ' loop it holds the local unit of the last selected entry.
                 CodiceUL = VariabiliCostanti.FunzioniDBMud.ExecuteScalar(sql)
                 Dim ul As UnitàLocale = New UnitàLocale(CodiceUL)
+                If ul.TipoAttività = UnitàLocale.TipologiaAttività.AttivitàTrattamento Then
+                    condTratt = condTratt & " OR MUDRiassuntivo.CodiceUnitaLocale=" & CodiceUL
+                End If
                 ' Authorisations (AU records) are counted only for disposal, storage and treatment
                 ' units. Other activity types add nothing to TotAU.
                 If ul.TipoAttività = UnitàLocale.TipologiaAttività.AttivitàSmaltimento Or
@@ -362,11 +365,11 @@ Partial Module MUDExport
         rec.Close()
         'CONTA 1 record RA, RB, RC, RD, RE, RF per schede RAEE (somma record RM, RN, RO, RP, RQ, RR)
         TotRB = 0
-        ' The treatment check reads only the unit left in CodiceUL, which is the last selected
-        ' one, yet its result drives the RAEE counts for all selected units.
+        ' Received RAEE quantities are counted apart only for the selected treatment units,
+        ' which condTratt lists.
         Dim ulCorrente As UnitàLocale = New UnitàLocale(CodiceUL)
         Dim IsTrattamento As Integer = 0
-        If ulCorrente.TipoAttività = UnitàLocale.TipologiaAttività.AttivitàTrattamento Then
+        If condTratt <> "0=1" Then
             IsTrattamento = 1
         End If
         sql = "SELECT count(*) AS Tot FROM " & _
@@ -377,7 +380,7 @@ Partial Module MUDExport
                 " WHERE (" & talboi & ") AND intermediario=false " & _
                 " AND IsImpianto = true " & _
                 " AND (RifiutoProdotto <> 0 " & _
-                " OR (RifiutoRicevuto <>0 AND 0=" & IsTrattamento & ") " & _
+                " OR (RifiutoRicevuto <>0 AND NOT (" & condTratt & ")) " & _
                 " ) " & _
                 " AND MUDSchedaRif.CodiceEuropeoRifiuto IN " & elencoCerRAEE & _
                 " ) AS T "
@@ -395,6 +398,7 @@ Partial Module MUDExport
             " AND IsImpianto = true " & _
             " AND ( RifiutoRicevuto <>0 " & _
             "  ) " & _
+            " AND (" & condTratt & ") " & _
             " AND MUDSchedaRif.CodiceEuropeoRifiuto IN " & elencoCerRAEE & _
             " ) AS T "
             rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
