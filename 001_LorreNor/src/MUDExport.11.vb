@@ -70,7 +70,8 @@ Partial Module MUDExport
     End Function
 
     ''' <summary>
-    ''' Writes at most one MA record for the module-level year, the given unit and one scheda type.
+    ''' Writes at most one MA record for the module-level year, the given unit and one scheda type,
+    ''' or, for TRA, one MA record per RAEE category.
     ''' </summary>
     Public Function RecordMA(ByVal tipoScheda As String, _
                              ByVal codiceUL As Integer, _
@@ -83,6 +84,7 @@ Partial Module MUDExport
         Dim strRegistroAutorizzazioneTrasporto As String
         Dim strQta As String
         Dim strUm As String
+        Dim idCategoria As String = ""
 
         Dim k As Integer
         Dim QtaMud(24) As Decimal
@@ -134,7 +136,8 @@ Partial Module MUDExport
                                       & "AND MAGAZZINO_T.Anno = {1}  " _
                                       & "AND MAGAZZINO_T.IsMovimentoInterno=0  " _
                                       & "AND R.IDCategoriaRAEE <> 0  " _
-                                      & "GROUP BY MAGAZZINO_T.Anno, MAGAZZINO_T.ID_Unita_Locale, TipologiaMateriali.MudMappingID, R.IDCategoriaRAEE ", _
+                                      & "GROUP BY MAGAZZINO_T.Anno, MAGAZZINO_T.ID_Unita_Locale, TipologiaMateriali.MudMappingID, R.IDCategoriaRAEE " _
+                                      & "ORDER BY R.IDCategoriaRAEE ", _
                                       codiceUL, Anno)
 
             ElseIf tipoScheda = "IMB" Then
@@ -160,14 +163,16 @@ Partial Module MUDExport
 
             ' With no matching rows nothing is written and the function still returns True. Only
             ' an exception gives False.
-            If Not RecordApp.EOF Then
+            While Not RecordApp.EOF
+                Array.Clear(QtaMud, 0, QtaMud.Length)
                 strRecord = "MA;"
                 strRecord = strRecord & FormatNumberToLength(Anno, 4) & ";"
                 strRecord = strRecord & FormatStringToLength(CodiceFiscaleUL, 16) & ";"
                 strRecord = strRecord & FormatStringToLength(codiceUL, 15) & ";"
                 strRecord = strRecord & tipoScheda & ";"
                 If tipoScheda = "TRA" Then
-                    ' The RAEE category in the header comes from the first row only.
+                    ' The RAEE category in the header is the category of the rows grouped into this record.
+                    idCategoria = CStr(RecordApp.Fields("IDCategoriaRAEE").Value)
                     strCodice = VariabiliCostanti.FunzioniArchivi.GetCategoriaRAEE_MUD(Libreria.INullo(RecordApp.Fields("IDCategoriaRAEE"), -1))
                     strRegistroAutorizzazioneTrasporto = FormatNumberToLength(strCodice, 2)
                 Else
@@ -175,20 +180,19 @@ Partial Module MUDExport
                 End If
                 strRecord = strRecord & strRegistroAutorizzazioneTrasporto & ";"
                 'copio nell'array i valori delle quantità per la colonna MudMappingID presente in TipologiaMateriali
-                While Not RecordApp.EOF
+                While Not RecordApp.EOF AndAlso (tipoScheda <> "TRA" OrElse CStr(RecordApp.Fields("IDCategoriaRAEE").Value) = idCategoria)
                     k = CInt(RecordApp.Fields("MudMappingID").Value)
                     ' Grouping by MudMappingID makes each k appear once for RIF and IMB, so plain
                     ' assignment is enough there. MudMappingID must lie in 0..24. A larger value
-                    ' throws, is logged, and the function returns False with no MA record written.
+                    ' throws, is logged, and the function returns False with the current MA record not written.
                     QtaMud(k) = RecordApp.Fields("SommaDiQta").Value
                     RecordApp.MoveNext()
                 End While
                 'ARRAY QtaMud da 1 a 24 ; corrisponde DM Ambiente 
                 For k = 0 To QtaMud.Length - 1
-                    ' Zero or negative totals are written as a zero quantity with the caller's
-                    ' unscaled unit.
-                    If QtaMud(k) > 0 Then
-                        FormatQtaToLength(QtaMud(k), UM, 7, 3, strQta, strUm)
+                    ' Zero or negative totals, and totals too wide to format, are written as a zero
+                    ' quantity with the caller's unscaled unit.
+                    If QtaMud(k) > 0 AndAlso FormatQtaToLength(QtaMud(k), UM, 7, 3, strQta, strUm) Then
                         strRecord = strRecord & strQta & ";"
                         strRecord = strRecord & strUm & ";"
                     Else
@@ -198,7 +202,7 @@ Partial Module MUDExport
                 'Scrive il record del file Rifiuti Assimilati Agricoltura
 
                 Print(10, strRecord & vbCr)
-            End If
+            End While
             RecordApp.Close()
             Return True
         Catch ex As Exception
@@ -318,7 +322,7 @@ Partial Module MUDExport
                              ByRef lblMessaggio As System.Windows.Forms.Panel) As String
 
         Dim query As String = ""
-        Dim RecordApp As DAO.Recordset
+        Dim RecordApp As DAO.Recordset = Nothing
         Dim RecordApp1 As DAO.Recordset
         Dim idCodiceMad As Integer
 
@@ -356,6 +360,7 @@ Partial Module MUDExport
                 & " AND CodiceEuropeoRifiuto IN " & elencoCerImballaggi
 
         RecordApp1 = VariabiliCostanti.FunzioniDBMud.EseguiQuery(query, DAO.RecordsetTypeEnum.dbOpenSnapshot)
+        Try
 
         If Not RecordApp1.EOF Then
 
@@ -549,8 +554,14 @@ Partial Module MUDExport
 
         End If
 
-        RecordApp1.Close()
-        RecordApp1 = Nothing
+        Finally
+            If RecordApp IsNot Nothing Then
+                RecordApp.Close()
+                RecordApp = Nothing
+            End If
+            RecordApp1.Close()
+            RecordApp1 = Nothing
+        End Try
 
     End Function
 
