@@ -44,7 +44,7 @@ Partial Module MUDExport
 
         ' Doubling embedded double quotes lets the code sit inside the double-quoted Jet literals
         ' below, and appending "" turns a Null code into an empty string.
-        vCodiceSQL = Replace(vRso.Fields("codiceeuropeorifiuto").Value & "", """", """""")
+        If Not vRso.EOF Then vCodiceSQL = Replace(vRso.Fields("codiceeuropeorifiuto").Value & "", """", """""")
 
         ' Received quantities use the weight verified at destination. A movement counts if this
         ' unit is the recipient, or if it is the carrier, differs from the holder, and the holder
@@ -129,9 +129,9 @@ Partial Module MUDExport
                     ' Print adds no line end, so Chr(13) alone separates records. File number 10
                     ' must already be open.
                     Print(10, vIMB & Chr(13))
-                    vRso2.Close()
-                    vRso2 = Nothing
                 End If
+                vRso2.Close()
+                vRso2 = Nothing
 
                 vTmpStr = "SELECT Sum(MAGAZZINO_D.Qta) AS SommaQta " & _
                             " FROM ((MAGAZZINO_T INNER JOIN (MAGAZZINO_D " & _
@@ -252,9 +252,9 @@ Partial Module MUDExport
                     End If
 
                     Print(10, vIMB & Chr(13))
-                    vRso2.Close()
-                    vRso2 = Nothing
                 End If
+                vRso2.Close()
+                vRso2 = Nothing
 
                 ' vSql excludes 150105 and 150106 while vSqlRP keeps only those two, and both also
                 ' filter on this card's code, so at most one of the P1 and PP records is written.
@@ -277,9 +277,9 @@ Partial Module MUDExport
                     End If
 
                     Print(10, vIMB & Chr(13))
-                    vRso2.Close()
-                    vRso2 = Nothing
                 End If
+                vRso2.Close()
+                vRso2 = Nothing
 
                 vRso2 = FunzioniDatabase.EseguiQuery(vSqlRP, 0)
                 If Not vRso2.EOF Then
@@ -300,9 +300,9 @@ Partial Module MUDExport
                     End If
 
                     Print(10, vIMB & Chr(13))
-                    vRso2.Close()
-                    vRso2 = Nothing
                 End If
+                vRso2.Close()
+                vRso2 = Nothing
 
             End If
 
@@ -311,6 +311,8 @@ Partial Module MUDExport
             lblMessaggio.Refresh()
 
         End If
+        vRso.Close()
+        vRso = Nothing
 
     End Function
 
