@@ -47,7 +47,7 @@ Partial Module MUDExport
                 RecordPrecedente &= FormatStringToLength(VariabiliCostanti.FunzioniArchivi.null2String(dsUL.Fields("Ragione_sociale")), 60) & ";"
                 ' Only RT-IMB rows with an empty or "ITALIA" nation carry the address. All others
                 ' get zeros and blanks of the same widths, so every record keeps one fixed layout.
-                If (dsUL.Fields("UNITA_LOCALI.Nazione").Value = "" Or UCase(dsUL.Fields("UNITA_LOCALI.Nazione").Value) = "ITALIA") And String.Compare(dsRifiuti.Fields("Scheda").Value, "RT-IMB", True) = 0 Then
+                If (VariabiliCostanti.FunzioniArchivi.null2String(dsUL.Fields("UNITA_LOCALI.Nazione")) = "" Or UCase(VariabiliCostanti.FunzioniArchivi.null2String(dsUL.Fields("UNITA_LOCALI.Nazione"))) = "ITALIA") And String.Compare(dsRifiuti.Fields("Scheda").Value, "RT-IMB", True) = 0 Then
                     '   dati dello stampatore
                     oComune.Descrizione = VariabiliCostanti.FunzioniArchivi.null2String(dsUL.Fields("UNITA_LOCALI.comune"))
                     oComune.Codice = VariabiliCostanti.FunzioniArchivi.null2String(dsUL.Fields("ISTAT_COMUNE"))
@@ -95,7 +95,7 @@ Partial Module MUDExport
                 End If
 
                 '   NAZIONE Ultima Destinazione
-                If (dsUL.Fields("UNITA_LOCALI.Nazione").Value <> "" And UCase(dsUL.Fields("UNITA_LOCALI.Nazione").Value) <> "ITALIA") And String.Compare(dsRifiuti.Fields("Scheda").Value, "RT-IMB", True) = 0 Then
+                If (VariabiliCostanti.FunzioniArchivi.null2String(dsUL.Fields("UNITA_LOCALI.Nazione")) <> "" And UCase(VariabiliCostanti.FunzioniArchivi.null2String(dsUL.Fields("UNITA_LOCALI.Nazione"))) <> "ITALIA") And String.Compare(dsRifiuti.Fields("Scheda").Value, "RT-IMB", True) = 0 Then
                     RecordPrecedente &= FormatStringToLength(CStr(dsUL.Fields("UNITA_LOCALI.Nazione").Value), 20) & ";"
                     RecordPrecedente &= FormatStringToLength(Libreria.TNullo(dsRifiuti.Fields("CeeCod")), 6) & ";"
                     bNazione = True
@@ -108,7 +108,7 @@ Partial Module MUDExport
                 '   dati del destinatario
                 RecordPrecedente &= "2" & ";"
 
-                If (dsUL.Fields("UNITA_LOCALI.Nazione").Value <> "" And UCase(dsUL.Fields("UNITA_LOCALI.Nazione").Value) <> "ITALIA") And String.Compare(dsRifiuti.Fields("Scheda").Value, "RT-IMB", True) = 0 Then
+                If (VariabiliCostanti.FunzioniArchivi.null2String(dsUL.Fields("UNITA_LOCALI.Nazione")) <> "" And UCase(VariabiliCostanti.FunzioniArchivi.null2String(dsUL.Fields("UNITA_LOCALI.Nazione"))) <> "ITALIA") And String.Compare(dsRifiuti.Fields("Scheda").Value, "RT-IMB", True) = 0 Then
                     ' The Destino code picks the treatment category. nCatImb is declared outside
                     ' the loop, so an unlisted code keeps the previous row's category, or 0 on the
                     ' first row.
@@ -193,12 +193,11 @@ Partial Module MUDExport
                 RecordPrecedente &= FormatStringToLength(" ", 6) & ";"
                 RecordPrecedente &= FormatStringToLength(" ", 5) & ";"
 
-                ' Quantity times UM formatted as "000000#.000" is 11 characters while the integer
+                ' The quantity as stored, formatted as "000000#.000", is 11 characters while the integer
                 ' part fits in 7 digits. Longer values are divided by 1000 and forced to unit 2;
-                ' for example 12345678.5 becomes 12345.679. UM here is the value passed in, or
-                ' whatever an earlier TE-IMB or RT-IMB row set it to.
-                If Len(VB6.Format(dsRifiuti.Fields("Quantita").Value * UM, "000000#.000")) <= 11 Then
-                    RecordPrecedente &= VB6.Format(dsRifiuti.Fields("Quantita").Value * UM, "000000#.000") & ";"
+                ' for example 12345678.5 becomes 12345.679.
+                If Len(VB6.Format(dsRifiuti.Fields("Quantita").Value, "000000#.000")) <= 11 Then
+                    RecordPrecedente &= VB6.Format(dsRifiuti.Fields("Quantita").Value, "000000#.000") & ";"
 
                     ' A stored unit 0 maps to 1 and any other value to 2, matching the one-based
                     ' unit above.
@@ -209,7 +208,7 @@ Partial Module MUDExport
                     End If
 
                 Else
-                    RecordPrecedente &= Microsoft.VisualBasic.Right(VB6.Format(dsRifiuti.Fields("Quantita").Value * UM / 1000, "000000#.000"), 11) & ";"
+                    RecordPrecedente &= Microsoft.VisualBasic.Right(VB6.Format(dsRifiuti.Fields("Quantita").Value / 1000, "000000#.000"), 11) & ";"
                     RecordPrecedente &= "2" & ";"
                 End If
 
@@ -220,6 +219,7 @@ Partial Module MUDExport
                 nRiga = nRiga + 1
             End If
 
+            dsUL.Close()
             dsRifiuti.MoveNext()
 
             ' The record is written only after MoveNext and then cleared, so each row starts from
