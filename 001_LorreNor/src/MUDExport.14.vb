@@ -22,6 +22,7 @@ Partial Module MUDExport
         Dim i, j, k As Integer
         Dim Impianto As String
         Dim ImpiantoType As String
+        Dim Lettere As String
         Dim TipoOperazione As String
         Dim Opzione As String
         Dim ImpDestId As Integer
@@ -52,11 +53,11 @@ Partial Module MUDExport
         Impdesc = RsUnitaLocali.Fields("RIFERIMENTO").Value
         RsUnitaLocali.Close()
 
-        ' The grouping is by site and CeeCod, so a site with two CeeCod values is visited twice by
+        ' The grouping is by site only, so each site is visited once by
         ' the outer loop.
-        SQL = "SELECT UnitaLocale, CeeCod, sum(Quantita) as SumQta " & _
+        SQL = "SELECT UnitaLocale, Max(CeeCod) as CeeCodMax, sum(Quantita) as SumQta " & _
               " FROM MUDAnaliticoRif " & _
-              " WHERE CodiceSchedaRif=" & idSchedaRif & " AND Scheda='DR-IMB' GROUP BY UnitaLocale, CeeCod "
+              " WHERE CodiceSchedaRif=" & idSchedaRif & " AND Scheda='DR-IMB' GROUP BY UnitaLocale "
 
         RsRifiutiScaricati = FunzioniDBMud.EseguiQuery(SQL, RecordsetTypeEnum.dbOpenSnapshot)
         Do While RsRifiutiScaricati.EOF = False
@@ -75,13 +76,15 @@ Partial Module MUDExport
 
             RsSchedaRifiuti = FunzioniDBMud.EseguiQuery(SQL, RecordsetTypeEnum.dbOpenSnapshot)
             ' A DAO snapshot only counts the rows reached so far, so MoveLast is needed before
-            ' RecordCount gives the full count. This query must return at least one row for
-            ' MoveLast to succeed.
-            RsSchedaRifiuti.MoveLast()
+            ' RecordCount gives the full count. MoveLast is skipped when this query returns
+            ' no row.
+            If RsSchedaRifiuti.EOF = False Then RsSchedaRifiuti.MoveLast()
             ' j is the number of distinct first letters of Destino. For example, rows R3, R5 and
             ' D1 give j = 2, so two records are written.
             j = RsSchedaRifiuti.RecordCount
+            If j = 1 Then Lettere = FunzioniArchivi.null2String(RsSchedaRifiuti.Fields(0)) Else Lettere = ""
             RsSchedaRifiuti.Close()
+            If j = 0 Then Index -= 1
 
             For i = 1 To j
                 ' The first record of a site reuses the number taken at the top of the outer loop.
@@ -115,7 +118,7 @@ Partial Module MUDExport
                     ' An empty or "ITALIA" nation counts as Italian. Any other nation gets zero
                     ' codes and a blank address here, and its name and CeeCod go in the later
                     ' fields.
-                    If RsUnitaLocali.Fields("UNITA_LOCALI.Nazione").Value = "" Or UCase(RsUnitaLocali.Fields("UNITA_LOCALI.Nazione").Value) = "ITALIA" Then
+                    If FunzioniArchivi.null2String(RsUnitaLocali.Fields("UNITA_LOCALI.Nazione")) = "" Or UCase(FunzioniArchivi.null2String(RsUnitaLocali.Fields("UNITA_LOCALI.Nazione"))) = "ITALIA" Then
 
 
                         Comune.Descrizione = FunzioniArchivi.null2String(RsUnitaLocali.Fields("UNITA_LOCALI.comune"))
@@ -149,13 +152,13 @@ Partial Module MUDExport
                         strRecord = strRecord & "0000000,000" & ";" & Opzione & ";"
                     End If
 
-                    If RsUnitaLocali.Fields("UNITA_LOCALI.Nazione").Value = "" Or UCase(RsUnitaLocali.Fields("UNITA_LOCALI.Nazione").Value) = "ITALIA" Then
+                    If FunzioniArchivi.null2String(RsUnitaLocali.Fields("UNITA_LOCALI.Nazione")) = "" Or UCase(FunzioniArchivi.null2String(RsUnitaLocali.Fields("UNITA_LOCALI.Nazione"))) = "ITALIA" Then
                         strRecord = strRecord & Space(20) & ";"
                         strRecord = strRecord & Space(6) & ";"
                         impianto_ItaliaUE = False
                     Else
                         strRecord = strRecord & FormatStringToLength(CStr(RsUnitaLocali.Fields("UNITA_LOCALI.Nazione").Value), 20) & ";"
-                        strRecord = strRecord & FormatStringToLength(Libreria.TNullo(RsRifiutiScaricati.Fields("CeeCod")), 6) & ";"
+                        strRecord = strRecord & FormatStringToLength(Libreria.TNullo(RsRifiutiScaricati.Fields("CeeCodMax")), 6) & ";"
                         impianto_ItaliaUE = True
                     End If
                     RsUnitaLocali.Close()
@@ -174,7 +177,7 @@ Partial Module MUDExport
                     Dim ValoreCaricato As Decimal
                     Do While RsSchedaRifiuti.EOF = False
 
-                        ImpiantoType = RsSchedaRifiuti.Fields("Destino").Value
+                        ImpiantoType = FunzioniArchivi.null2String(RsSchedaRifiuti.Fields("Destino"))
                         ValoreCaricato = RsSchedaRifiuti.Fields("SumQta").Value
 
                         ' Any Destino value outside R1-R15 and D1-D15 is left out of the split
@@ -250,7 +253,7 @@ Partial Module MUDExport
                     ' The first record of a site carries R1 to R13 and any later record carries D1
                     ' to D13. Each quantity is followed by its letter column.
                     For k = 0 To 12                     'CUMULO TUTTO ANCHE SE SOTTO 10.000 Kg
-                        If i = 1 Then
+                        If i = 1 And Lettere <> "D" Then
                             ValoreCaricato = TipoDestinoR(k)
                             TipoOperazione = "R;"
                         Else
@@ -268,9 +271,9 @@ Partial Module MUDExport
                     Next
                     'IN QUANTO ISTAT DISTINGUE TRA BIOTECNOLOGICO ED AVANZATO
                     Opzione = 1
-                    ' D14 and D15 are appended after the loop on every record, the R record
-                    ' included.
-                    If TipoDestinoD(13) > 0 Then
+                    ' D14 and D15 are appended after the loop on every record; the R record
+                    ' carries them as zero.
+                    If TipoDestinoD(13) > 0 And TipoOperazione = "D;" Then
                         ImportDone = FormatQtaToLength(TipoDestinoD(13), Opzione, 7, 3, Descrizione, DescrizioneFlag)
                         strRecord = strRecord & Descrizione & ";" & DescrizioneFlag & ";"
                     Else
@@ -278,7 +281,7 @@ Partial Module MUDExport
                     End If
 
                     'IN QUANTO ISTAT DISTINGUE TRA BIOTECNOLOGICO ED AVANZATO
-                    If TipoDestinoD(14) > 0 Then
+                    If TipoDestinoD(14) > 0 And TipoOperazione = "D;" Then
                         ImportDone = FormatQtaToLength(TipoDestinoD(14), Opzione, 7, 3, Descrizione, DescrizioneFlag)
                         strRecord = strRecord & Descrizione & ";" & DescrizioneFlag & ";"
                     Else
@@ -298,7 +301,7 @@ Partial Module MUDExport
                     Print(10, strRecord & vbCr)
                 End If
             Next i
-            ' This advances to the next site and CeeCod group only after all letter records for
+            ' This advances to the next site only after all letter records for
             ' the current one are written.
             RsRifiutiScaricati.MoveNext()
         Loop
