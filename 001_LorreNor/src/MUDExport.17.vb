@@ -65,7 +65,7 @@ Partial Module MUDExport
             lblMessaggio.Text = "Record RA " & ProgressivoRecord & " ..."
             lblMessaggio.Refresh()
 
-            idCategoriaRAEE = rsMovimenti.Fields("IDCategoriaRAEE").Value
+            idCategoriaRAEE = If(IsDBNull(rsMovimenti.Fields("IDCategoriaRAEE").Value), 0S, CShort(rsMovimenti.Fields("IDCategoriaRAEE").Value))
 
             ' Reset for every category: the loop below sets only the sheet types it finds, so a
             ' type with no rows would otherwise keep the previous category's count.
@@ -266,6 +266,8 @@ Partial Module MUDExport
 
                 rsDestino.MoveNext()
             End While
+            rsDestino.Close()
+            rsDestino = Nothing
 
 
             rsMovimenti.MoveNext()
