@@ -81,7 +81,7 @@ Partial Module MUDExport
 
                 ' An empty nation or ITALIA in any case counts as a domestic site. A 6-digit ISTAT
                 ' code such as 015146 gives province 015 and comune 146.
-                If rs1.Fields("UNITA_LOCALI.Nazione").Value = "" Or UCase(rs1.Fields("UNITA_LOCALI.Nazione").Value) = "ITALIA" Then
+                If FunzioniArchivi.null2String(rs1.Fields("UNITA_LOCALI.Nazione")) = "" Or UCase(FunzioniArchivi.null2String(rs1.Fields("UNITA_LOCALI.Nazione"))) = "ITALIA" Then
                     ' Comune di ubicazione
                     Comune.Descrizione = FunzioniArchivi.null2String(rs1.Fields("UNITA_LOCALI.comune"))
                     Comune.Codice = FunzioniArchivi.null2String(rs1.Fields("ISTAT_COMUNE"))
@@ -128,7 +128,7 @@ Partial Module MUDExport
 
                 ' This repeats the domestic test and sets comuneStraniero, which the quantity type
                 ' step below reads, so it must stay ahead of that step.
-                If rs1.Fields("UNITA_LOCALI.Nazione").Value = "" Or UCase(rs1.Fields("UNITA_LOCALI.Nazione").Value) = "ITALIA" Then
+                If FunzioniArchivi.null2String(rs1.Fields("UNITA_LOCALI.Nazione")) = "" Or UCase(FunzioniArchivi.null2String(rs1.Fields("UNITA_LOCALI.Nazione"))) = "ITALIA" Then
                     ' Comune estero
                     Stringa = Stringa & Space(20) & ";"
                     comuneStraniero = False
@@ -155,6 +155,7 @@ Partial Module MUDExport
                     Stringa = Stringa & "0;"
                 End If
             End If
+            rs1.Close()
             ' File number 10 must already be open. Each record ends with a carriage return only.
             Print(10, Stringa & vbCr)
             rs.MoveNext()
@@ -264,6 +265,7 @@ Partial Module MUDExport
                 Stringa = Stringa & "0;"
 
             End If
+            rs1.Close()
             Print(10, Stringa & vbCr)
             rs.MoveNext()
         Loop
