@@ -22,6 +22,10 @@ Partial Module MUDExport
 
         Dim numrecord As Integer
 
+        Dim haR As Boolean
+
+        Dim coda() As Decimal
+
         Dim rs As DAO.Recordset
 
         Dim rsdes As DAO.Recordset
@@ -67,18 +71,17 @@ Partial Module MUDExport
         rsQ.Close()
 
         'Ciclo sulle unità locali
-        sql = "SELECT UnitaLocale, CeeCod, sum(Quantita) as SumQta " & _
+        sql = "SELECT UnitaLocale, Max(CeeCod) as CeeCodMax, sum(Quantita) as SumQta " & _
               " FROM MUDAnaliticoRif " & _
               " WHERE CodiceSchedaRif=" & idSchedaRif & _
               " AND Scheda='DR-RAEE'" & _
-              " GROUP BY UnitaLocale, CeeCod "
+              " GROUP BY UnitaLocale "
 
         rsQ = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         Do While Not rsQ.EOF
-            contarecord = contarecord + 1
             ' Refresh is needed because the loop runs on the UI thread, and the panel would not
             ' repaint until the export ends.
-            lblMessaggio.Text = "Record RD " & contarecord & " ..."
+            lblMessaggio.Text = "Record RD " & (contarecord + 1) & " ..."
             lblMessaggio.Refresh()
 
             codUnita = CInt(rsQ.Fields("Unitalocale").Value)
@@ -92,10 +95,16 @@ Partial Module MUDExport
             rsdest = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
             ' MoveLast is needed so that RecordCount covers the whole snapshot and not only the
             ' rows visited so far.
-            rsdest.MoveLast()
+            If Not rsdest.EOF Then rsdest.MoveLast()
             ' Counts the distinct first letters of Destino (R or D), so this unit gets one or two
             ' records.
             numrecord = rsdest.RecordCount
+            haR = False
+            If numrecord > 0 Then rsdest.MoveFirst()
+            Do While Not rsdest.EOF
+                If CStr(rsdest.Fields(0).Value) = "R" Then haR = True
+                rsdest.MoveNext()
+            Loop
             rsdest.Close()
 
             For i = 1 To numrecord
@@ -111,8 +120,7 @@ Partial Module MUDExport
 
                 var = var & FormatNumberToLength(FunzioniArchivi.GetCategoriaRAEE_MUD(idCategoriaRAEE), 2) & ";"
                 var = var & FormatStringToLength(CodiceCategoriaRaee, 6) & ";"
-                ' contarecord is written as the record's 5-digit progressive number and is also
-                ' raised once per unit in the outer loop.
+                ' contarecord is written as the record's 5-digit progressive number.
                 var = var & FormatNumberToLength(contarecord, 5) & ";"
 
                 'Estraggo unita locale di riferimento
@@ -131,7 +139,7 @@ Partial Module MUDExport
 
                     ' An empty nation or "ITALIA" means an Italian address; any other nation
                     ' writes zero municipality codes and blank address fields.
-                    If rs("UNITA_LOCALI.Nazione").Value = "" Or UCase(rs("UNITA_LOCALI.Nazione").Value) = "ITALIA" Then
+                    If FunzioniArchivi.null2String(rs("UNITA_LOCALI.Nazione")) = "" Or UCase(FunzioniArchivi.null2String(rs("UNITA_LOCALI.Nazione"))) = "ITALIA" Then
 
                         comuneUL.Descrizione = FunzioniArchivi.null2String(rs("UNITA_LOCALI.comune"))
                         comuneUL.Codice = FunzioniArchivi.null2String(rs("ISTAT_COMUNE"))
@@ -164,7 +172,7 @@ Partial Module MUDExport
                         var = var & "0000000,000" & ";" & indice & ";"
                     End If
 
-                    If rs("UNITA_LOCALI.Nazione").Value = "" Or UCase(rs("UNITA_LOCALI.Nazione").Value) = "ITALIA" Then
+                    If FunzioniArchivi.null2String(rs("UNITA_LOCALI.Nazione")) = "" Or UCase(FunzioniArchivi.null2String(rs("UNITA_LOCALI.Nazione"))) = "ITALIA" Then
                         ' Blanks keep the nation and CeeCod columns in place for Italian units.
                         var = var & Space(20) & ";"
                         var = var & Space(6) & ";"
@@ -172,7 +180,7 @@ Partial Module MUDExport
                     Else
                         var = var & FormatStringToLength(FunzioniArchivi.null2String(rs("UNITA_LOCALI.Nazione")), 20) & ";"
                         ' CeeCod is filled only for units outside Italy.
-                        var = var & FormatStringToLength(TNullo(rsQ("CeeCod")), 6) & ";"
+                        var = var & FormatStringToLength(TNullo(rsQ("CeeCodMax")), 6) & ";"
                         ospite = True
                     End If
 
@@ -195,7 +203,7 @@ Partial Module MUDExport
 
                     Do While Not rsdes.EOF
 
-                        Destino = rsdes("Destino").Value
+                        Destino = FunzioniArchivi.null2String(rsdes("Destino"))
                         Quantita = rsdes("SumQta").Value
 
                         Select Case Destino
@@ -268,11 +276,11 @@ Partial Module MUDExport
                     Loop
 
                     rsdes.Close()
-                    ' The first pass writes R1–R13 from camp1, and any later pass writes D1–D13
-                    ' from camp; each amount is followed by its R or D marker.
+                    ' When the unit has R destinations the first pass writes R1–R13 from camp1;
+                    ' any other pass writes D1–D13 from camp; each amount is followed by its R or D marker.
                     For j = 0 To 12
 
-                        If i = 1 Then
+                        If i = 1 And haR Then
 
                             Quantita = camp1(j)
                             res = "R;"
@@ -298,17 +306,18 @@ Partial Module MUDExport
                     Next
 
                     indice = 1
-                    ' D14 and D15 are two trailing fields taken from camp on every pass, so camp1
-                    ' slots 13 and 14 are never written.
-                    If camp(13) > 0 Then
-                        block = FormatQtaToLength(camp(13), indice, 7, 3, sud1, sud2)
+                    ' The two trailing fields take slots 13 and 14 from camp1 on the R pass and
+                    ' from camp on the D pass.
+                    coda = If(i = 1 And haR, camp1, camp)
+                    If coda(13) > 0 Then
+                        block = FormatQtaToLength(coda(13), indice, 7, 3, sud1, sud2)
                         var = var & sud1 & ";" & sud2 & ";"
                     Else
                         var = var & "0000000,000" & ";" & indice & ";"
                     End If
 
-                    If camp(14) > 0 Then
-                        block = FormatQtaToLength(camp(14), indice, 7, 3, sud1, sud2)
+                    If coda(14) > 0 Then
+                        block = FormatQtaToLength(coda(14), indice, 7, 3, sud1, sud2)
                         var = var & sud1 & ";" & sud2 & ";"
                     Else
                         var = var & "0000000,000" & ";" & indice & ";"
