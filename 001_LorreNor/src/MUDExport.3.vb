@@ -221,6 +221,8 @@ Partial Module MUDExport
                 RecordAU(FormName, idMud, lstMudUL, lblMessaggio, NumAB, Rec)
                 Rec.MoveNext()
             Loop
+            Rec.Close()
+            Rec = Nothing
         End If
 
         ' elencoCerImballaggi and elencoCerRAEE are pasted straight after NOT IN, so each must
@@ -284,8 +286,12 @@ Partial Module MUDExport
         SQL = SQL & " FROM (AziendE INNER JOIN UNITA_LOCALI ON " & _
                         "AziendE.Azienda = UNITA_LOCALI.Azienda) "
         SQL = SQL & " where UNITA_LOCALI.RIFERIMENTO = " & rec.Fields("CodiceUnitaLocale").Value
+        rec.Close()
+        rec = Nothing
 
         rsUnita = FunzioniDatabase.EseguiQuery(SQL, DAO.RecordsetTypeEnum.dbOpenSnapshot)
+        rsUnita.Close()
+        rsUnita = Nothing
 
 
         If FormName = "FRMMUD" Then
