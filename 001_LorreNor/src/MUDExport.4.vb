@@ -85,6 +85,7 @@ Partial Module MUDExport
         If rstr.EOF = True Then
 
             Stringa = Stringa & FormatNumberToLength(0, 1) & ";"                'Esiste autorizzazione stoccaggio recupero
+            rstr.Close()
             sqlr = "SELECT CapacitaAutMax, CapacitaAutRifPericolosi, CapacitaAutRifNonPericolosi FROM Unita_Locali WHERE Riferimento = {0} AND ID_TipologiaImpianto <> 5"
             sqlr = String.Format(sqlr, CLng(Val(CodiceUL)))
             rstr = VariabiliCostanti.FunzioniDatabase.EseguiQuery(sqlr, 0)
@@ -97,6 +98,8 @@ Partial Module MUDExport
             Stringa = Stringa & FormatNumberToLength(CStr(rstr.Fields("CapacitaAutRifPericolosi").Value), 9) & ";"        'Capacita stoccaggio recupero max rifiuti pericolosi
             Stringa = Stringa & FormatNumberToLength(CStr(rstr.Fields("CapacitaAutRifNonPericolosi").Value), 9) & ";"        'Capacita stoccaggio recupero max rifiuti non pericolosi
         End If
+
+        rstr.Close()
 
         ' Capacita di stoccaggio smaltimento
         sqlr = "SELECT CapacitaAutMax, CapacitaAutRifPericolosi, CapacitaAutRifNonPericolosi FROM Unita_Locali WHERE Riferimento = {0} AND ID_TipologiaImpianto = 5"
@@ -116,6 +119,8 @@ Partial Module MUDExport
             Stringa = Stringa & FormatNumberToLength(CStr(rstr.Fields("CapacitaAutRifNonPericolosi").Value), 9) & ";"        'Capacita stoccaggio smaltimento max rifiuti non pericolosi
         End If
 
+        rstr.Close()
+
         ' Giacenza
         Dim _GiacenzaRifiuto As Decimal
         Dim rsGiacenza As DAO.Recordset
@@ -134,6 +139,8 @@ Partial Module MUDExport
             rsGiacenza.MoveNext()
         End While
 
+        rsGiacenza.Close()
+
         ' Only the type 1 row supplies the maximum capacity. With no such row the capacity is 0,
         ' and the free space written below is 0.
         sqlGiacenza = "SELECT CapacitaAutMax AS Qta FROM UNITA_LOCALI  WHERE RIFERIMENTO={0} AND ID_TipologiaImpianto=1 "
@@ -145,6 +152,7 @@ Partial Module MUDExport
         If rsGiacenza.EOF = False Then
             XGiacenzaStoccaggio = rsGiacenza.Fields("Qta").Value
         End If
+        rsGiacenza.Close()
 
         ' Free space is the type 1 capacity minus the summed stock, never below zero. Example:
         ' capacity 500 and stock 120.6 give 379.4, while stock 620 gives -120 and is written as 0.
