@@ -105,7 +105,7 @@ Partial Module MUDExport
                     ParErr = ParErr & Space(6) & ";" 'COD. ISTAT
                     confezionamento = False
                 Else
-                    ParErr = ParErr & FormatStringToLength(CStr(rsUL.Fields("UNITA_LOCALI.Nazione").Value), 20) & ";" 'STATO
+                    ParErr = ParErr & FormatStringToLength(VariabiliCostanti.FunzioniArchivi.null2String(rsUL.Fields("UNITA_LOCALI.Nazione")), 20) & ";" 'STATO
                     ' CeeCod is read from the waste row, not from the local unit.
                     ParErr = ParErr & FormatStringToLength(Libreria.TNullo(rst.Fields("CeeCod")), 6) & ";" 'COD. ISTAT
                     confezionamento = True
@@ -159,7 +159,7 @@ Partial Module MUDExport
                 progressivo = progressivo + 1
             Else
                 ' No local unit was found, so the address fields are blank and the quantity is
-                ' written from UM as passed in or as left by an earlier row.
+                ' written as stored in the waste row.
                 ParErr = ParErr & FormatStringToLength(" ", 16) & ";" 'CODICE FISCALE
                 ParErr = ParErr & FormatStringToLength(" ", 60) & ";"
                 ParErr = ParErr & FormatNumberToLength("0", 3) & ";" 'PROVINCIA
@@ -169,8 +169,8 @@ Partial Module MUDExport
                 ParErr = ParErr & FormatStringToLength(" ", 5) & ";" 'CAP
                 '******* PRODUZIONE RIFIUTO
                 'quota rifiuto
-                If Len(VB6.Format(rst.Fields("Quantita").Value * UM, "000000#.000")) <= 11 Then
-                    ParErr = ParErr & VB6.Format(rst.Fields("Quantita").Value * UM, "000000#.000") & ";" 'QUOTA RIFIUTO
+                If Len(VB6.Format(rst.Fields("Quantita").Value, "000000#.000")) <= 11 Then
+                    ParErr = ParErr & VB6.Format(rst.Fields("Quantita").Value, "000000#.000") & ";" 'QUOTA RIFIUTO
                     If (rst.Fields("Unitamisura").Value = 0) Then
                         ParErr = ParErr & "1;" 'CODICE UNITA' DI MISURA
                     Else
@@ -179,7 +179,7 @@ Partial Module MUDExport
                 Else
                     ' Too long for 11 characters, so the value is divided by 1000 and forced to
                     ' unit code 2. For example, 12345678 gives "0012345.678".
-                    ParErr = ParErr & Right(VB6.Format((rst.Fields("Quantita").Value * UM) / 1000, "000000#.000"), 11) & ";" 'QUOTA RIFIUTO
+                    ParErr = ParErr & Right(VB6.Format(rst.Fields("Quantita").Value / 1000, "000000#.000"), 11) & ";" 'QUOTA RIFIUTO
                     ParErr = ParErr & "2;" 'CODICE UNITA' DI MISURA
                 End If
 
@@ -196,6 +196,7 @@ Partial Module MUDExport
                 ParErr = ParErr & "0" & ";" 'pericoloso per la salute umana 
                 progressivo = progressivo + 1
             End If
+            rsUL.Close()
             rst.MoveNext()
         Loop
         rst.Close()
