@@ -62,6 +62,7 @@ Partial Module MUDExport
         While Not recMUDAnal.EOF
 
             ' Record-type tag; it is the first field of every line of this kind.
+            If strRecord <> "" Then strRecord = strRecord & Chr(13)
             strRecord = strRecord & "DB;"
 
             '  ANNO
@@ -188,6 +189,9 @@ Partial Module MUDExport
                     strRecord = strRecord & "0000000,000;" & UM & ";"
                 End If
             End If
+
+            rsAziende.Close()
+            rsAziende = Nothing
 
             indexRif += 1
             recMUDAnal.MoveNext()
