@@ -42,10 +42,9 @@ Partial Module MUDExport
             'calcolo utenze non domestiche, diverse, tipologie parti e legami parentali
             sql = "SELECT DISTINCTROW MUDSchedaRSUComune.Scheda, Count(MUDSchedaRSUComune.Scheda) AS tot "
             sql = sql & " FROM MUDRsuComune INNER JOIN MUDSchedaRSUComune ON MUDRsuComune.CodiceRSUComune = MUDSchedaRSUComune.CodiceRSUComune"
-            ' These counts cover every MUDRsuComune row sharing this CodiceMud, while the CB and
-            ' CC loops below take only the sheets of idRSUComune. With several rows per CodiceMud,
-            ' the counts written in CA can exceed the records that follow it.
-            sql = sql & " Where MUDRsuComune.CodiceMud = " & CStr(rst.Fields("CodiceMud").Value)
+            ' These counts cover only the sheets of idRSUComune, as do the CB and CC loops below,
+            ' so the counts written in CA match the records that follow it.
+            sql = sql & " Where MUDRsuComune.CodiceRSUComune = " & idRSUComune
             sql = sql & " GROUP BY MUDSchedaRSUComune.Scheda;"
 
             rst2 = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, RecordsetTypeEnum.dbOpenSnapshot)
@@ -192,10 +191,10 @@ Partial Module MUDExport
             End If
             strFileOut = strFileOut & FormatNumberToLength(CStr(LegameParentale), 4) & ";"
 
-            'chiudo record set di appoggio
-            rst.Close()
-            rst = Nothing
         End If ''''rst
+        'chiudo record set di appoggio
+        rst.Close()
+        rst = Nothing
 
         'uso lable per messaggio ins.
         If FormName = "FRMMUD" Then
