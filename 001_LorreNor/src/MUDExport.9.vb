@@ -165,7 +165,9 @@ Partial Module MUDExport
             rs1 = VariabiliCostanti.FunzioniDatabase.EseguiQuery(strQuery, 0)
 
             '-- ricerco il codice ministeriale tramite il codice europeo
-            Cod_Rifiuto = rs1.Fields("Codice").Value
+            If Not rs1.EOF Then
+                Cod_Rifiuto = rs1.Fields("Codice").Value
+            End If
 
             ' Seven 0/1 flags, one for each StatoFisico value 1 to 7. Any other value leaves all
             ' seven at 0.
@@ -272,6 +274,7 @@ Partial Module MUDExport
             conta = 1
             strQuery = "SELECT * FROM MUDAnaliticoRif WHERE CodiceSchedaRif=" & idSchedaRif
             strQuery = strQuery & " AND (SCHEDA='UO')"
+            rs.Close()
 
             rs = VariabiliCostanti.FunzioniDBMud.EseguiQuery(strQuery, DAO.RecordsetTypeEnum.dbOpenSnapshot)
             While Not rs.EOF
@@ -291,6 +294,9 @@ Partial Module MUDExport
                 rs.MoveNext()
                 conta = conta + 1
             End While
+            rs.Close()
+            rs = Nothing
+        Else
             rs.Close()
             rs = Nothing
         End If
