@@ -118,6 +118,9 @@ Partial Module MUDExport
             Cursor.Current = Cursors.WaitCursor
         End If
 
+        Dim srcFile As StreamReader = Nothing
+        Dim destFile As StreamWriter = Nothing
+
         Try
 
             ' rimozione del file di output se esistente 
@@ -128,9 +131,9 @@ Partial Module MUDExport
             End If
 
             ' copia del file temporaneo nell'output 
-            Dim srcFile As StreamReader = My.Computer.FileSystem.OpenTextFileReader(MudTemp, Encoding.ASCII)
+            srcFile = My.Computer.FileSystem.OpenTextFileReader(MudTemp, Encoding.ASCII)
             ' ASCII encoding turns any non-ASCII character, such as accented letters, into "?".
-            Dim destFile As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(MudOut, True, Encoding.ASCII)
+            destFile = My.Computer.FileSystem.OpenTextFileWriter(MudOut, True, Encoding.ASCII)
 
             Dim roSourceLine As String
             ' Copies line by line; WriteLine always ends the last line with a newline, even if the
@@ -172,6 +175,13 @@ Partial Module MUDExport
         Finally
             ' Ripristino dello stato originale del mouse
             Cursor.Current = Cursors.Default
+            If srcFile IsNot Nothing Then srcFile.Close()
+            If destFile IsNot Nothing Then
+                Try
+                    destFile.Close()
+                Catch ex As IOException
+                End Try
+            End If
         End Try
 
     End Function
@@ -240,10 +250,15 @@ Partial Module MUDExport
             FileOpen(10, MudTmp, OpenMode.Output, OpenAccess.Default, OpenShare.LockWrite)
         Catch ex As IOException
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Export MUD - Errore di accesso al file")
+            Cursor.Current = Cursors.Default
+            Exit Sub
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Export MUD - Errore")
+            Cursor.Current = Cursors.Default
+            Exit Sub
         End Try
 
+        Try
         ' The header record is written once, before any local unit.
         Print(10, RecordXX("MUD_EXPORT", lstMudUL))
 
@@ -327,8 +342,10 @@ Partial Module MUDExport
 
             End If  'If .Selected(i) = True
         Next
+        Finally
         ' Chiusura del file di stampa
         FileClose(10)
+        End Try
 
         ' Creazione del file di esportazione della dichiarazione MUD
         CreaDischi("Mud_Export", MUD_txtAnno, MUD_Check1, MudTmp, MUD_txtExportFile)
