@@ -129,6 +129,7 @@ Partial Friend Class MenuPrincipale
         If Not IsNothing(Posizione) Then
             '*** rimetto attrezzatura che aveva il focus
             If Elenco.Items.Count > 0 Then
+                If PrimoTVisibile >= Elenco.Items.Count Then PrimoTVisibile = Elenco.Items.Count - 1
                 ' The focus is restored by index, not by key, so after a reload it lands on
                 ' whatever record now holds that position.
                 Elenco.Items(PrimoTVisibile).Selected = True
@@ -247,6 +248,7 @@ Partial Friend Class MenuPrincipale
         If Not IsNothing(Posizione) Then
             '*** rimetto appuntamento che aveva il focus
             If Elenco.Items.Count > 0 Then
+                If PrimoTVisibile >= Elenco.Items.Count Then PrimoTVisibile = Elenco.Items.Count - 1
                 Elenco.Items(PrimoTVisibile).Selected = True
                 Elenco.Items(PrimoTVisibile).EnsureVisible()
 
@@ -343,6 +345,7 @@ Partial Friend Class MenuPrincipale
         If Not IsNothing(Posizione) Then
             '*** rimetto rifiuto che aveva il focus
             If Elenco.Items.Count > 0 Then
+                If PrimoTVisibile >= Elenco.Items.Count Then PrimoTVisibile = Elenco.Items.Count - 1
                 Elenco.Items(PrimoTVisibile).Selected = True
                 Elenco.Items(PrimoTVisibile).EnsureVisible()
 
