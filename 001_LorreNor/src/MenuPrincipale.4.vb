@@ -98,9 +98,9 @@ Partial Friend Class MenuPrincipale
         If Not File.Exists(dbTarget) Then
             On Error Resume Next
             FileCopy(inst, dbTarget)
-            ' On Error GoTo 0 also turns off the errCaricamento handler. From here on, errors not
-            ' covered by a local Resume Next are no longer routed to Fine.
-            On Error GoTo 0
+            ' Restores the errCaricamento handler after the local Resume Next, so later errors
+            ' are still routed to Fine.
+            On Error GoTo errCaricamento
         End If
 
         'AGGIORNA FILE PROGRAMMI e CARICHI
@@ -114,7 +114,7 @@ Partial Friend Class MenuPrincipale
         If Not (EsisteFile(fCarichi) = True) Then
             On Error Resume Next
             FileCopy(FileConfigurazione.Leggi(FileConfigurazione.SezioneConfigurazione, ParRiferimentoDatabase, ""), fCarichi)
-            On Error GoTo 0
+            On Error GoTo errCaricamento
         End If
         fProgrammi = Replace(LCase(FileConfigurazione.Leggi(FileConfigurazione.SezioneConfigurazione, ParRiferimentoDatabase, "")), ".mdb", ".14x")
         If Not (EsisteFile(fProgrammi) = True) Then
@@ -124,14 +124,14 @@ Partial Friend Class MenuPrincipale
             ' Looks for a database file with the same name in the install folder under Program
             ' Files.
             sFileNew = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\LorreRa\Ambiente2000\" & sFileNew
-            If EsisteFile(sFileNew) = True Then
-                ' This overwrites the working database with the installed copy. It happens only
-                ' when the .14x file does not exist yet, and it runs before the .14x copy is taken
+            If EsisteFile(sFileNew) = True And Not (EsisteFile(FileConfigurazione.Leggi(FileConfigurazione.SezioneConfigurazione, ParRiferimentoDatabase, "")) = True) Then
+                ' This puts the installed copy in place of the working database. It happens only
+                ' when neither the .14x file nor the working database exists yet, and it runs before the .14x copy is taken
                 ' from it.
                 FileCopy(sFileNew, FileConfigurazione.Leggi(FileConfigurazione.SezioneConfigurazione, ParRiferimentoDatabase, ""))
             End If
             FileCopy(FileConfigurazione.Leggi(FileConfigurazione.SezioneConfigurazione, ParRiferimentoDatabase, ""), fProgrammi)
-            On Error GoTo 0
+            On Error GoTo errCaricamento
         End If
 
         ' Compaction and backup run at most once per calendar day. DataBackup holds the last day
@@ -151,7 +151,7 @@ Partial Friend Class MenuPrincipale
             ' copy failed. No new attempt is made until the next day.
             FileConfigurazione.Scrivi("Parametri", "DataBackup", DataBck)
             BarraStato_Panel1.Text = ""
-            On Error GoTo 0
+            On Error GoTo errCaricamento
         End If
 
         'DETERMINAZIONE VERSIONE DEMO
