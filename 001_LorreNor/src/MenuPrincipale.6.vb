@@ -246,7 +246,7 @@ Partial Friend Class MenuPrincipale
                     Case MsgBoxResult.Yes
                         'Eseguo modifica
                         FunzioniDatabase.InizioTransazione()
-                        StrSQL = "UPDATE RIGHE_MOVIMENTI SET 4Copia = 1 WHERE NUMERO_MOVIMENTO = " & Me.Elenco.FocusedItem.Tag
+                        StrSQL = "UPDATE RIGHE_MOVIMENTI SET 4Copia = 1 WHERE NUMERO_MOVIMENTO = " & lvw.Tag
                         If FunzioniDatabase.EseguiQueryNoRs(StrSQL) Then
                             ' The list is reloaded only when the UPDATE reports success.
                             DatiMovimenti(VariabiliCostanti.TipoMovSelezionato, "riposiziona")
@@ -305,6 +305,7 @@ ErrorHandler:
         Dim frm As frmTransfert
         frm = New frmTransfert
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub StoricoTrasferimentiToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) _
@@ -350,8 +351,8 @@ ErrorHandler:
         ' then compacted back to its configured path.
         UpgradeSupport.DAODBEngine_definst.CompactDatabase( _
             PathDB & "db12.$$$", FileConfigurazione.Leggi(FileConfigurazione.SezioneConfigurazione, ParRiferimentoDatabase), _
-            Missing.Value, _
-            (";pwd=" & currentPassword), Missing.Value)
+            (";pwd=" & currentPassword), _
+            Missing.Value, (";pwd=" & currentPassword))
 
         dbPath2 = False
         If Dir(PathDB & "db12.$$$") <> "" Then
