@@ -101,6 +101,7 @@ Partial Friend Class MenuPrincipale
         If Not IsNothing(Posizione) Then
             If Not Elenco.Items Is Nothing Then
                 If Elenco.Items.Count > 0 Then
+                    If I >= Elenco.Items.Count Then I = Elenco.Items.Count - 1
                     Elenco.Items(I).Selected = True
                     Elenco.Items(I).EnsureVisible()
                     LI = Elenco.TopItem
@@ -254,6 +255,7 @@ Partial Friend Class MenuPrincipale
         End If
         If Not IsNothing(Posizione) Then
             If Elenco.Items.Count > 0 Then
+                If I >= Elenco.Items.Count Then I = Elenco.Items.Count - 1
                 Elenco.Items(I).Selected = True
                 Elenco.Items(I).EnsureVisible()
                 LI = Elenco.TopItem
