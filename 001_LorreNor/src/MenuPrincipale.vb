@@ -241,6 +241,7 @@ Partial Friend Class MenuPrincipale
         ' row.
         Dim SAppoggio As DAO.Recordset = VariabiliCostanti.FunzioniArchivi.GetMagazzinoEOW()
 
+        Try
         While Not SAppoggio.EOF
             Dim ItmX As New System.Windows.Forms.ListViewItem(SAppoggio.Fields("Cod_Materiale").Value.ToString())
             ItmX.SubItems.Add(SAppoggio.Fields("Des_Materiale").Value)
@@ -259,13 +260,13 @@ Partial Friend Class MenuPrincipale
             SAppoggio.MoveNext()
         End While
 
-        SAppoggio.Close()
-
         ' Widths are fitted to the header text, not to the values. The last column stretches to
         ' fill the remaining width of the list.
         Elenco.AutoResizeColumns(ColumnHeaderAutoResizeStyle.HeaderSize)
-
-        Cursor.Current = Cursors.Default
+        Finally
+            SAppoggio.Close()
+            Cursor.Current = Cursors.Default
+        End Try
     End Sub
 
     ''' <summary>
