@@ -86,8 +86,6 @@ Partial Module MUDExport
             sql = "SELECT Rifiuti.* FROM Rifiuti WHERE codice = '" & Replace(R("codiceeuropeorifiuto").Value & "", "'", "''") & "'"
             D = FunzioniDatabase.EseguiQuery(sql, 0)
 
-            If D.EOF = False Then
-
                 Record = "BA;"
 
                 Record = Record & FormatNumberToLength(Anno, 4) & ";"
@@ -95,12 +93,12 @@ Partial Module MUDExport
                 Record = Record & FormatStringToLength(CodiceUL, 15) & ";"
 
                 Record = Record & FormatNumberToLength(CStr(R("progr").Value), 4) & ";"
-                Record = Record & FormatStringToLength(CStr(D("Codice").Value), 6) & ";"
-                Cod_Rifiuto = D("Codice").Value
+                Record = Record & FormatStringToLength(R("codiceeuropeorifiuto").Value & "", 6) & ";"
+                Cod_Rifiuto = R("codiceeuropeorifiuto").Value & ""
 
                 ' Used for the stock calculation and the recovery check. It stays 0 when the code
                 ' is not found in Rifiuti.
-                Cod_RifiutoID = D("RIFERIMENTO").Value
+                If D.EOF = False Then Cod_RifiutoID = D("RIFERIMENTO").Value
 
                 ' There are seven flags, one per group: 1-2, 3-4, 5-6, 7, 8, 9, 10. At most one is
                 ' set. For example, state "4" gives "0;1;0;0;0;0;0;", and any other value gives
@@ -151,8 +149,6 @@ Partial Module MUDExport
                 D = Nothing
 
 
-            End If
-
             ' Movement counts per kind, and the counter each one fills: RE to NumeroRT, DR to nDr,
             ' TE to NumeroRT_1, RT to nAnalitici. A kind with no rows leaves its counter at 0.
             sql = "SELECT scheda, count(Scheda) as tot from MUDAnaliticoRIF WHERE CodiceSchedaRif=" & idSchedaRif & " GROUP BY Scheda"
@@ -184,6 +180,8 @@ Partial Module MUDExport
             If D.EOF Then
                 D.Close()
                 D = Nothing
+                R.Close()
+                R = Nothing
             Else
 
                 ' The written unit is the stored unit plus one. A quantity of zero or less is
@@ -564,6 +562,9 @@ Partial Module MUDExport
 
             End If
 
+        Else
+            R.Close()
+            R = Nothing
         End If
 
         Return Res
