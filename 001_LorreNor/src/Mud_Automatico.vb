@@ -68,6 +68,7 @@ Friend Class Mud_Automatico
                 ' A value of zero means no site is chosen, and cmdOK_Click refuses to run in that
                 ' case.
                 SavRiferimento = tmpUnitàLocale.Riferimento
+                UnitaLocaliChecked = False
                 UnitàLocale.Text = tmpUnitàLocale.NomeInsediamento
             End If
         End If
@@ -123,7 +124,7 @@ Friend Class Mud_Automatico
             MsgBox(Messaggio, MsgBoxStyle.Critical)
             Exit Sub
         End If
-        ' Once the site check passes, later confirms on this dialog instance skip it, even if
+        ' Once the site check passes, later confirms on this dialog instance skip it until
         ' another site is chosen.
         If Not UnitaLocaliChecked Then
             If UnitaLocaliNonCorrette(SavRiferimento, False) Then
