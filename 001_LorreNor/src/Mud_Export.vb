@@ -176,9 +176,9 @@ Friend Class Mud_Export
                     k = k + 1
                 End If
             Next
-            Rs.Close()
-            Rs = Nothing
         End If
+        Rs.Close()
+        Rs = Nothing
         report.set_DataFiles(0, VariabiliCostanti.FunzioniDBStampe.NomeDatabase)
         report.set_DataFiles(1, VariabiliCostanti.FunzioniDBMud.NomeDatabase)
         report.ReportFileName = VariabiliCostanti.FileConfigurazione.Leggi(VariabiliCostanti.FileConfigurazione.SezioneConfigurazione, "DirectoryReports") & "allegato.rpt"
