@@ -13,6 +13,7 @@ Friend Class ParametriSistema
     Private Sub Elenco_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Elenco.DoubleClick
         Dim Modifica As New ModificaParametroSistema
         Modifica.ShowDialog()
+        Modifica.Dispose()
     End Sub
 	
     Private Sub ParametriSistema_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
