@@ -33,13 +33,15 @@ Public Class ReminderManager
     End Sub
 
     Friend Shared Sub VerificaAutorizzazioni()
-        Dim x As New VerificaAutorizzazioniForm()
-        x.ShowDialog()
+        Using x As New VerificaAutorizzazioniForm()
+            x.ShowDialog()
+        End Using
     End Sub
 
     Friend Shared Sub VerificaScadenzaStampaRegistri(ByVal silentMode As Boolean)
-        Dim x As New ScadenziarioStampaRegistroForm(silentMode)
-        x.ShowDialog()
+        Using x As New ScadenziarioStampaRegistroForm(silentMode)
+            x.ShowDialog()
+        End Using
     End Sub
 
 #End Region
