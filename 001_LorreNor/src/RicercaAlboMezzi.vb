@@ -28,6 +28,11 @@ Friend Class RicercaAlboMezzi
 			Exit Sub
 		End If
 		
+		If Len(Struttura.SelectedNode.Name) <= LunghezzaSigla Then
+			Call Beep()
+			Exit Sub
+		End If
+		
 		' Drops the prefix and returns the number to the caller, e.g. "RDC1234" gives 1234.
 		Sistema.ScambioDati = CDbl(VB.Right(Struttura.SelectedNode.Name, Len(Struttura.SelectedNode.Name) - LunghezzaSigla))
 		Me.Close()
@@ -62,7 +67,9 @@ Friend Class RicercaAlboMezzi
             Nodo = Struttura.Nodes.Find(DicRadice, True)(0).Nodes.Add(DicRadice & CStr(DatiMezzi.Riferimento), DatiMezzi.Targa & " - " & DatiMezzi.MezzoTipo, "Schedario")
         Next
 
-        Struttura.Nodes(DicRadice).Expand()
+        If Not Struttura.Nodes(DicRadice) Is Nothing Then
+            Struttura.Nodes(DicRadice).Expand()
+        End If
 
         ' Cleared so that closing with Annulla hands back no value.
         Sistema.ScambioDati = ""
