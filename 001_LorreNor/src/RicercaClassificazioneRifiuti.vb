@@ -150,6 +150,8 @@ Friend Class RicercaClassificazioneRifiuti
         ' Only sub-group nodes fill the list. Clicks on the root or on a group do nothing.
         If Microsoft.VisualBasic.Left(Node.Name, 3) = DicSottoGruppo Then
 
+            Elenco.Items.Clear()
+
             For Each clsClassIncl In ListaClassificazioni
 
                 'se è stato selezionato un sottogruppo ne ricerca i relativi rifiuti
@@ -181,7 +183,7 @@ Friend Class RicercaClassificazioneRifiuti
                 End If
             Next clsClassIncl
 
-            ' The count covers every item currently in Elenco, not only those added by this click.
+            ' The count covers the items listed for this sub-group.
             If Elenco.Items.Count = 1 Then
                 BarraStato.Text = "1  Rifiuto selezionato"
             Else
@@ -201,6 +203,8 @@ Friend Class RicercaClassificazioneRifiuti
         ' With no search text the list and status bar are left as they are.
         If StringaRicerca.Text = "" Then Exit Sub
 
+
+        Elenco.Items.Clear()
 
         For Each Classificazione In ListaClassificazioni
 
