@@ -534,10 +534,10 @@ BeforeUpdate:
                        ImportRifiuti = "KO"
                    End If
                    If m_StatoFisico = "" Then
-                       PrintLine(255, m_Codice & " : Lo stato fisico del rifiuto è un dato obbligatorio e deve essere indicato !", MsgBoxStyle.Critical, "Controllo Stato Fisico")
+                       PrintLine(255, m_Codice & " : Lo stato fisico del rifiuto è un dato obbligatorio e deve essere indicato !")
                        ImportRifiuti = "KO"
                    End If
-                   If m_UnitàMisura < 0 Or m_UnitàMisura > 4 Then
+                   If m_UnitàMisura < 1 Or m_UnitàMisura > 4 Then
                        PrintLine(255, m_Codice & " : L'unità di misura del rifiuto è un dato obbligatorio e deve essere indicata !")
                        ImportRifiuti = "KO"
                    End If
@@ -701,6 +701,7 @@ BeforeUpdate:
            Exit Function
 
 ERR_Aggiorna:
+           If Not DATIDB Is Nothing Then DATIDB.Close()
            VariabiliCostanti.FunzioniDatabase.GestioneErrore(False)
            Return False
        End Function
@@ -723,8 +724,9 @@ ERR_Aggiorna:
        End Function
 
        ''' <summary>
-       ''' 2500 kg to Ton gives 2.5. Lt and Mc go through QuantitàAlternativa1/2, which choose the
-       ''' factor by this record's own UnitàMisura. Collo and Altro return 0.
+       ''' 2500 kg to Ton gives 2.5. For Lt and Mc a waste kept in LT or MC first turns the kg back
+       ''' into its own unit with FattoreLTKG or FattoreMCKG; the others use FattoreKGLT and
+       ''' FattoreKGMC. Collo and Altro return 0.
        ''' </summary>
        Public Function ConvertKgToSpecifiedUM(ByVal pesoKg As Decimal, ByVal NewUM As UnitaMisuraEnum) As Decimal
            Select Case NewUM
@@ -733,9 +735,13 @@ ERR_Aggiorna:
                Case UnitaMisuraEnum.Ton
                    Return pesoKg / 1000
                Case UnitaMisuraEnum.Lt
-                   Return QuantitàAlternativa1(pesoKg)
+                   If m_UnitàMisura = 3 Then Return pesoKg / Convert.ToDecimal(m_FattoreLTKG)
+                   If m_UnitàMisura = 4 Then Return QuantitàAlternativa2(pesoKg / Convert.ToDecimal(m_FattoreMCKG))
+                   Return Convert.ToSingle(pesoKg) * m_FattoreKGLT
                Case UnitaMisuraEnum.Mc
-                   Return QuantitàAlternativa2(pesoKg)
+                   If m_UnitàMisura = 3 Then Return QuantitàAlternativa2(pesoKg / Convert.ToDecimal(m_FattoreLTKG))
+                   If m_UnitàMisura = 4 Then Return pesoKg / Convert.ToDecimal(m_FattoreMCKG)
+                   Return Convert.ToSingle(pesoKg) * m_FattoreKGMC
            End Select
        End Function
 
