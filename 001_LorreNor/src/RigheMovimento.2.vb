@@ -148,6 +148,7 @@ Partial Public Class RigheMovimento
 
         End If
 
+        RifiutoBase = ListaRifiuti.Item(Rifiuto.SelectedIndex)
         If (Trim(RifiutoBase.ClassePericolo) <> "") AndAlso (chkClassePericolo.CheckedItems.Count = 0) Then
             MsgBox("Valorizzare la classe di pericolo.", MsgBoxStyle.Exclamation, "Impossibile salvare")
 
@@ -217,7 +218,7 @@ Partial Public Class RigheMovimento
         MovimentoVuoto.UnitàMisura = RifiutoBase.UnitàMisura
 
         MovimentoVuoto.NumeroColli = CShort(NumeroColli.Text)
-        MovimentoVuoto.Quantità = CDbl(Quantità.Item(0).Text)
+        MovimentoVuoto.Quantità = CDbl("0" & Quantità.Item(0).Text)
         MovimentoVuoto.Quantità1 = CDbl(Quantità.Item(1).Text)
         MovimentoVuoto.Quantità2 = CDbl(Quantità.Item(2).Text)
         If (Trim(PesoVerificaDestino.Text) = "") Then
