@@ -212,7 +212,7 @@ Partial Public Class RigheMovimento
 
             ClassePericolo.Text = RefRiga.ClassePericolo
             ClassiPericoloHelper.PopulateCheckedListBox(chkClassePericolo, RefRiga.ClassePericolo)
-            chkClassePericolo.BackColor = System.Drawing.ColorTranslator.FromOle(IIf(RefRifiuto.ClassePericolo <> "", &H80FFFF, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White)))
+            chkClassePericolo.BackColor = System.Drawing.ColorTranslator.FromOle(IIf(RefRiga.ClassePericolo <> "", &H80FFFF, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White)))
 
             Note.Text = RefRiga.Note
 
@@ -370,6 +370,7 @@ Partial Public Class RigheMovimento
         ' shown while the form is still open.
         fm.RigheMov = Me
         fm.ShowDialog()
+        fm.Dispose()
 
     End Sub
     Private Sub NumeroColli_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles NumeroColli.Enter
@@ -412,7 +413,11 @@ Partial Public Class RigheMovimento
             Else
                 ' CShort throws an OverflowException outside -32768..32767, and rounds any decimal
                 ' part.
-                NumeroColli.Text = VB6.Format(CShort(NumeroColli.Text))
+                Try
+                    NumeroColli.Text = VB6.Format(CShort(NumeroColli.Text))
+                Catch ex As OverflowException
+                    Cancel = True
+                End Try
             End If
         End If
 
@@ -452,6 +457,7 @@ Partial Public Class RigheMovimento
 
         With New Rifiuti
             .ShowDialog()
+            .Dispose()
         End With
 
 
@@ -464,12 +470,17 @@ Partial Public Class RigheMovimento
             Rifiuto.Items.Add(Su.CodiceAsterisco & " - " & Su.Descrizione)
         Next
 
-        Appoggio = VariabiliCostanti.Sistema.ScambioDati
+        If VariabiliCostanti.Sistema.ScambioDati <> "" Then
+            Appoggio = VariabiliCostanti.Sistema.ScambioDati
+        End If
         ' Cleared again so a later load does not take this value for a line to edit.
         VariabiliCostanti.Sistema.ScambioDati = ""
-        ' FindString matches on a prefix of the text the dialog left. If nothing matches, the
+        ' FindString matches on a prefix of the text the dialog left, or of the previous
+        ' selection when the dialog left none. If nothing matches, the
         ' index is -1 and no waste is selected.
-        Rifiuto.SelectedIndex = Rifiuto.FindString(Appoggio)
+        If Appoggio <> "" Then
+            Rifiuto.SelectedIndex = Rifiuto.FindString(Appoggio)
+        End If
 
     End Sub
 
