@@ -191,7 +191,9 @@ Partial Public Class RigheMovimento
 
     Private Sub CodiceRecupero_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CodiceRecupero.SelectedIndexChanged
         Try
-            ToggleMovimentoInterno(CodiceRecupero.SelectedItem.Substring(0, 3).Trim)
+            Dim codice As String = String.Empty
+            If CodiceRecupero.SelectedItem IsNot Nothing Then codice = CodiceRecupero.SelectedItem.Substring(0, 3).Trim
+            ToggleMovimentoInterno(codice)
             SetComboToolTip(CodiceRecupero)
         Catch ex As Exception
         End Try
@@ -199,7 +201,9 @@ Partial Public Class RigheMovimento
 
     Private Sub CodiceSmaltimento_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CodiceSmaltimento.SelectedIndexChanged
         Try
-            ToggleMovimentoInterno(CodiceSmaltimento.SelectedItem.Substring(0, 3).Trim)
+            Dim codice As String = String.Empty
+            If CodiceSmaltimento.SelectedItem IsNot Nothing Then codice = CodiceSmaltimento.SelectedItem.Substring(0, 3).Trim
+            ToggleMovimentoInterno(codice)
             SetComboToolTip(CodiceSmaltimento)
         Catch ex As Exception
         End Try
@@ -287,9 +291,12 @@ Partial Public Class RigheMovimento
 
 
 
+    Private mTipCombo As ToolTip
+
     Private Sub SetComboToolTip(ByRef combo As ComboBox)
 
-        Dim tip = New ToolTip
+        If mTipCombo Is Nothing Then mTipCombo = New ToolTip
+        Dim tip = mTipCombo
         tip.AutoPopDelay = 3000
         tip.ReshowDelay = 0
         tip.SetToolTip(combo, combo.Text)
@@ -330,6 +337,7 @@ Partial Public Class RigheMovimento
 
         Dim brushText = New SolidBrush(cbo.ForeColor)
         Dim brushBack = New SolidBrush(cbo.BackColor)
+        Dim pennelli As New List(Of Brush) From {brushText, brushBack}
 
         If cbo.SelectedIndex <> -1 Then
             e.DrawBackground()
@@ -345,12 +353,14 @@ Partial Public Class RigheMovimento
             Else
                 brushBack = New SolidBrush(Color.Transparent)
             End If
+            pennelli.Add(brushBack)
 
             If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
                 brushText = SystemBrushes.HighlightText
                 brushBack = SystemBrushes.Highlight
             Else
                 brushText = New SolidBrush(cbo.ForeColor)
+                pennelli.Add(brushText)
             End If
 
             With e
@@ -371,6 +381,7 @@ Partial Public Class RigheMovimento
                 brushBack = SystemBrushes.Highlight
             Else
                 brushText = New SolidBrush(cbo.ForeColor)
+                pennelli.Add(brushText)
             End If
             e.Graphics.FillRectangle(brushBack, e.Bounds)
 
@@ -380,6 +391,9 @@ Partial Public Class RigheMovimento
             End With
 
         End If
+        For Each pennello In pennelli
+            pennello.Dispose()
+        Next
     End Sub
 #End Region
 
@@ -436,6 +450,7 @@ Partial Public Class RigheMovimento
         'effettua la ricerca
         Me.Rifiuto.Items.Clear()
         SetFiltroRifiuti()
+        If Me.Rifiuto.Items.Count = 0 AndAlso Me.ListaRifiuti IsNot Nothing Then CaricaComboRifiuti(Me.ListaRifiuti)
         Me.Rifiuto.Enabled = True
 
         Me.Rifiuto.Text = String.Empty
