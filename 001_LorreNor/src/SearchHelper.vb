@@ -11,6 +11,7 @@ Friend Class SearchHelper
         VariabiliCostanti.FunzioniArchivi.FiltroCessate = True
         f.Nuova = False
         f.ShowDialog()
+        f.Dispose()
 
         VariabiliCostanti.FunzioniArchivi.FiltroCessate = False
         Dim ul As UnitàLocale
