@@ -19,11 +19,12 @@ Module Sis_Method
     Function SISTRI_Connect(ByRef M As String) As Boolean
         Dim store As New X509Store("teststore", StoreLocation.CurrentUser)
         Dim clientCert As X509Certificate2 = New X509Certificate2
-        Dim cert As New X509Certificate2(g_SIS_NomeFileCRT, "")
+        Dim cert As X509Certificate2
         Dim coll As X509Certificate2Collection = New X509Certificate2Collection
 
         M = ""
         Try
+            cert = New X509Certificate2(g_SIS_NomeFileCRT, "")
             store.Open(OpenFlags.ReadWrite)
             coll.Add(cert)
             store.Add(cert)
@@ -38,6 +39,8 @@ Module Sis_Method
         Catch ex As Exception
             M = "   Errore " & CStr(Err.Number) & ": " & Err.Description & vbCrLf
             SISTRI_Connect = False
+        Finally
+            store.Close()
         End Try
 
     End Function
@@ -48,17 +51,20 @@ Module Sis_Method
     ''' </summary>
     Function SISTRI_UpdateAziende(ByVal CF As String, ByRef M As String) As Boolean
         Dim nome As Object
+        Dim Obj2 As SIS_WSDLClient = Nothing
         M = ""
         Try
             Dim ParAzienda As New ParametriAggiuntivi
-            Dim Obj2 As New SIS_WSDLClient
+            Obj2 = New SIS_WSDLClient
             Obj2.ClientCredentials.ClientCertificate.SetCertificate(StoreLocation.CurrentUser, StoreName.My, X509FindType.FindBySubjectName, g_SIS_NomeCRT)
             nome = Obj2.GetAzienda(identity, ParAzienda, CF).ragioneSociale
             M = nome.ToString
             SISTRI_UpdateAziende = True
+            Obj2.Close()
             Obj2 = Nothing
         Catch ex As Exception
             M = "   Errore " & CStr(Err.Number) & ": " & Err.Description & vbCrLf
+            If Obj2 IsNot Nothing Then Obj2.Abort()
             SISTRI_UpdateAziende = False
         End Try
 
