@@ -32,6 +32,7 @@ Friend Class SituazioneMagazzinoDettaglio
 
         Dim k As Integer = 0
 
+        Try
         ' Report fields are filled by subitem index, not by visible column order. Unità Locale
         ' takes subitem 10, the full address text from the hidden Indirizzo column, rather than
         ' column 0. Limite Giacenza takes subitem 11. Values are stored as displayed, e.g. "120
@@ -51,6 +52,11 @@ Friend Class SituazioneMagazzinoDettaglio
             rs.Fields("[Limite Giacenza]").Value = Elenco.Items.Item(k).SubItems(11).Text
             rs.Update()
         Next
+        Catch
+            rs.Close()
+            DAODBEngine_definst.Rollback()
+            Throw
+        End Try
 
         rs.Close()
 
@@ -91,6 +97,8 @@ Friend Class SituazioneMagazzinoDettaglio
 
         If Not String.IsNullOrEmpty(Trim(Da)) AndAlso Not String.IsNullOrEmpty(Trim(A)) Then
             Periodo = String.Format("Dal {0} al {1}", Da, A)
+        ElseIf String.IsNullOrEmpty(Trim(Da)) AndAlso String.IsNullOrEmpty(Trim(A)) Then
+            Periodo = String.Empty
         ElseIf String.IsNullOrEmpty(Trim(A)) Then
             Periodo = String.Format("Dal {0}", Da)
         Else
