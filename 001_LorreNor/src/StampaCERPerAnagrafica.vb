@@ -120,7 +120,7 @@ Public Class StampaCERPerAnagrafica
     End Sub
 
     Private Function DataExist() As Boolean
-        Dim rs As DAO.Recordset
+        Dim rs As DAO.Recordset = Nothing
         Try
             ' One row is enough to tell whether any data exists. A failing query counts as no
             ' data.
@@ -129,6 +129,8 @@ Public Class StampaCERPerAnagrafica
         Catch ex As Exception
             MsgBox("Impossibile interrogare il database", MsgBoxStyle.Exclamation, "Report CER Movimentati")
             Return False
+        Finally
+            If rs IsNot Nothing Then rs.Close()
         End Try
     End Function
 
