@@ -737,9 +737,10 @@ Friend Class StampaDDM
         Dim Rifiuto As New Rifiuto
         Dim v As New Collection
         Dim AutorizSelezionata As New Autorizzazione
-        Dim rsDDM As DAO.Recordset
+        Dim rsDDM As DAO.Recordset = Nothing
 
-        ' The wait cursor is set back to the default only after the commit at the end.
+        ' The wait cursor is set back to the default after the commit at the end, or when an error
+        ' rolls the row back.
         Cursor.Current = Cursors.WaitCursor
 
         ' Prepara la tabella temporanea
@@ -750,6 +751,7 @@ Friend Class StampaDDM
 
         ' Ora apre una transazione e ci scrive i dati
         DAODBEngine_definst.BeginTrans()
+        Try
 
         ' The row is written inside the transaction begun above and becomes permanent only with
         ' the commit after Update.
@@ -1034,13 +1036,14 @@ Friend Class StampaDDM
         rsDDM.Fields("[Peso]").Value = FunzioniDatabase.ScriviStringa(dblVerificatoDestino.ToString("0.0000"))
         rsDDM.Fields("[Quantita]").Value = FunzioniDatabase.ScriviStringa(dblQuantitàSelezionata.ToString("0.0000"))
         rsDDM.Fields("[CaratteristichePericolo]").Value = FunzioniDatabase.ScriviStringa(RigaMov.ClassePericolo.Text)
-        ' Joins the trimmed first three characters of each code. With only the recovery code
+        ' Takes the trimmed first three characters of the disposal code, or of the recovery code
+        ' when the disposal code is empty, as for Tipologia. With only the recovery code
         ' "AB12" filled and the disposal code empty, the result is "AB1".
-        rsDDM.Fields("[CodiceOperazione]").Value = FunzioniDatabase.ScriviStringa(Trim(Left(RigaMov.CodiceRecupero.Text, 3)) & "" & Trim(Left(RigaMov.CodiceSmaltimento.Text, 3)))
-        ' Val ignores the culture and reads only a leading number, with "." as the decimal point.
-        ' So "12,5" gives 12 and "0,5" gives 0. "X" therefore marks a missing, zero or negative
+        rsDDM.Fields("[CodiceOperazione]").Value = FunzioniDatabase.ScriviStringa(Trim(Left(If(RigaMov.CodiceSmaltimento.Text <> "", RigaMov.CodiceSmaltimento.Text, RigaMov.CodiceRecupero.Text), 3)))
+        ' The weight parsed above with the current culture is used, the same value Peso shows.
+        ' "X" therefore marks a missing, zero or negative
         ' verified weight, and a blank marks a positive one.
-        If Val(RigaMov.PesoVerificaDestino.Text) > 0 Then
+        If dblVerificatoDestino > 0 Then
             rsDDM.Fields("[VerificaPeso]").Value = " "
         Else
             rsDDM.Fields("[VerificaPeso]").Value = "X"
@@ -1052,9 +1055,16 @@ Friend Class StampaDDM
         rsDDM.Update()
         ' Update has to come before Close, otherwise the pending new record is dropped.
         rsDDM.Close()
+        rsDDM = Nothing
 
         ' Commit della tabella!
         DAODBEngine_definst.CommitTrans()
+        Catch
+            If rsDDM IsNot Nothing Then rsDDM.Close()
+            DAODBEngine_definst.Rollback()
+            Cursor.Current = Cursors.Default
+            Throw
+        End Try
 
         Cursor.Current = Cursors.Default
 
