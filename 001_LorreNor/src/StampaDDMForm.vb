@@ -129,7 +129,6 @@ Public Class StampaDDMForm
         m_IDContattoP = Me.cmbContattoP.SelectedValue
         m_IDContattoT = Me.cmbContattoT.SelectedValue
         m_IDContattoD = Me.cmbContattoD.SelectedValue
-        m_IDContattoI = Me.cmbContattoI.SelectedValue
 
         'Set label
         Me.lblDetentore.Text = "Detentore: " & Me.DetUL.NomeInsediamentoExt
@@ -142,6 +141,7 @@ Public Class StampaDDMForm
             Me.cmbContattoI.ValueMember = "ID"
             Me.cmbContattoI.DisplayMember = "DisplayName"
             Me.cmbContattoI.DataSource = Me.IntUL.PersoneDaContattare
+            m_IDContattoI = Me.cmbContattoI.SelectedValue
             'Set label
             Me.lblIntermediario.Text = "Intermediario: " & Me.IntUL.NomeInsediamentoExt
         Else
