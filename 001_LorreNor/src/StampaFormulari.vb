@@ -726,11 +726,6 @@ Friend Class StampaFormulari
 
         VariabiliCostanti.FunzioniDatabase.EnsureDatabase()
 
-        ' All inserts run inside one transaction on the default DAO workspace. It is committed
-        ' once, after the loop.
-        UpgradeSupport.DAODBEngine_definst.BeginTrans()
-
-
         TableFormulari = VariabiliCostanti.FunzioniDBStampe.ApriTabella("Formulario")
 
         ' The lowercased combo text is matched against the item names set in the designer, giving
@@ -779,6 +774,10 @@ Friend Class StampaFormulari
 
         ToolStripProgressBar1.Maximum = Movimenti
         ToolStripProgressBar1.Step = 1
+
+        ' All inserts run inside one transaction on the default DAO workspace. It is committed
+        ' once, after the loop.
+        UpgradeSupport.DAODBEngine_definst.BeginTrans()
 
         ' An exception ends the loop but is only logged. The code after the Try still closes the
         ' table, commits and builds the report from the records written so far.
@@ -879,7 +878,7 @@ Friend Class StampaFormulari
                     End If
 
                     DatiUnità = GetULFromCache(UnMovimento.Destinatario)
-                    DatiAutorizzazioneTrasporto.Clear()
+                    DatiAutorizzazioneTrasporto = New Collection
 
                     If DatiUnità.Riferimento > 0 Then
                         DatiAzienda = GetAziendaFromCache(DatiUnità.Azienda)
@@ -1039,6 +1038,7 @@ Friend Class StampaFormulari
         End Try
 
         TableFormulari.Close()
+        TableFirTestate.Close()
 
         UpgradeSupport.DAODBEngine_definst.CommitTrans()
 
