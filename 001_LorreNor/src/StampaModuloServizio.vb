@@ -66,6 +66,7 @@ Friend Class StampaModuloServizio
     ''' </summary>
     Private Sub PreparaReport(ByRef Stampante As Boolean)
         System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
+        Dim rs As DAO.Recordset = Nothing
         Try
             ' Prima le singole condizioni che costituiscono la Sql, e poi la formula per report
             Dim StringaSQL As String = ""
@@ -78,7 +79,7 @@ Friend Class StampaModuloServizio
                 StringaSQL += "AND DETENTORE = " & CodUnitàLocale
             End If
 
-            Dim rs As DAO.Recordset = FunzioniDatabase.EseguiQuery(StringaSQL, DAO.RecordsetTypeEnum.dbOpenSnapshot)
+            rs = FunzioniDatabase.EseguiQuery(StringaSQL, DAO.RecordsetTypeEnum.dbOpenSnapshot)
             ' The report is only built when at least one matching movement exists.
             If rs.EOF = True Then
                 If CodUnitàLocale > 0 Then
@@ -111,10 +112,11 @@ Friend Class StampaModuloServizio
                 ' Costruzione del Report
                 FunzioniReports.CostruisciReport(MenuPrincipale.Modulo, Stampante)
             End If
-            System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
-            rs.Close()
         Catch ex As Exception
             MsgBox(Err.Number & " " & Err.Description)
+        Finally
+            System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+            If rs IsNot Nothing Then rs.Close()
         End Try
     End Sub
 End Class
