@@ -429,7 +429,7 @@ Friend Class StampaRegistroV3
         ' Both pickers are bounded to the year of competence. The start defaults to the first day
         ' of the current month in that year.
         DataSelezione.Value = New DateTime(_year, Today.Month, 1)
-        DataFineSelezione.Value = New DateTime(_year, Today.Month, Today.Day)
+        DataFineSelezione.Value = New DateTime(_year, Today.Month, Math.Min(Today.Day, DateTime.DaysInMonth(_year, Today.Month)))
         DataSelezione.MinDate = New DateTime(_year, 1, 1)
         DataSelezione.MaxDate = New DateTime(_year, 12, 31)
         DataFineSelezione.MinDate = New DateTime(_year, 1, 1)
@@ -477,6 +477,7 @@ Friend Class StampaRegistroV3
         Dim Annotations As String
         Dim InitialIndex, LastIndex As Integer
         Dim AltriRiferimenti As String
+        Dim RecordScritti As Integer
 
         PreparaReport = True
 
@@ -640,6 +641,7 @@ Friend Class StampaRegistroV3
             RecordSet.Fields("[CodiceUnitaLocale]").Value = Record.UnitàLocale
 
             RecordSet.Update()
+            RecordScritti = RecordScritti + 1
 
             ' Zero weight counts as an error unless the formulario is annulled.
             If Record.Peso = 0 And (Not Record.FormularioAnnullato) Then
@@ -689,11 +691,11 @@ Friend Class StampaRegistroV3
             NumeroRec = 4
         End If
 
-        ' Pads the last page only when finalizing. With NumeroRec 4, RecordOffset 1 and 6 entries
-        ' in ListaDati, (1 + 6) Mod 4 = 3, so Recordstodelete = 4 - 3 = 1. When the total is
+        ' Pads the last page only when finalizing. With NumeroRec 4, RecordOffset 1 and 6 rows
+        ' written, (1 + 6) Mod 4 = 3, so Recordstodelete = 4 - 3 = 1. When the total is
         ' already a multiple of NumeroRec, no row is added.
-        If FinalizzaStampa AndAlso ((RecordOffset + ListaDati.Count) Mod NumeroRec) > 0 Then
-            Recordstodelete = NumeroRec - ((RecordOffset + ListaDati.Count) Mod NumeroRec)
+        If FinalizzaStampa AndAlso ((RecordOffset + RecordScritti) Mod NumeroRec) > 0 Then
+            Recordstodelete = NumeroRec - ((RecordOffset + RecordScritti) Mod NumeroRec)
             RecordSet.AddNew()
             ' A single marker row is written rather than blank rows. Its nProgr is 10000000 plus
             ' the number of boxes left empty, so 1 empty box gives 10000001.
