@@ -35,7 +35,7 @@ Public Class StampaScadenzario
     Dim scriteria As String
 
     ' Only the date part of each picker is used, and both ends of the range are included.
-    scriteria = String.Format("{{qScadenzario.Data}} >= #{0}# AND {{qScadenzario.Data}} <= #{1}#", dtpStartDate.Value.Date, dtpEndDate.Value.Date)
+    scriteria = String.Format(System.Globalization.CultureInfo.InvariantCulture, "{{qScadenzario.Data}} >= #{0:yyyy/MM/dd}# AND {{qScadenzario.Data}} <= #{1:yyyy/MM/dd}#", dtpStartDate.Value.Date, dtpEndDate.Value.Date)
 
     If chkMostraSoloInsoluti.Checked Then
       ' Unpaid means there is no payment date and the due date is already before today.
