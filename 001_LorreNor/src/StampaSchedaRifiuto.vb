@@ -156,6 +156,10 @@ Public Class StampaSchedaRifiuto
         Catch ex As Exception
             MsgBox("Impossibile interrogare il database", MsgBoxStyle.Exclamation, "Stampa Scheda Descrittiva Rifiuto")
             Return False
+        Finally
+            If records IsNot Nothing Then
+                records.Close()
+            End If
         End Try
     End Function
 
