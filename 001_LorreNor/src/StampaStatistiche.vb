@@ -248,7 +248,7 @@ Friend Class StampaStatistiche
             g_FiltroMagGiacenza = Me.chkIncludiGiacenzaIniziale.Checked
         Else
             FileConfigurazione.Scrivi(FileConfigurazione.SezioneConfigurazione, ParFiltroMagGiacenza, "False")
-            g_FiltroMagGiacenza = True
+            g_FiltroMagGiacenza = False
         End If
 
         ClassiPericolo = String.Empty
