@@ -231,6 +231,7 @@ Friend Class StampaStatisticheCnt
                 End If
                 FunzioniReports.CostruisciReport((MenuPrincipale.Modulo), Stampante)
                 
+                rsMovimenti.Close()
                 rsMovimenti = Nothing
 				ArchReport = Nothing
 				R = Nothing
