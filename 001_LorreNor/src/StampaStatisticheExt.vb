@@ -35,12 +35,14 @@ Friend Class StampaStatisticheExt
 
 #Region "Metodi Private"
     ''' <summary>
-    ''' Resets every filter. The range runs from the first of the current month to today.
+    ''' Resets every filter. The range runs from the first of the current month to today, placed in
+    ''' the competence year.
     ''' </summary>
     Private Sub Annulla_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Annulla.Click
 
-        DataSelezione.Value = DateSerial(Year(Today), Month(Today), 1)
-        DataFineSelezione.Value = Today
+        Dim AnnoCompetenza As Integer = Libreria.GetAnnoCompetenza()
+        DataSelezione.Value = DateSerial(AnnoCompetenza, Month(Today), 1)
+        DataFineSelezione.Value = New Date(AnnoCompetenza, Today.Month, Math.Min(Today.Day, Date.DaysInMonth(AnnoCompetenza, Today.Month)))
         For i As Short = 0 To 3
             TipoStampa(i).Checked = False
         Next
@@ -154,7 +156,7 @@ Friend Class StampaStatisticheExt
 
         ' The range defaults to the current month and day, placed in the competence year.
         DataSelezione.Value = New Date(AnnoCompetenza, Today.Month, 1)
-        DataFineSelezione.Value = New Date(AnnoCompetenza, Today.Month, Today.Day)
+        DataFineSelezione.Value = New Date(AnnoCompetenza, Today.Month, Math.Min(Today.Day, Date.DaysInMonth(AnnoCompetenza, Today.Month)))
 
         ' In the demo only printing is blocked. Preview stays available.
         Stampa.Enabled = Not VersioneDemo
