@@ -76,6 +76,7 @@ Friend Class UnitàLocale
             If Not datidb.EOF Then
                 descrizione = datidb.Fields("DESCRIZIONE").Value
             End If
+            datidb.Close()
             EsenzioneIVA = descrizione
         End Get
     End Property
@@ -1145,6 +1146,7 @@ errore:
         If Not datidb.EOF Then
             GetContractID = datidb.Fields("ID_Contratto").Value
         End If
+        datidb.Close()
 
     End Function
 
@@ -1159,7 +1161,9 @@ errore:
         ' The unit must exist, because with no row, reading the field fails. Enum.Parse accepts a
         ' numeric string outside 0–5 and returns an undefined member, which both decodings show as
         ' "????????".
-        Return DirectCast([Enum].Parse(GetType(UnitàLocale.TipologiaAttività), rs.Fields("TIPO_Attivita").Value), UnitàLocale.TipologiaAttività)
+        Dim tipo As UnitàLocale.TipologiaAttività = DirectCast([Enum].Parse(GetType(UnitàLocale.TipologiaAttività), rs.Fields("TIPO_Attivita").Value), UnitàLocale.TipologiaAttività)
+        rs.Close()
+        Return tipo
 
     End Function
 
