@@ -231,6 +231,7 @@ Partial Friend Class UnitàLocali
         ' Scale factor against the 96 DPI baseline. At 120 DPI ingr = 1.25, so the group moves to
         ' (21.25, 468.75), rounded to whole pixels.
         ingr = objForm.DpiX / 96.0!
+        objForm.Dispose()
 
         LoadTipiImpianto()
 
