@@ -203,8 +203,8 @@ Partial Friend Class UnitàLocali
 
     ''' <summary>
     ''' Columns added by name only are String columns, so SelectedValue is a String, and
-    ''' cmbTipologiaImpianto_SelectedValueChanged relies on that. Exceptions are swallowed, leaving
-    ''' the combo without a data source.
+    ''' cmbTipologiaImpianto_SelectedValueChanged relies on that. An exception is shown in a message
+    ''' and leaves the combo without a data source.
     ''' </summary>
     Private Sub LoadTipiImpianto()
         Dim rst As DAO.Recordset
@@ -225,14 +225,15 @@ Partial Friend Class UnitàLocali
             ' Need to refresh the control
             Me.cmbTipologiaImpianto.Refresh()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         Finally
+            If rst IsNot Nothing Then rst.Close()
             rst = Nothing
         End Try
     End Sub
 
     ''' <summary>
-    ''' Same pattern as LoadTipiImpianto: string-typed ID values and swallowed errors.
+    ''' Same pattern as LoadTipiImpianto: string-typed ID values and errors shown in a message.
     ''' </summary>
     Private Sub LoadTipiProduttore()
         Dim rst As DAO.Recordset
@@ -253,8 +254,9 @@ Partial Friend Class UnitàLocali
             ' Need to refresh the control
             Me.cmbTipoProduttore.Refresh()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         Finally
+            If rst IsNot Nothing Then rst.Close()
             rst = Nothing
         End Try
     End Sub
