@@ -51,15 +51,21 @@ Partial Friend Class UnitàLocali
     End Sub
 
     ''' <summary>
-    ''' An empty box becomes "0". Any other text goes through CInt, which raises an exception on
-    ''' non-numeric text. Cancel is written back unchanged, so focus is never held here.
+    ''' An empty box becomes "0". Any other text goes through CInt; text that it cannot convert
+    ''' sets Cancel, so focus is held here until the box holds a number.
     ''' </summary>
     Private Sub CapacitàMassima_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles CapacitàMassima.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         If CapacitàMassima.Text = "" Then
             CapacitàMassima.Text = "0"
         Else
-            CapacitàMassima.Text = VB6.Format(CInt(CapacitàMassima.Text), "")
+            Try
+                CapacitàMassima.Text = VB6.Format(CInt(CapacitàMassima.Text), "")
+            Catch ex As InvalidCastException
+                Cancel = True
+            Catch ex As OverflowException
+                Cancel = True
+            End Try
         End If
         eventArgs.Cancel = Cancel
     End Sub
@@ -74,6 +80,7 @@ Partial Friend Class UnitàLocali
 
         Dim ric As New RicercaComuni()
         ric.ShowDialog()
+        ric.Dispose()
 
         If Not Sistema.ScambioDati = "" Then
 
@@ -164,12 +171,10 @@ Partial Friend Class UnitàLocali
         UnitàLocale.Fax = Fax.Text
         UnitàLocale.AlboTrasporto = txtAlboTrasporto.Text
         UnitàLocale.Email = txtEmail.Text
-        ' Boxes 0–11 map to flags 1–12 on the object. Only checked boxes are written; an unchecked
-        ' box leaves the stored flag as it was.
+        ' Boxes 0–11 map to flags 1–12 on the object. Each flag is set from its box; an unchecked
+        ' box clears the stored flag.
         For Indice As Short = 0 To 11
-            If TipoTrattamento(Indice).CheckState = System.Windows.Forms.CheckState.Checked Then
-                UnitàLocale.TipoTrattamento(Indice + 1) = True
-            End If
+            UnitàLocale.TipoTrattamento(Indice + 1) = (TipoTrattamento(Indice).CheckState = System.Windows.Forms.CheckState.Checked)
         Next
         ' Only the first three characters of the selected text are kept, trimmed. For example,
         ' "AB1 - text" is stored as "AB1". An empty field leaves the stored code unchanged.
@@ -208,13 +213,6 @@ Partial Friend Class UnitàLocali
 
 
         If UnitàLocale.ControllaDati Then
-            If Inserimento Then
-                ' The reference is derived from the collection size. For example, with 5 sites
-                ' already present the new one gets 30005. The same number, as text, becomes the
-                ' collection key.
-                UnitàLocale.Riferimento = UnitàLocaliAzienda.Count + 30000
-                UnitàLocaliAzienda.Add(UnitàLocale, CStr(UnitàLocale.Riferimento))
-            End If
             If m_AziendaIsMudEnabled Then
                 ' Only storage, treatment and disposal sites are checked, and only against their
                 ' own kind of authorization. Answering No returns without closing the form, so the
@@ -227,6 +225,13 @@ Partial Friend Class UnitàLocali
                     AutorizzazioniSmaltimento.Count = 0) Then
                     If MessageBox.Show("L'azienda è abilitata alla generazione del MUD, occorre inserire le autorizzazioni e completare le informazioni dell'impianto." & Chr(13) & Chr(10) & "Salvare ugualmente?", "Dati incompleti.", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then Exit Sub
                 End If
+            End If
+            If Inserimento Then
+                ' The reference is derived from the collection size. For example, with 5 sites
+                ' already present the new one gets 30005. The same number, as text, becomes the
+                ' collection key.
+                UnitàLocale.Riferimento = UnitàLocaliAzienda.Count + 30000
+                UnitàLocaliAzienda.Add(UnitàLocale, CStr(UnitàLocale.Riferimento))
             End If
 
             ' Contact persons are not edited on this form. They are copied from currentUL when it
@@ -262,6 +267,7 @@ Partial Friend Class UnitàLocali
 
         Dim FineForm As New Autisti()
         FineForm.ShowDialog()
+        FineForm.Dispose()
 
         PreparaAutisti()
     End Sub
@@ -300,6 +306,7 @@ Partial Friend Class UnitàLocali
 
         Dim FineForm As New Automezzi()
         FineForm.ShowDialog()
+        FineForm.Dispose()
 
         PreparaAutomezzi()
     End Sub
@@ -341,6 +348,7 @@ Partial Friend Class UnitàLocali
         FineForm.IsImpianto = True
 
         FineForm.ShowDialog()
+        FineForm.Dispose()
 
         PreparaAutorizzazioniSmaltimento()
     End Sub
@@ -380,6 +388,7 @@ Partial Friend Class UnitàLocali
         FineForm.IsImpianto = True
 
         FineForm.ShowDialog()
+        FineForm.Dispose()
 
         PreparaAutorizzazioniStoccaggio()
     End Sub
@@ -417,6 +426,7 @@ Partial Friend Class UnitàLocali
         FineForm.IsImpianto = False
 
         FineForm.ShowDialog()
+        FineForm.Dispose()
 
         PreparaAutorizzazioniTrasporto()
     End Sub
@@ -451,6 +461,7 @@ Partial Friend Class UnitàLocali
 
         FineForm.IsImpianto = True
         FineForm.ShowDialog()
+        FineForm.Dispose()
 
         PreparaAutorizzazioniTrattamento()
     End Sub
