@@ -49,13 +49,15 @@ Public Class VerificaAutorizzazioniForm
     End Sub
 
     Private Sub dgvAutorizzazioni_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvAutorizzazioni.CellDoubleClick
-        Dim Row As DataGridViewRow = dgvAutorizzazioni.SelectedRows(0)
+        If e.RowIndex < 0 Then Exit Sub
+        Dim Row As DataGridViewRow = dgvAutorizzazioni.Rows(e.RowIndex)
         Dim UL As New UnitàLocale(CInt(Row.Tag))
         ' This is set before the Aziende form opens, since the company is handed over through
         ' Sistema.ScambioDati.
         Sistema.ScambioDati = UL.Azienda
         Dim form As New Aziende
         form.ShowDialog()
+        form.Dispose()
         ' The list is rebuilt after the dialog closes.
         Me.LoadData()
     End Sub
