@@ -33,7 +33,7 @@ Public Class clsListviewSorter
         If (m_SortOrder = SortOrder.Ascending) Then
             If (IsNumeric(col_a) And IsNumeric(col_b)) Then
                 'if it's numeric, we convert it to a "Double" and compare
-                Return CDbl(Val(col_a)).CompareTo(CDbl(Val(col_b)))
+                Return CDbl(col_a).CompareTo(CDbl(col_b))
             ElseIf (IsDate(col_a) And IsDate(col_b)) Then
                 Return (Date.Parse(col_a)).CompareTo(Date.Parse(col_b))
             Else
@@ -41,7 +41,7 @@ Public Class clsListviewSorter
             End If
         Else
             If (IsNumeric(col_a) And IsNumeric(col_b)) Then
-                Return CDbl(Val(col_b)).CompareTo(CDbl(Val(col_a)))
+                Return CDbl(col_b).CompareTo(CDbl(col_a))
             ElseIf (IsDate(col_a) And IsDate(col_b)) Then
                 Return (Date.Parse(col_b)).CompareTo(Date.Parse(col_a))
             Else
