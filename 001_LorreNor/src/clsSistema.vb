@@ -301,7 +301,7 @@ ErrExpElenco:
     Function FormatoPartitaIVA(ByRef PartitaIVA As String) As Boolean
         ' Only numeric content and a length of 11 are checked. An empty string fails the numeric
         ' test.
-        If Not IsNumeric(PartitaIVA) Then
+        If String.IsNullOrEmpty(PartitaIVA) OrElse PartitaIVA Like "*[!0-9]*" Then
             MsgBox("La partita IVA è costituita da 11 caratteri numerici !", vbCritical, "Controllo Partita IVA")
             Return False
         Else
@@ -400,10 +400,10 @@ ErrExpElenco:
 
         On Error Resume Next
 
-        FinestraDialogo.ShowDialog()
+        Dim Esito As DialogResult = FinestraDialogo.ShowDialog()
 
         ' As in CercaFile, a cancel or an error returns an empty string before the drive is reset.
-        If Err.Number Or FinestraDialogo.FileName = "" Then
+        If Err.Number Or Esito <> DialogResult.OK Or FinestraDialogo.FileName = "" Then
             Return ""
         End If
 
