@@ -161,6 +161,55 @@ Public Class AnagraficheTests
     End Sub
 
     <Test>
+    Public Sub Autista_SenzaDateSiApreInModifica()
+        ' A driver stored without birth and issue dates, opened from the unit's drivers list.
+        Dim senzaDate As New Autista With {.Riferimento = 900, .UnitàLocale = Archivio.Trasportatore, .Nominativo = "Bianchi Luca", .NumeroPatente = "MI9", .CategoriaPatente = "C", .Scadenza = New Date(2030, 1, 1)}
+        senzaDate.Inserisci()
+        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("UPDATE AUTISTI SET DATA_NASCITA = NULL, DATA_RILASCIO = NULL WHERE RIFERIMENTO = 900")
+        VariabiliCostanti.AutistiUnitàLocale = New UnitàLocale(Archivio.Trasportatore).ListaAutisti
+        VariabiliCostanti.Sistema.ScambioDati = "1"
+        Using a As New Autisti
+            a.Show()
+            Assert.AreEqual("Bianchi Luca", a.Nominativo.Text)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub Autista_ModificaNonValidaEAnnullataLasciaIlDatoDiPrima()
+        Dim autista As New Autista With {.Riferimento = 900, .Nominativo = "Bianchi Luca", .NumeroPatente = "MI9", .CategoriaPatente = "C", .DataNascita = CStr(New Date(1970, 5, 1)), .DataRilascio = CStr(New Date(1990, 5, 1)), .Scadenza = New Date(2030, 1, 1)}
+        VariabiliCostanti.AutistiUnitàLocale = New Collection
+        VariabiliCostanti.AutistiUnitàLocale.Add(autista)
+        VariabiliCostanti.Sistema.ScambioDati = "1"
+        Using dialoghi As New Dialoghi
+            Using a As New Autisti
+                a.Show()
+                ' The licence number is required: the check refuses it, then the user cancels.
+                a.NumeroPatente.Text = ""
+                a.Conferma.PerformClick()
+                Assert.AreEqual(1, dialoghi.Messaggi.Count)
+                a.Annulla.PerformClick()
+            End Using
+        End Using
+        Assert.AreEqual("MI9", autista.NumeroPatente)
+    End Sub
+
+    <Test>
+    Public Sub UnitaLocale_TipoTrattamentoToltoESalvato()
+        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("UPDATE UNITA_LOCALI SET TIPI_TRATTAMENTO = 'SNNNNNNNNNNNNNNNNNNN' WHERE RIFERIMENTO = " & Archivio.Trasportatore)
+        Dim frm As Aziende = ApriAzienda()
+        Dim unita As UnitàLocali = ApriUnità(frm)
+        Using dialoghi As New Dialoghi
+            Assert.IsTrue(unita.TipoTrattamento(0).Checked)
+            unita.TipoTrattamento(0).Checked = False
+            unita.Conferma.PerformClick()
+            Assert.IsTrue(unita.IsDisposed, String.Join(", ", dialoghi.Testi))
+            frm.Conferma.PerformClick()
+            Assert.IsTrue(frm.IsDisposed, String.Join(", ", dialoghi.Testi))
+        End Using
+        Assert.IsFalse(New UnitàLocale(Archivio.Trasportatore).TipoTrattamento(1))
+    End Sub
+
+    <Test>
     Public Sub PersonaDaContattare_SalvataConLUnita()
         Dim frm As Aziende = ApriAzienda()
         Dim unita As UnitàLocali = ApriUnità(frm)

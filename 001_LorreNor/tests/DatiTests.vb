@@ -211,7 +211,26 @@ Public Class DatiTests
             db.GestioneErrore(True)
             .ScriviParametro("CMOVRIF", 42, True)
             Assert.AreEqual(42, .LeggiParametro("CMOVRIF"))
+            ' A level rolled back through GestioneErrore is no longer counted as open.
+            db.InizioTransazione()
+            db.GestioneErrore(True)
+            Assert.AreEqual(aperte, db.TransactionCounter)
         End With
+    End Sub
+
+    ' The upgrade to version 3 makes the work table WRK_QUANTITA (CreaTabelleDiLavoro), keyed by
+    ' site and waste under the index PrimaryKey that RicalcolaGiacenzeMovMag seeks on.
+    <Test>
+    Public Sub CreaTabelleDiLavoro_CreaWrkQuantita()
+        Dim db As FrameDatabase = VariabiliCostanti.FunzioniDatabase
+        db.CurrentDB.Execute("DROP TABLE WRK_QUANTITA")
+        Assert.IsTrue(db.CreaTabelleDiLavoro())
+        db.CurrentDB.Execute("INSERT INTO WRK_QUANTITA (UNITA_LOCALE, RIFIUTO, QTA_FINALE) VALUES (1, 2, 30)")
+        Dim rs As DAO.Recordset = db.ApriTabella("WRK_QUANTITA")
+        rs.Index = "PrimaryKey"
+        rs.Seek("=", 1, 2)
+        Assert.AreEqual(30, CDbl(rs.Fields("QTA_FINALE").Value))
+        rs.Close()
     End Sub
 
     ' The expiry check (job 17) runs its Jet query through OLE DB: IIf, DateDiff("d", ...), Now(),

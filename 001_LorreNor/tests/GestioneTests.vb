@@ -99,6 +99,12 @@ Public Class GestioneTests
         End Using
         Assert.AreEqual(0, CInt(VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT COUNT(*) FROM AGENDA WHERE ID_AGENDA = " & id)))
         Assert.AreEqual(1, CInt(VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT COUNT(*) FROM AGENDA")))
+
+        ' In the week of 31 December a slot on Friday 2 January takes the next month and year.
+        frm.MonthView1.Value = New Date(2025, 12, 31)
+        frm.CaricaGrid(CStr(frm.DataAgenda()), "NoClick")
+        frm.gridAgenda2_Click(1, 4)
+        Assert.AreEqual("02/01/2026", frm.Text1(0).Text)
         frm.Close()
     End Sub
 
@@ -133,6 +139,37 @@ Public Class GestioneTests
         End Using
         Assert.AreEqual(1, CInt(VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT [4Copia] FROM RIGHE_MOVIMENTI WHERE NUMERO_MOVIMENTO = " & numero)))
         Assert.AreEqual(0, m_Menu.Elenco.Items.Count)
+    End Sub
+
+    <Test>
+    Public Sub QuartaCopia_PiuRigheSelezionate_SegnalaSoloQuelle()
+        Dim numeri As New List(Of Integer)
+        With VariabiliCostanti.FileConfigurazione
+            .Scrivi(.SezioneConfigurazione, "DisabilitaControlloGiacenza", "S")
+        End With
+        For i As Integer = 1 To 3
+            Dim frm As Movimenti = Archivio.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, Archivio.Produttore, Archivio.Trasportatore, Archivio.Stoccaggio)
+            Using dialoghi As New Dialoghi
+                Archivio.AggiungiRighe(frm, dialoghi, 100)
+                frm.Conferma.PerformClick()
+            End Using
+            numeri.Add(frm.DatiMovimento.NumeroMovimento)
+        Next
+        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("UPDATE RIGHE_MOVIMENTI SET DATA_FORMULARIO = " & VariabiliCostanti.FunzioniDatabase.DataSQL(Today.AddDays(-100)))
+
+        GetType(MenuPrincipale).GetMethod("PreparaElenco", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m_Menu, {"4CP"})
+        Assert.AreEqual(3, m_Menu.Elenco.Items.Count)
+        ' The first and the last row are selected, the focus is on the last.
+        Dim scelti As New List(Of Integer) From {CInt(m_Menu.Elenco.Items(0).Tag), CInt(m_Menu.Elenco.Items(2).Tag)}
+        m_Menu.Elenco.Items(0).Selected = True
+        m_Menu.Elenco.Items(2).Selected = True
+        m_Menu.Elenco.Items(2).Focused = True
+        Using dialoghi As New Dialoghi(System.Windows.Forms.DialogResult.Yes)
+            GetType(MenuPrincipale).GetMethod("Segnala4CopiaArrivataToolStripMenuItem_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m_Menu, {Nothing, EventArgs.Empty})
+        End Using
+        For Each numero As Integer In numeri
+            Assert.AreEqual(If(scelti.Contains(numero), 1, 0), CInt(VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT [4Copia] FROM RIGHE_MOVIMENTI WHERE NUMERO_MOVIMENTO = " & numero)), "movimento " & numero)
+        Next
     End Sub
 
     <Test>

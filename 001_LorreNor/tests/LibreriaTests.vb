@@ -166,6 +166,21 @@ Public Class LibreriaTests
     End Sub
 
     <Test>
+    Public Sub CancellazioneAzienda_ConFiltroAttivitaTogliTutteLeUnita()
+        Dim azienda As Azienda = NuovaAzienda("FILTRATA SRL", "38.11.00", 5, NuovaUnita("SEDE", "015146"))
+        ' The carrier search of a movement leaves this filter set; the unit is a producer.
+        VariabiliCostanti.FunzioniArchivi.FiltroAttività = " AND TIPO_ATTIVITA = 1 "
+        Try
+            Dim daCancellare As New Azienda
+            daCancellare.aa = azienda.aa
+            Assert.IsTrue(daCancellare.Aggiorna(FrameDatabase.TipoAggiornamento.Cancellazione))
+        Finally
+            VariabiliCostanti.FunzioniArchivi.FiltroAttività = ""
+        End Try
+        Assert.AreEqual("0", VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT COUNT(*) FROM UNITA_LOCALI WHERE AZIENDA = " & azienda.aa))
+    End Sub
+
+    <Test>
     Public Sub RifiutoUtilizzato_DopoUnMovimento()
         Dim azienda As Azienda = NuovaAzienda("PRODUTTORE SRL", "38.11.00", 5, NuovaUnita("SEDE", "015146"), NuovaUnita("DEPOSITO", "015146"))
         Dim rifiuto As Rifiuto = NuovoRifiuto()

@@ -72,6 +72,24 @@ Public Class MovimentiTests
     End Sub
 
     <Test>
+    Public Sub Riga_FormularioAnnullatoSenzaQuantita_Aggiunta()
+        Dim frm As Movimenti = Archivio.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, Archivio.Produttore)
+        Using dialoghi As New Dialoghi
+            ' A cancelled form may leave the quantity empty.
+            dialoghi.Quando(Of RigheMovimento)(Sub(editor)
+                                                   editor.Rifiuto.SelectedIndex = 0
+                                                   editor._Quantità_0.Text = ""
+                                                   editor.chkFormularioAnnullato.Checked = True
+                                                   editor.Conferma.PerformClick()
+                                                   If editor.Visible Then editor.Close()
+                                               End Sub)
+            frm.NuovaRiga.PerformClick()
+            Assert.AreEqual(1, frm.Elenco.Items.Count, String.Join(", ", dialoghi.Testi))
+        End Using
+        frm.Close()
+    End Sub
+
+    <Test>
     Public Sub Conferma_SenzaLeParti_RifiutaIlMovimento()
         Dim frm As Movimenti = Archivio.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico)
 

@@ -95,6 +95,8 @@ Public Class MudTests
         Assert.AreEqual("2", Mud("SELECT COUNT(*) FROM MUDSchedaRif WHERE CodiceMud=1"))
         Assert.AreEqual(1000, Val(Mud("SELECT RifiutoProdotto FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='120101'")))
         Assert.AreEqual(200, Val(Mud("SELECT RifiutoProdotto FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='150101'")))
+        ' Each code's first sheet is number 1.
+        Assert.AreEqual("1", Mud("SELECT progr FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='150101'"))
         ' A second run for the same unit and year replaces the first, if confirmed, without adding up.
         StringAssert.Contains("già stato elaborato", CreaMud(m_Produttore))
         Assert.AreEqual("2", Mud("SELECT CodiceMud FROM MUDRiassuntivo WHERE CodiceUnitaLocale=" & m_Produttore))
@@ -102,6 +104,19 @@ Public Class MudTests
         Assert.AreEqual(1000, Val(Mud("SELECT RifiutoProdotto FROM MUDSchedaRif WHERE CodiceMud=2 AND CodiceEuropeoRifiuto='120101'")))
         CreaMud(m_Produttore, DialogResult.No)
         Assert.AreEqual("2", Mud("SELECT CodiceMud FROM MUDRiassuntivo WHERE CodiceUnitaLocale=" & m_Produttore))
+    End Sub
+
+    <Test>
+    Public Sub CreazioneArchiviMud_MGDellImpiantoPerOgniDetentore()
+        Dim altro As Integer = F.NuovaUnita("Officina Gamma", UnitàLocale.TipologiaAttività.AttivitàProduttore, "02345678904")
+        ' Loads at the plant from two holders, with the same (empty) treatment code.
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 5, 10), m_Produttore, m_Impianto, m_Impianto, m_Rifiuto, 600)
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 5, 11), altro, m_Impianto, m_Impianto, m_Rifiuto, 300)
+        Dim messaggi As String = CreaMud(m_Impianto)
+        StringAssert.Contains("Compilazione automatica completata con successo", messaggi)
+        Dim mg As String = "SELECT quantita FROM MUDAnaliticoRif WHERE Scheda='MG' AND UnitaLocale="
+        Assert.AreEqual(600, Val(Mud(mg & m_Produttore)), messaggi)
+        Assert.AreEqual(300, Val(Mud(mg & altro)))
     End Sub
 
     <Test>
@@ -142,6 +157,37 @@ Public Class MudTests
         Assert.AreEqual(100, Val(F.Valore(VariabiliCostanti.FunzioniDatabase, "SELECT PESO_VERIFICA_DESTINO FROM RIGHE_MOVIMENTI WHERE NUMERO_MOVIMENTO=" & numero)))
         Assert.AreEqual("1", Mud("SELECT CodiceMud FROM MUDRiassuntivo WHERE CodiceUnitaLocale=" & m_Produttore))
         Assert.AreEqual(700, Val(Mud("SELECT RifiutoDR FROM MUDSchedaRif WHERE CodiceMud=1 AND CodiceEuropeoRifiuto='120101'")))
+    End Sub
+
+    ''' <summary>Menu "Esportazione MUD" for the one unit in the list; returns the lines of the file.</summary>
+    Private Function Esporta() As String()
+        Dim file As String = Path.Combine(m_Cartella, "Mud2025.000")
+        Dim exp As New Mud_Export
+        exp.Show()
+        exp.txtExportFile.Text = file
+        exp.cmdExport.PerformClick()
+        exp.Close()
+        Return IO.File.ReadAllLines(file)
+    End Function
+
+    <Test>
+    Public Sub EsportazioneMud_SchedaConCodiceFuoriAnagraficaHaIlRecordBA()
+        CreaMud(m_Produttore)
+        VariabiliCostanti.FunzioniDBMud.EseguiQueryNoRs("UPDATE MUDSchedaRif SET CodiceEuropeoRifiuto='120199' WHERE CodiceEuropeoRifiuto='120101'")
+        Dim scheda As String = Esporta().Single(Function(r) r.Contains(";120199;") AndAlso r.Contains(";0001000,000;"))
+        StringAssert.StartsWith("BA;2025;12345678903 ", scheda)
+    End Sub
+
+    <Test>
+    Public Sub EsportazioneMud_DestinatarioFuoriAnagraficaQuantitaNonMoltiplicata()
+        CreaMud(m_Produttore)
+        ' The sheet and its rows in tonnes (stored unit 1, written 2); the DR row names a site no
+        ' longer in the registry.
+        VariabiliCostanti.FunzioniDBMud.EseguiQueryNoRs("UPDATE MUDSchedaRif SET UnitaMisura=1")
+        VariabiliCostanti.FunzioniDBMud.EseguiQueryNoRs("UPDATE MUDAnaliticoRif SET UnitaMisura=1")
+        VariabiliCostanti.FunzioniDBMud.EseguiQueryNoRs("UPDATE MUDAnaliticoRif SET UnitaLocale=999999 WHERE Scheda='DR'")
+        Dim dr As String = Esporta().Single(Function(r) r.StartsWith("BB;") AndAlso r.Contains(";DR;"))
+        StringAssert.Contains(";0000600,000;2;", dr)
     End Sub
 
     <Test>

@@ -384,6 +384,28 @@ Public Class StampeTests
     End Sub
 
     <Test>
+    Public Sub Registro_StampaDefinitivaFinalizzata_ContaLeCaselleDelleSoleRigheStampate()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Gamma", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        Dim rif As Rifiuto = NuovoRifiuto()
+        NuovaProduzione(unita, rif, 100)
+        NuovaProduzione(unita, rif, 250)
+        With VariabiliCostanti.FileConfigurazione
+            .Scrivi(.SezioneConfigurazione, "StampaRegistroAvanzata", "True")
+        End With
+        Dim frm As StampaRegistroV3 = ApriRegistro(unita)
+        frm.chkFinalizzaStampa.Checked = True
+        Rispondi(Windows.Forms.DialogResult.Yes)
+        frm.TipoStampa(2).Checked = True
+        frm.Stampa.PerformClick()
+        CollectionAssert.AreEqual({"1", "2", "10000002"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT nProgr FROM RegCaricoScarico ORDER BY nProgr"))
+
+        ' The second print writes only the new movement, so 3 of the page's 4 boxes stay empty.
+        NuovaProduzione(unita, rif, 30)
+        frm.Stampa.PerformClick()
+        CollectionAssert.AreEqual({"3", "10000003"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT nProgr FROM RegCaricoScarico ORDER BY nProgr"))
+    End Sub
+
+    <Test>
     Public Sub Registro_StampaDefinitivaConErrori_ENnullataSenzaNumerare()
         Dim unita As UnitàLocale = NuovaUnita("Produttore Omicron", UnitàLocale.TipologiaAttività.AttivitàProduttore)
         NuovaProduzione(unita, NuovoRifiuto(), 0)

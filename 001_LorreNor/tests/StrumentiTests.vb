@@ -427,6 +427,11 @@ Public Class StrumentiTests
         Dim carica As Button = f.Controls.Find("cmdLoadData", True)(0)
         carica.PerformClick()
         Assert.AreEqual(1, f.lvAziende.Items.Count, m_Finestre.Tutti())
+        ' A file that cannot be written registers no movement, so they are offered again.
+        f.txtDestPath.Text = Path.Combine(m_Cartella, "Manca", "Fatture.csv")
+        f.cmdEsporta.PerformClick()
+        Assert.AreEqual("0", Valore(VariabiliCostanti.FunzioniDatabase, "SELECT COUNT(*) FROM ContabExportLogDetails"), m_Finestre.Tutti())
+        f.txtDestPath.Text = csv
         f.cmdEsporta.PerformClick()
         StringAssert.Contains("Esportate 2 righe in 1 fatture", m_Finestre.Tutti())
         Dim righe As String() = File.ReadAllLines(csv)
