@@ -111,16 +111,8 @@ Friend Partial Class FrameArchivi
 ErrHandler:
 
         VariabiliCostanti.FunzioniDatabase.GestioneErrore(True)
-        ChiudiRecordset(RstStatoIdentificativoRifiuto)
-        ChiudiRecordset(TabWRKQuantita)
-    End Sub
-
-    Private Sub ChiudiRecordset(ByVal rst As DAO.Recordset)
-        If rst Is Nothing Then Exit Sub
-        Try
-            rst.Close()
-        Catch
-        End Try
+        VariabiliCostanti.FunzioniDatabase.ChiudiRecordset(RstStatoIdentificativoRifiuto)
+        VariabiliCostanti.FunzioniDatabase.ChiudiRecordset(TabWRKQuantita)
     End Sub
 
     Public Function GetMagazzinoEOW() As DAO.Recordset

@@ -168,7 +168,7 @@ LocalError:
         VariabiliCostanti.FunzioniDatabase.GestioneErrore(True)
     End Sub
 
-    Private Sub ChiudiRecordset(ByVal Rs As DAO.Recordset)
+    Friend Sub ChiudiRecordset(ByVal Rs As DAO.Recordset)
         If Rs Is Nothing Then Exit Sub
         Try
             Rs.Close()
