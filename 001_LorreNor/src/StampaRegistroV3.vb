@@ -429,7 +429,7 @@ Friend Class StampaRegistroV3
         ' Both pickers are bounded to the year of competence. The start defaults to the first day
         ' of the current month in that year.
         DataSelezione.Value = New DateTime(_year, Today.Month, 1)
-        DataFineSelezione.Value = New DateTime(_year, Today.Month, Math.Min(Today.Day, DateTime.DaysInMonth(_year, Today.Month)))
+        DataFineSelezione.Value = Today.AddYears(_year - Today.Year)
         DataSelezione.MinDate = New DateTime(_year, 1, 1)
         DataSelezione.MaxDate = New DateTime(_year, 12, 31)
         DataFineSelezione.MinDate = New DateTime(_year, 1, 1)

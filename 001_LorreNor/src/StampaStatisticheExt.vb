@@ -42,7 +42,7 @@ Friend Class StampaStatisticheExt
 
         Dim AnnoCompetenza As Integer = Libreria.GetAnnoCompetenza()
         DataSelezione.Value = DateSerial(AnnoCompetenza, Month(Today), 1)
-        DataFineSelezione.Value = New Date(AnnoCompetenza, Today.Month, Math.Min(Today.Day, Date.DaysInMonth(AnnoCompetenza, Today.Month)))
+        DataFineSelezione.Value = Today.AddYears(AnnoCompetenza - Today.Year)
         For i As Short = 0 To 3
             TipoStampa(i).Checked = False
         Next
@@ -156,7 +156,7 @@ Friend Class StampaStatisticheExt
 
         ' The range defaults to the current month and day, placed in the competence year.
         DataSelezione.Value = New Date(AnnoCompetenza, Today.Month, 1)
-        DataFineSelezione.Value = New Date(AnnoCompetenza, Today.Month, Math.Min(Today.Day, Date.DaysInMonth(AnnoCompetenza, Today.Month)))
+        DataFineSelezione.Value = Today.AddYears(AnnoCompetenza - Today.Year)
 
         ' In the demo only printing is blocked. Preview stays available.
         Stampa.Enabled = Not VersioneDemo
