@@ -1,4 +1,5 @@
 Imports System.Runtime.InteropServices
+Imports System.Text.RegularExpressions
 
 ''' <summary>
 ''' Each UpgradeToX step reads VERSIONEDB, runs only while the stored version is below its target,
@@ -74,6 +75,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo220 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 #End Region
@@ -184,9 +186,9 @@ Public Class dbUpgradeHelper
                 End Try
 
                 'Aggiornamento Tabelle ISTAT
+                Dim dbISTAT As DAO.Database = Nothing, dbMyMDB As DAO.Database
+                Dim rsComuni As DAO.Recordset = Nothing, rsProvince As DAO.Recordset = Nothing
                 Try
-                    Dim dbISTAT As DAO.Database, dbMyMDB As DAO.Database
-                    Dim rsComuni As DAO.Recordset, rsProvince As DAO.Recordset
                     Dim sSQL As String
 
                     ' Same reload later reused as AggiornaCodiciISTAT, minus NAZIONI. Local COMUNI
@@ -219,12 +221,12 @@ Public Class dbUpgradeHelper
                     sSQL = sSQL & "SET UNITA_LOCALI.ISTAT_COMUNE = [Comuni].[Codice], UNITA_LOCALI.COMUNE = [Comuni].[Descrizione], UNITA_LOCALI.PROVINCIA = [Comuni].[Provincia], UNITA_LOCALI.CAP = [Comuni].[CAP] "
                     dbMyMDB.Execute(sSQL, DAO.RecordsetOptionEnum.dbFailOnError)
 
-                    rsComuni.Close()
-                    rsProvince.Close()
-                    dbISTAT.Close()
-
                 Catch ex As Exception
                     Throw ex
+                Finally
+                    If rsComuni IsNot Nothing Then rsComuni.Close()
+                    If rsProvince IsNot Nothing Then rsProvince.Close()
+                    If dbISTAT IsNot Nothing Then dbISTAT.Close()
                 End Try
 
                 VariabiliCostanti.FunzioniParametri.ScriviParametro("VERSIONEDB", "2.2.2.0")
@@ -235,6 +237,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo222 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -258,7 +261,7 @@ Public Class dbUpgradeHelper
 
             Catch ex As Exception
                 Dim daoex As COMException = CType(ex, COMException)
-                If daoex.ErrorCode = CInt(-2146825097) Then 'campo esistente
+                If daoex.ErrorCode = CInt(-2146825097) Or daoex.ErrorCode = CInt(-2146825278) Then 'campo esistente o tabella esistente
                     exFlag = True
                 Else
                     Throw ex
@@ -349,6 +352,7 @@ Public Class dbUpgradeHelper
                     If daoex.ErrorCode = CInt(-2146824912) Then  'Tabella non trovata
 
                     Else
+                        VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
                         Return False
                     End If
                 End Try
@@ -407,18 +411,22 @@ Public Class dbUpgradeHelper
                 End Try
 
                 'RICREO TABELLE FATTURE
+                Dim fattureCopiate As Boolean = False
                 Try
                     ' Rebuilds Fatture_T in four moves: copy it to a temp table, drop it, recreate
                     ' it with the new schema, copy the rows back. The empty catch means that if
                     ' Fatture_T is missing or the temp table already exists, nothing is dropped
                     ' and the step goes on.
                     db.Execute("SELECT * INTO Fatture_T_Temp FROM Fatture_T ORDER BY RowID")
+                    fattureCopiate = True
                     db.Execute("DROP TABLE Fatture_T")
                 Catch ex As Exception
                 End Try
 
+                Dim dettagliCopiati As Boolean = False
                 Try
                     db.Execute("SELECT * INTO Fatture_D_Temp FROM Fatture_D ORDER BY RowID")
+                    dettagliCopiati = True
                     db.Execute("DROP TABLE Fatture_D")
                 Catch ex As Exception
                 End Try
@@ -450,20 +458,26 @@ Public Class dbUpgradeHelper
                 End Try
 
                 Try
-                    ' RowID is left out of the copy, so the new counter reassigns RowIDs in old
-                    ' RowID order. If the temp table is missing, the empty catch leaves the new
-                    ' table empty.
-                    db.Execute("INSERT INTO Fatture_T ([Numero], [Anno],  [Data], [IDUnitaLocale], [IDUnitaLocaleCliente], [IDContratto],  [AliquotaIVA], [Imponibile], [Totale], [StartDate], [EndDate]) " & _
-                               " SELECT [Numero], [Anno],  [Data], [IDUnitaLocale], [IDUnitaLocaleCliente], [IDContratto],  [AliquotaIVA], [Imponibile], [Totale], [StartDate], [EndDate] " & _
-                               " FROM Fatture_T_Temp ORDER BY RowID")
+                    ' RowID is copied as well, so the detail rows still point to the same
+                    ' invoices. If the temp table was never created, the error is ignored and the
+                    ' new table stays empty.
+                    db.Execute("INSERT INTO Fatture_T ([RowID], [Numero], [Anno],  [Data], [IDUnitaLocale], [IDUnitaLocaleCliente], [IDContratto],  [AliquotaIVA], [Imponibile], [Totale], [StartDate], [EndDate]) " & _
+                               " SELECT [RowID], [Numero], [Anno],  [Data], [IDUnitaLocale], [IDUnitaLocaleCliente], [IDContratto],  [AliquotaIVA], [Imponibile], [Totale], [StartDate], [EndDate] " & _
+                               " FROM Fatture_T_Temp ORDER BY RowID", DAO.RecordsetOptionEnum.dbFailOnError)
                 Catch ex As Exception
+                    If fattureCopiate Then
+                        Throw ex
+                    End If
                 End Try
 
                 Try
                     db.Execute("INSERT INTO Fatture_D ([FatturaRowID], [Rifiuto],  [NumeroFormulario], [DataFormulario], [PesoVerificaDestino],  [CostoKg], [RicavoKg], [CostoForfait], [RicavoForfait], [Servizio])" & _
                                " SELECT [FatturaRowID], [Rifiuto],  [NumeroFormulario], [DataFormulario], [PesoVerificaDestino],  [CostoKg], [RicavoKg], [CostoForfait], [RicavoForfait], [Servizio] " & _
-                               " FROM Fatture_D_Temp ORDER BY RowID")
+                               " FROM Fatture_D_Temp ORDER BY RowID", DAO.RecordsetOptionEnum.dbFailOnError)
                 Catch ex As Exception
+                    If dettagliCopiati Then
+                        Throw ex
+                    End If
                 End Try
 
                 Try
@@ -483,6 +497,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo224 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 #End Region
@@ -588,6 +603,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo224_2 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 #End Region
@@ -620,6 +636,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo225 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -690,6 +707,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo226 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 #End Region
@@ -717,6 +735,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo227 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -745,6 +764,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo228 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -834,6 +854,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo240 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -861,6 +882,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo241 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -907,6 +929,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo242 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -965,6 +988,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo243 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1021,6 +1045,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo244 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1052,6 +1077,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo245 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1076,6 +1102,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo246 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1093,7 +1120,9 @@ Public Class dbUpgradeHelper
 
                 Dim db As DAO.Database = VariabiliCostanti.FunzioniDatabase.CurrentDB
                 Dim dbup As DAO.Database = DAODBEngine_definst.OpenDatabase(My.Application.Info.DirectoryPath & "\CERUpdate.mdb", False, False)
-                Dim rsver As DAO.Recordset = dbup.OpenRecordset("Select TOP 1 CER from ElencoCER", DAO.RecordsetTypeEnum.dbOpenDynaset)
+                Dim rsver As DAO.Recordset = Nothing
+                Try
+                rsver = dbup.OpenRecordset("Select TOP 1 CER from ElencoCER", DAO.RecordsetTypeEnum.dbOpenDynaset)
                 ' TOP 1 makes RecordCount 0 or 1. An empty ElencoCER skips the refresh but still
                 ' reaches the version write below, so the step is not attempted again.
                 If rsver.RecordCount > 0 Then
@@ -1145,8 +1174,10 @@ Public Class dbUpgradeHelper
                     ' An empty update catalogue counts as success.
                     resop = True
                 End If
-                rsver.Close()
-                dbup.Close()
+                Finally
+                    If rsver IsNot Nothing Then rsver.Close()
+                    dbup.Close()
+                End Try
 
                 VariabiliCostanti.FunzioniParametri.ScriviParametro("VERSIONEDB", mTargetVersion.ToString(4))
                 VariabiliCostanti.FunzioniDatabase.FineTransazione()
@@ -1156,6 +1187,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             resop = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
         UpgradeTo247 = resop
     End Function
@@ -1183,6 +1215,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo248 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1208,6 +1241,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo249 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1234,6 +1268,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo24010 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1257,6 +1292,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo24011 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1284,6 +1320,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo24012 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1330,6 +1367,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo24013 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1355,6 +1393,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo24014 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1410,6 +1449,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo24015 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1484,6 +1524,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo24016 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1522,6 +1563,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo24017 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1564,6 +1606,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo24018 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1596,6 +1639,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo24019 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1633,6 +1677,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo25200 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1714,6 +1759,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo26200 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1749,6 +1795,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo26201 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1798,6 +1845,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo26202 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1846,6 +1894,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo270 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1875,6 +1924,7 @@ Public Class dbUpgradeHelper
         Catch ex As Exception
             MessageBox.Show(ex.Message & " - " & ex.StackTrace)
             UpgradeTo271 = False
+            VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
         End Try
     End Function
 
@@ -1888,9 +1938,11 @@ Public Class dbUpgradeHelper
                 VariabiliCostanti.FunzioniDatabase.InizioTransazione()
 
                 Dim db As DAO.Database = VariabiliCostanti.FunzioniDatabase.CurrentDB
+                Dim dbup As DAO.Database = Nothing
+                Dim rsver As DAO.Recordset = Nothing
                 Try
-                    Dim dbup As DAO.Database = DAODBEngine_definst.OpenDatabase(My.Application.Info.DirectoryPath & "\CERUpdate.mdb", False, False)
-                    Dim rsver As DAO.Recordset = dbup.OpenRecordset("Select TOP 1 CER from ElencoCER", DAO.RecordsetTypeEnum.dbOpenDynaset)
+                    dbup = DAODBEngine_definst.OpenDatabase(My.Application.Info.DirectoryPath & "\CERUpdate.mdb", False, False)
+                    rsver = dbup.OpenRecordset("Select TOP 1 CER from ElencoCER", DAO.RecordsetTypeEnum.dbOpenDynaset)
                     If rsver.RecordCount > 0 Then
 
                         Dim sSQLup As String
@@ -1931,9 +1983,6 @@ Public Class dbUpgradeHelper
                     Else
                         resop = True
                     End If
-                    rsver.Close()
-                    dbup.Close()
-
                 Catch ex As Exception
                     ' An accepted COM error anywhere in the CER refresh, including opening
                     ' CERUpdate.mdb, lets the step go on to the version write.
@@ -1943,6 +1992,9 @@ Public Class dbUpgradeHelper
                         Throw ex
                     End If
 
+                Finally
+                    If rsver IsNot Nothing Then rsver.Close()
+                    If dbup IsNot Nothing Then dbup.Close()
                 End Try
 
                 VariabiliCostanti.FunzioniParametri.ScriviParametro("VERSIONEDB", mTargetVersion.ToString(4))
@@ -2238,10 +2290,10 @@ Public Class dbUpgradeHelper
                     rs = db.OpenRecordset("SELECT RIFERIMENTO, CLASSE_PERICOLO FROM RIFIUTI WHERE len(ltrim(rtrim([CLASSE_PERICOLO]))) >0", DAO.RecordsetTypeEnum.dbOpenDynaset)
                     Do While Not rs.EOF
                         rs.Edit()
-                        ' Turns spaces and dashes into commas, then collapses one level of doubled
-                        ' commas. "HP4 HP5" becomes "HP4,HP5", and "HP4 -HP5" becomes "HP4,,HP5"
+                        ' Turns spaces and dashes into commas, then collapses each run of commas
+                        ' into one. "HP4 HP5" becomes "HP4,HP5", and "HP4 - HP5" becomes "HP4,,,HP5"
                         ' and then "HP4,HP5". The result is never longer than the input.
-                        rs.Fields("CLASSE_PERICOLO").Value = (rs.Fields("CLASSE_PERICOLO").Value).ToString.Trim.Replace(" ", ",").Replace("-", ",").Replace(",,", ",")
+                        rs.Fields("CLASSE_PERICOLO").Value = Regex.Replace((rs.Fields("CLASSE_PERICOLO").Value).ToString.Trim.Replace(" ", ",").Replace("-", ","), ",+", ",")
                         rs.Update()
                         rs.MoveNext()
                         ctr += 1
@@ -2255,7 +2307,7 @@ Public Class dbUpgradeHelper
                     rs = db.OpenRecordset("SELECT NUMERO_MOVIMENTO, NUMERO_RIGA, CLASSE_PERICOLO FROM RIGHE_MOVIMENTI WHERE len(ltrim(rtrim([CLASSE_PERICOLO]))) >0", DAO.RecordsetTypeEnum.dbOpenDynaset)
                     Do While Not rs.EOF
                         rs.Edit()
-                        rs.Fields("CLASSE_PERICOLO").Value = (rs.Fields("CLASSE_PERICOLO").Value).ToString.Trim.Replace(" ", ",").Replace("-", ",").Replace(",,", ",")
+                        rs.Fields("CLASSE_PERICOLO").Value = Regex.Replace((rs.Fields("CLASSE_PERICOLO").Value).ToString.Trim.Replace(" ", ",").Replace("-", ","), ",+", ",")
                         rs.Update()
                         rs.MoveNext()
                         ctr += 1
@@ -2267,7 +2319,7 @@ Public Class dbUpgradeHelper
                     rs = db.OpenRecordset("SELECT NUMERO_MOVIMENTO, NUMERO_RIGA, ANNO, CLASSE_PERICOLO FROM RIGHE_MOVIMENTI_STORICO WHERE len(ltrim(rtrim([CLASSE_PERICOLO]))) >0", DAO.RecordsetTypeEnum.dbOpenDynaset)
                     Do While Not rs.EOF
                         rs.Edit()
-                        rs.Fields("CLASSE_PERICOLO").Value = (rs.Fields("CLASSE_PERICOLO").Value).ToString.Trim.Replace(" ", ",").Replace("-", ",").Replace(",,", ",")
+                        rs.Fields("CLASSE_PERICOLO").Value = Regex.Replace((rs.Fields("CLASSE_PERICOLO").Value).ToString.Trim.Replace(" ", ",").Replace("-", ","), ",+", ",")
                         rs.Update()
                         rs.MoveNext()
                         ctr += 1
@@ -2818,9 +2870,10 @@ Public Class dbUpgradeHelper
     ''' added in UpgradeTo24017. Every caller shown calls it after InizioTransazione.
     ''' </summary>
     Friend Shared Sub AggiornaCodiciISTAT()
-        Dim dbISTAT As DAO.Database, dbMyMDB As DAO.Database
-        Dim rsComuni As DAO.Recordset, rsProvince As DAO.Recordset, rsNazioni As DAO.Recordset
+        Dim dbISTAT As DAO.Database = Nothing, dbMyMDB As DAO.Database
+        Dim rsComuni As DAO.Recordset = Nothing, rsProvince As DAO.Recordset = Nothing, rsNazioni As DAO.Recordset = Nothing
         Dim sSQL As String
+        Try
 
         dbISTAT = DAODBEngine_definst.OpenDatabase(My.Application.Info.DirectoryPath & "\ISTAT.mdb", False, False)
         dbMyMDB = VariabiliCostanti.FunzioniDatabase.CurrentDB
@@ -2878,10 +2931,12 @@ Public Class dbUpgradeHelper
         ' NazDesc, including a different spelling, is set to NULL.
         dbMyMDB.Execute(sSQL, DAO.RecordsetOptionEnum.dbFailOnError)
 
-        rsComuni.Close()
-        rsProvince.Close()
-        rsNazioni.Close()
-        dbISTAT.Close()
+        Finally
+            If rsComuni IsNot Nothing Then rsComuni.Close()
+            If rsProvince IsNot Nothing Then rsProvince.Close()
+            If rsNazioni IsNot Nothing Then rsNazioni.Close()
+            If dbISTAT IsNot Nothing Then dbISTAT.Close()
+        End Try
     End Sub
 
     ''' <summary>
