@@ -142,8 +142,8 @@ Partial Friend Class frmMUD
                     PrintLine(k, VariabiliCostanti.SP & "<SA1>")
 
                     VariabiliCostanti.SP = Space(16)
-                    ' Only names go through PulisciStringaXML. Addresses and the other fields are
-                    ' written exactly as read, trailing spaces included.
+                    ' Names, addresses and the legal representative go through PulisciStringaXML.
+                    ' The other fields are written exactly as read, trailing spaces included.
                     strTrasf = PulisciStringaXML(Mid(RecordLetto, 64, 60))
                     PrintLine(k, VariabiliCostanti.SP & "<RAGIONE_SOCIALE>" & strTrasf & "</RAGIONE_SOCIALE>")
                     PrintLine(k, VariabiliCostanti.SP & "<UNITA_LOCALE>")
@@ -155,7 +155,7 @@ Partial Friend Class frmMUD
                     ' Column 128 between them is left out.
                     strTrasf = Mid(RecordLetto, 125, 3) & Mid(RecordLetto, 129, 3)
                     PrintLine(k, VariabiliCostanti.SP & "<ISTAT_COMUNE>" & strTrasf & "</ISTAT_COMUNE>")
-                    strTrasf = Mid(RecordLetto, 133, 30)
+                    strTrasf = PulisciStringaXML(Mid(RecordLetto, 133, 30))
                     PrintLine(k, VariabiliCostanti.SP & "<INDIRIZZO>" & strTrasf & "</INDIRIZZO>")
                     strTrasf = Mid(RecordLetto, 164, 6)
                     PrintLine(k, VariabiliCostanti.SP & "<NUM_CIVICO>" & strTrasf & "</NUM_CIVICO>")
@@ -180,7 +180,7 @@ Partial Friend Class frmMUD
                     VariabiliCostanti.SP = Space(20)
                     strTrasf = Mid(RecordLetto, 194, 3) & Mid(RecordLetto, 198, 3)
                     PrintLine(k, VariabiliCostanti.SP & "<ISTAT_COMUNE>" & strTrasf & "</ISTAT_COMUNE>")
-                    strTrasf = Mid(RecordLetto, 202, 30)
+                    strTrasf = PulisciStringaXML(Mid(RecordLetto, 202, 30))
                     PrintLine(k, VariabiliCostanti.SP & "<INDIRIZZO>" & strTrasf & "</INDIRIZZO>")
                     strTrasf = Mid(RecordLetto, 233, 6)
                     PrintLine(k, VariabiliCostanti.SP & "<NUM_CIVICO>" & strTrasf & "</NUM_CIVICO>")
@@ -198,9 +198,9 @@ Partial Friend Class frmMUD
                     PrintLine(k, VariabiliCostanti.SP & "<RAPP_LEGALE>")
 
                     VariabiliCostanti.SP = Space(20)
-                    strTrasf = Mid(RecordLetto, 263, 25)
+                    strTrasf = PulisciStringaXML(Mid(RecordLetto, 263, 25))
                     PrintLine(k, VariabiliCostanti.SP & "<COGNOME>" & strTrasf & "</COGNOME>")
-                    strTrasf = Mid(RecordLetto, 289, 25)
+                    strTrasf = PulisciStringaXML(Mid(RecordLetto, 289, 25))
                     PrintLine(k, VariabiliCostanti.SP & "<NOME>" & strTrasf & "</NOME>")
 
                     VariabiliCostanti.SP = Space(16)
@@ -326,7 +326,7 @@ Partial Friend Class frmMUD
                                     PrintLine(k, VariabiliCostanti.SP & "<RAGIONE_SOCIALE>" & strTrasf & "</RAGIONE_SOCIALE>")
                                     strTrasf = Mid(RecordLetto, 141, 3) & Mid(RecordLetto, 145, 3)
                                     PrintLine(k, VariabiliCostanti.SP & "<ISTAT_COMUNE>" & strTrasf & "</ISTAT_COMUNE>")
-                                    strTrasf = Mid(RecordLetto, 149, 30)
+                                    strTrasf = PulisciStringaXML(Mid(RecordLetto, 149, 30))
                                     PrintLine(k, VariabiliCostanti.SP & "<INDIRIZZO>" & strTrasf & "</INDIRIZZO>")
                                     strTrasf = Mid(RecordLetto, 180, 6)
                                     PrintLine(k, VariabiliCostanti.SP & "<NUM_CIVICO>" & strTrasf & "</NUM_CIVICO>")
@@ -350,13 +350,13 @@ Partial Friend Class frmMUD
                                 PrintLine(k, VariabiliCostanti.SP & "<RAGIONE_SOCIALE>" & strTrasf & "</RAGIONE_SOCIALE>")
                                 strTrasf = Mid(RecordLetto, 141, 3) & Mid(RecordLetto, 145, 3)
                                 PrintLine(k, VariabiliCostanti.SP & "<ISTAT_COMUNE>" & strTrasf & "</ISTAT_COMUNE>")
-                                strTrasf = Mid(RecordLetto, 149, 30)
+                                strTrasf = PulisciStringaXML(Mid(RecordLetto, 149, 30))
                                 PrintLine(k, VariabiliCostanti.SP & "<INDIRIZZO>" & strTrasf & "</INDIRIZZO>")
                                 strTrasf = Mid(RecordLetto, 180, 6)
                                 PrintLine(k, VariabiliCostanti.SP & "<NUM_CIVICO>" & strTrasf & "</NUM_CIVICO>")
                                 strTrasf = Mid(RecordLetto, 187, 5)
                                 PrintLine(k, VariabiliCostanti.SP & "<CAP>" & strTrasf & "</CAP>")
-                                strTrasf = Mid(RecordLetto, 207, 20)
+                                strTrasf = PulisciStringaXML(Mid(RecordLetto, 207, 20))
                                 PrintLine(k, VariabiliCostanti.SP & "<PAESE_ESTERO>" & strTrasf & "</PAESE_ESTERO>")
                                 VariabiliCostanti.SP = Space(36)
 
@@ -402,7 +402,7 @@ Partial Friend Class frmMUD
                                 PrintLine(k, VariabiliCostanti.SP & "<RAGIONE_SOCIALE>" & strTrasf & "</RAGIONE_SOCIALE>")
                                 strTrasf = Mid(RecordLetto, 141, 3) & Mid(RecordLetto, 145, 3)
                                 PrintLine(k, VariabiliCostanti.SP & "<ISTAT_COMUNE>" & strTrasf & "</ISTAT_COMUNE>")
-                                strTrasf = Mid(RecordLetto, 149, 30)
+                                strTrasf = PulisciStringaXML(Mid(RecordLetto, 149, 30))
                                 PrintLine(k, VariabiliCostanti.SP & "<INDIRIZZO>" & strTrasf & "</INDIRIZZO>")
                                 strTrasf = Mid(RecordLetto, 180, 6)
                                 PrintLine(k, VariabiliCostanti.SP & "<NUM_CIVICO>" & strTrasf & "</NUM_CIVICO>")
@@ -424,13 +424,13 @@ Partial Friend Class frmMUD
                                 PrintLine(k, VariabiliCostanti.SP & "<RAGIONE_SOCIALE>" & strTrasf & "</RAGIONE_SOCIALE>")
                                 strTrasf = Mid(RecordLetto, 141, 3) & Mid(RecordLetto, 145, 3)
                                 PrintLine(k, VariabiliCostanti.SP & "<ISTAT_COMUNE>" & strTrasf & "</ISTAT_COMUNE>")
-                                strTrasf = Mid(RecordLetto, 149, 30)
+                                strTrasf = PulisciStringaXML(Mid(RecordLetto, 149, 30))
                                 PrintLine(k, VariabiliCostanti.SP & "<INDIRIZZO>" & strTrasf & "</INDIRIZZO>")
                                 strTrasf = Mid(RecordLetto, 180, 6)
                                 PrintLine(k, VariabiliCostanti.SP & "<NUM_CIVICO>" & strTrasf & "</NUM_CIVICO>")
                                 strTrasf = Mid(RecordLetto, 187, 5)
                                 PrintLine(k, VariabiliCostanti.SP & "<CAP>" & strTrasf & "</CAP>")
-                                strTrasf = Mid(RecordLetto, 207, 20)
+                                strTrasf = PulisciStringaXML(Mid(RecordLetto, 207, 20))
                                 PrintLine(k, VariabiliCostanti.SP & "<PAESE_ESTERO>" & strTrasf & "</PAESE_ESTERO>")
                                 VariabiliCostanti.SP = Space(36)
                                 PrintLine(k, VariabiliCostanti.SP & "</SOGGETTO>")
@@ -491,8 +491,10 @@ Partial Friend Class frmMUD
             VariabiliCostanti.SP = Space(8)
             PrintLine(k, VariabiliCostanti.SP & "</SEZ_RIF>")
         End If
-        VariabiliCostanti.SP = Space(4)
-        PrintLine(k, VariabiliCostanti.SP & "</DICH>")
+        If SwitchTipoScheda <> "" Then
+            VariabiliCostanti.SP = Space(4)
+            PrintLine(k, VariabiliCostanti.SP & "</DICH>")
+        End If
         VariabiliCostanti.SP = ""
         PrintLine(k, VariabiliCostanti.SP & "</MUD>")
 
@@ -503,10 +505,13 @@ Partial Friend Class frmMUD
         ' default False as the result.
         ScriviFileXML = True
 L0:
+        On Error Resume Next
+        FileClose(i)
+        FileClose(k)
         Exit Function
 L1:
-        ' The message shows the error number and description. Resume L0 clears the error and
-        ' leaves the function.
+        ' The message shows the error number and description. Resume L0 clears the error, closes
+        ' any file still open and leaves the function.
         MsgBox("Errore durante la scrittura del file XML." & vbCrLf & Err.Number & " " & Err.Description, MsgBoxStyle.Critical)
         Resume L0
         Resume
