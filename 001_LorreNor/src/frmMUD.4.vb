@@ -97,6 +97,7 @@ Partial Friend Class frmMUD
         Codice = New Comune
         fRicercaComuni = New RicercaComuni
         fRicercaComuni.ShowDialog()
+        fRicercaComuni.Dispose()
 
         ' An empty ScambioDati leaves the address fields unchanged. They are filled only when the
         ' chosen code exists.
@@ -249,13 +250,24 @@ Luscita:
                 End If
             Next
 
+            Dim Riferimenti(lstUL.Items.Count - 1) As Integer
+            For i = 0 To lstUL.Items.Count - 1
+                Riferimenti(i) = Microsoft.VisualBasic.Compatibility.VB6.GetItemData(lstUL, i)
+            Next
             ' This must run after every AutoMUD_XML call. It swaps each selected item's ItemData
             ' from the local unit reference to the CodiceMud found in MudRiassuntivo for the year,
             ' so EsportaMUD_XML gets the list with those codes. Items with no match keep the unit
             ' reference.
             AggiornaLista(txtAnno.Text)
 
-            If EsportaMUD_XML(g_XMLMud, lstUL, lblMessaggio) = False Then GoTo LuscitaError
+            ' The unit references are put back once EsportaMUD_XML returns or fails.
+            Try
+                If EsportaMUD_XML(g_XMLMud, lstUL, lblMessaggio) = False Then GoTo LuscitaError
+            Finally
+                For i = 0 To lstUL.Items.Count - 1
+                    Microsoft.VisualBasic.Compatibility.VB6.SetItemData(lstUL, i, Riferimenti(i))
+                Next
+            End Try
 
             System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
             ' Both names come from the chosen path, e.g. "C:\Mud2019.xml.001" and
@@ -294,6 +306,7 @@ LuscitaError:
 
     Private Sub ComExportFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComExportFile.Click
         Dim Percorso As String
+        Dim Risposta As System.Windows.Forms.DialogResult
         Percorso = ""
 
         ' If g_XMLMud has no backslash, InStrRev returns 0 and Left gets a length of -1. Resume
@@ -308,11 +321,12 @@ LuscitaError:
         ' The suggested name is built from the year, e.g. "Mud2019.xml".
         dlgExportSave.FileName = "Mud" & txtAnno.Text & ".xml"
 
-        dlgExportSave.ShowDialog()
+        Risposta = dlgExportSave.ShowDialog()
         ' Any error raised since On Error Resume Next, including one from the path above, leaves
         ' txtExportFile unchanged.
         If Err.Number > 0 Then GoTo stop_errors
         On Error GoTo 0
+        If Risposta <> System.Windows.Forms.DialogResult.OK Then GoTo stop_errors
 
         txtExportFile.Text = dlgExportSave.FileName
 
