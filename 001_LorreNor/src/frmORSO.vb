@@ -50,7 +50,7 @@ Friend Class frmORSO
 
         If Trim(g_DbARPA) <> "" Then
             ' Splits the stored path at the last backslash into folder and file name.
-            Percorso = Strings.Left(g_DbARPA, InStrRev(g_DbARPA, "\") - 1)
+            If InStrRev(g_DbARPA, "\") > 0 Then Percorso = Strings.Left(g_DbARPA, InStrRev(g_DbARPA, "\") - 1)
             UltimoFile = Mid(g_DbARPA, InStrRev(g_DbARPA, "\") + 1)
         End If
 
@@ -261,6 +261,8 @@ Uscita:
         On Error Resume Next
         Rs.Close()
         msgRis.Close()
+        ArpaCmd.Dispose()
+        ArpaConn.Close()
         Exit Function
 
 Errori:
@@ -391,15 +393,12 @@ Errori:
             c = c + 1
             lblElaborati.Text = c
             lblElaborati.Refresh()
-            ' When the month jumps by more than one, an empty row is added for the month just
-            ' before the current one. So movements in month 1 then month 3 add a row for month 2.
-            ' On the first row ms is 0, so no gap is checked.
-            If ms > 0 And Month(FunzioniDatabase.LeggiStringa(Rs.Fields("DATA_MOVIMENTO"))) - ms > 1 Then
+            ' When the month changes, an empty row is added for every month from DAL's to the one
+            ' before the current that has no row yet, so the rows stay in month order. So
+            ' movements in month 1 then month 4 add rows for months 2 and 3.
+            If Month(FunzioniDatabase.LeggiStringa(Rs.Fields("DATA_MOVIMENTO"))) <> ms And Month(FunzioniDatabase.LeggiStringa(Rs.Fields("DATA_MOVIMENTO"))) > Month(DAL) Then
                 ' Su ORSO va scritto il mese anche se senza movimenti
-                RsArp1.AddNew()
-                RsArp1.Fields("[Anno]").Value = Year(DAL)
-                RsArp1.Fields("[Mese]").Value = Month(FunzioniDatabase.LeggiStringa(Rs.Fields("DATA_MOVIMENTO"))) - 1
-                RsArp1.Update(DAO.UpdateCriteriaEnum.dbUpdateRegular)
+                ElaboraXMLMesi(RsArp1, DAL, DateAdd(DateInterval.Month, -1, CDate(FunzioniDatabase.LeggiStringa(Rs.Fields("DATA_MOVIMENTO")))))
             End If
 
             ' Types 1 and 5 share one ORSoR row per month and waste, and type 2 has its own. These
@@ -440,7 +439,7 @@ Errori:
             If FunzioniDatabase.LeggiStringa(Rs.Fields("TIPO_MOVIMENTO")) = "5" Then
                 ' Prefixing "0" turns an empty or null value into "0" before CDec. For example, ""
                 ' becomes "0" and "12" becomes "012".
-                Quantita = CDec("0" & Libreria.TNullo(RsArp1.Fields("[QtaTrattata]")))
+                Quantita = Quantita + CDec("0" & Libreria.TNullo(RsArp1.Fields("[QtaTrattata]")))
                 Select Case Libreria.TNullo(Rs.Fields("TIPO_MOVIMENTO"))
                     Case 5
                         RsArp1.Fields("[QtaTrattata]").Value = Quantita + (FunzioniArchivi.ConvertiInKg(Rs.Fields("RIFIUTI.RIFERIMENTO").Value, Rs.Fields("QUANTITA").Value)) / 1000
@@ -466,6 +465,7 @@ Errori:
             If FunzioniDatabase.LeggiStringa(Rs.Fields("TIPO_MOVIMENTO")) = "1" Or FunzioniDatabase.LeggiStringa(Rs.Fields("TIPO_MOVIMENTO")) = "2" Then
                 ' Scarichi, Carichi, Stocaggi
                 RsQta.AddNew()
+                RsQta.Fields("[Mese]").Value = Month(FunzioniDatabase.LeggiStringa(Rs.Fields("DATA_MOVIMENTO")))
                 RsQta.Fields("[TipoMov]").Value = FunzioniDatabase.LeggiStringa(Rs.Fields("TIPO_MOVIMENTO"))
                 RsQta.Fields("[RifRifiuto]").Value = FunzioniDatabase.LeggiStringa(Rs.Fields("RIFIUTI.RIFERIMENTO"))
                 Select Case Libreria.TNullo(Rs.Fields("TIPO_MOVIMENTO"))
@@ -566,6 +566,9 @@ Errori:
             Rs.MoveNext()
         Loop
 
+        ' The months after the last movement.
+        ElaboraXMLMesi(RsArp1, DAL, AL)
+
         Rs.Close()
         RsArp1.Close()
         RsQta.Close()
@@ -598,6 +601,7 @@ Uscita:
         RsArp1.Close()
         RsQta.Close()
         RsArp3.Close()
+        ARPAConn.Close()
 
         Exit Function
 
@@ -858,7 +862,7 @@ Uscita:
         Dim U As String
         Dim Ac As String
         Dim M As String
-        Dim SFile As IO.StreamWriter
+        Dim SFile As IO.StreamWriter = Nothing
         Dim SQlVal As String
         Dim C As String
         Dim Rg As DAO.Recordset
@@ -943,14 +947,13 @@ Uscita:
                         SQlVal = SQlVal & "TRANSFORM SUM(Qta) AS SommaDiQta "
                         SQlVal = SQlVal & "SELECT TipoMov, RifRifiuto, TS, Val([S]) AS SS, FlagFormulario "
                         SQlVal = SQlVal & "FROM ORSoQTA "
-                        SQlVal = SQlVal & "WHERE (TipoMov = " & C & " AND RifRifiuto = " & Libreria.TNullo(TR.Fields("RifRifiuto")) & ") "
+                        SQlVal = SQlVal & "WHERE (TipoMov = " & C & " AND RifRifiuto = " & Libreria.TNullo(TR.Fields("RifRifiuto")) & " AND Mese = " & M & ") "
                         SQlVal = SQlVal & "GROUP BY TipoMov, RifRifiuto, TS, Val([S]), FlagFormulario "
                         SQlVal = SQlVal & "ORDER BY TipoMov, RifRifiuto, Val([S]), Mese "
                         SQlVal = SQlVal & "PIVOT Mese"
 
-                        ' Fields("<>") is the column Jet gives a crosstab for a null pivot value.
-                        ' ElaboraXML never fills Mese in ORSoQTA, so every summed quantity is read
-                        ' from that column.
+                        ' The crosstab is limited to month M, so every summed quantity is read
+                        ' from the column Jet names after that month.
                         Rg = FunzioniDBStampe.EseguiQuery(SQlVal, RecordsetTypeEnum.dbOpenDynaset)
                         If Rg.RecordCount > 0 Then
                             Do
@@ -959,7 +962,7 @@ Uscita:
                                 ' rows ("C") the code is padded back to six digits. For example, S
                                 ' "012345" groups as 12345 and is written as "012345". Plant ids
                                 ' and unit references are written as plain numbers.
-                                SFile.WriteLine(SP & "<In q=" & AP & Replace(Libreria.TNullo(Rg.Fields("<>")), ",", ".") & AP & " f=" & AP & Libreria.TNullo(Rg.Fields("FlagFormulario")) & AP & " ts=" & AP & Libreria.TNullo(Rg.Fields("TS")) & AP & " s=" & AP & IIf(Libreria.TNullo(Rg.Fields("TS")) <> "C", Libreria.TNullo(Rg.Fields("SS")), VB6.Format(Libreria.TNullo(Rg.Fields("SS")), "000000")) & AP & " />")
+                                SFile.WriteLine(SP & "<In q=" & AP & Replace(Libreria.TNullo(Rg.Fields(M)), ",", ".") & AP & " f=" & AP & Libreria.TNullo(Rg.Fields("FlagFormulario")) & AP & " ts=" & AP & Libreria.TNullo(Rg.Fields("TS")) & AP & " s=" & AP & IIf(Libreria.TNullo(Rg.Fields("TS")) <> "C", Libreria.TNullo(Rg.Fields("SS")), VB6.Format(Libreria.TNullo(Rg.Fields("SS")), "000000")) & AP & " />")
                                 Rg.MoveNext()
                             Loop Until Rg.EOF
                         End If
@@ -970,7 +973,7 @@ Uscita:
 
                 Case "2" ' Stoccaggi di carico
                     SP = Space(12)
-                    Q = Me.GetGiacenzaRifiuto(CodUnitàLocale, Libreria.TNullo(TR.Fields("CodiceCER")))
+                    Q = Me.GetGiacenzaRifiuto(CodUnitàLocale, Libreria.TNullo(TR.Fields("RifRifiuto")))
                     ' The same culture swap as for Trattato applies here.
                     SFile.WriteLine(SP & "<RifiutoProdotto CER=" & AP & Libreria.TNullo(TR.Fields("CodiceCER")) & AP & " QuantitaTrattataInternamente=" & AP & Replace(Q.ToString(), ",", ".") & AP & ">")
                     SP = Space(16)
@@ -998,7 +1001,7 @@ Uscita:
                     SQlVal = SQlVal & "TRANSFORM SUM(Qta) AS SommaDiQta "
                     SQlVal = SQlVal & "SELECT TipoMov, RifRifiuto, TS, Val([S]) AS SS "
                     SQlVal = SQlVal & "FROM ORSoQTA "
-                    SQlVal = SQlVal & "WHERE (TipoMov = " & Libreria.TNullo(TR.Fields("TipoMov")) & " AND RifRifiuto = " & Libreria.TNullo(TR.Fields("RifRifiuto")) & ") "
+                    SQlVal = SQlVal & "WHERE (TipoMov = " & Libreria.TNullo(TR.Fields("TipoMov")) & " AND RifRifiuto = " & Libreria.TNullo(TR.Fields("RifRifiuto")) & " AND Mese = " & M & ") "
                     SQlVal = SQlVal & "GROUP BY TipoMov, RifRifiuto, TS, Val([S]) "
                     SQlVal = SQlVal & "ORDER BY TipoMov, RifRifiuto, Val([S]), Mese "
                     SQlVal = SQlVal & "PIVOT Mese"
@@ -1007,7 +1010,7 @@ Uscita:
                     If Rg.RecordCount > 0 Then
                         Do
                             SP = Space(16)
-                            SFile.WriteLine(SP & "<Out q=" & AP & Replace(Libreria.TNullo(Rg.Fields("<>")), ",", ".") & AP & " ts=" & AP & Libreria.TNullo(Rg.Fields("TS")) & AP & " s=" & AP & IIf(Libreria.TNullo(Rg.Fields("TS")) <> "C", Libreria.TNullo(Rg.Fields("SS")), VB6.Format(Libreria.TNullo(Rg.Fields("SS")), "000000")) & AP & " />")
+                            SFile.WriteLine(SP & "<Out q=" & AP & Replace(Libreria.TNullo(Rg.Fields(M)), ",", ".") & AP & " ts=" & AP & Libreria.TNullo(Rg.Fields("TS")) & AP & " s=" & AP & IIf(Libreria.TNullo(Rg.Fields("TS")) <> "C", Libreria.TNullo(Rg.Fields("SS")), VB6.Format(Libreria.TNullo(Rg.Fields("SS")), "000000")) & AP & " />")
                             Rg.MoveNext()
                         Loop Until Rg.EOF
                     End If
@@ -1053,6 +1056,7 @@ Uscita:
 
 Errori:
         MsgBox("Errore " & Err.Number & vbCrLf & Err.Description)
+        If SFile IsNot Nothing Then SFile.Close()
         Return False
 
     End Function
