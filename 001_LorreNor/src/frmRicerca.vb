@@ -123,8 +123,8 @@ Friend Class frmRicerca
                                                 "or (AreaAttivita = 62) " & _
                                                 "or (AreaAttivita = 63))"
             End If
-            ' stFilter is appended as a raw Jet condition.
-            If stFilter <> "" Then Criteria = Criteria & " and " & stFilter
+            ' Any other stFilter is appended as a raw Jet condition.
+            If stFilter <> "" And stFilter <> "Trasportatore" Then Criteria = Criteria & " and " & stFilter
             rsCurrent.FindFirst(Criteria)
             Do While Not rsCurrent.NoMatch
                 If stSecondField <> "" Then
@@ -199,7 +199,7 @@ L0:
         ' relative to the application folder.
         DBSource = UpgradeSupport.DAODBEngine_definst.OpenDatabase(My.Application.Info.DirectoryPath & "\" & stDbName, False, False)
         ' FindFirst and FindNext need a dynaset, not a table-type recordset.
-        rsCurrent = DBSource.OpenRecordset("Select * from " & stTableName & " order by " & stFirstField & "," & stSecondField, DAO.RecordsetTypeEnum.dbOpenDynaset)
+        rsCurrent = DBSource.OpenRecordset("Select * from " & stTableName & " order by " & stFirstField & IIf(stSecondField <> "", "," & stSecondField, ""), DAO.RecordsetTypeEnum.dbOpenDynaset)
 
         ' Setting the text fires TextChanged, which searches at once only when immediate search is
         ' already checked.
