@@ -21,7 +21,7 @@ Module Launcher
             log.WriteLine("REGISTRY_KEY_O backup started...")
             Dim s1 As String = ""
             Dim s2 As String = ""
-            Dim REGISTRY_KEY_O As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("Software\\VB and VBA Program Settings\\ANT21XO\\Register", True)
+            Using REGISTRY_KEY_O As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("Software\\VB and VBA Program Settings\\ANT21XO\\Register", True)
             ' If an edition's key is absent, nothing is copied, yet the phase still logs
             ' completion.
             If (Not IsNothing(REGISTRY_KEY_O)) Then
@@ -31,6 +31,7 @@ Module Launcher
                 REGISTRY_KEY_O.SetValue("K1", s1)
                 REGISTRY_KEY_O.SetValue("K2", s2)
             End If
+            End Using
             log.WriteLine("REGISTRY_KEY_O backup completed.")
         Catch e As Exception
             log.WriteLine("REGISTRY_KEY_O backup exception:")
@@ -45,13 +46,14 @@ Module Launcher
             log.WriteLine("REGISTRY_KEY_P backup started...")
             Dim s1 As String = ""
             Dim s2 As String = ""
-            Dim REGISTRY_KEY_P As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("Software\\VB and VBA Program Settings\\ANT21XP\\Register", True)
+            Using REGISTRY_KEY_P As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("Software\\VB and VBA Program Settings\\ANT21XP\\Register", True)
             If (Not IsNothing(REGISTRY_KEY_P)) Then
                 s1 = REGISTRY_KEY_P.GetValue("Ó¹»ÌÁÎ¹ÌÁÇÆ»Ç¼½Õ", "").ToString()
                 s2 = REGISTRY_KEY_P.GetValue("Ó¼¹ÑÇ¾ÁÆËÌ¹ÄÄ¹ÌÁÇÆÕ", "").ToString()
                 REGISTRY_KEY_P.SetValue("K1", s1)
                 REGISTRY_KEY_P.SetValue("K2", s2)
             End If
+            End Using
             log.WriteLine("REGISTRY_KEY_P backup completed.")
         Catch e As Exception
             log.WriteLine("REGISTRY_KEY_P backup exception:")
@@ -66,7 +68,7 @@ Module Launcher
             log.WriteLine("Execute msi package...")
             ' With no matching package, msiFiles(0) throws and the error is logged.
             Dim msiFiles() As String = Directory.GetFiles(My.Application.Info.DirectoryPath, "Ambiente*.msi")
-            Process.Start(Path.GetFileName(msiFiles(0)))
+            Process.Start(msiFiles(0))
             ' Process.Start does not wait, so this records the launch, not a finished install.
             log.WriteLine("msi execution completed")
         Catch e As Exception
