@@ -278,4 +278,42 @@ Public Class DatiTests
         StringAssert.StartsWith("38.11.00 - Raccolta di rifiuti", elenco(0))
         Assert.AreEqual("38.21.09", codice)
     End Sub
+
+    ' UpgradeTo223 on a database below 2.2.3.0 that already holds ContabExportLog: the table that
+    ' is there counts as done and the upgrade goes on.
+    <Test>
+    Public Sub UpgradeTo223_TabellaGiaPresente()
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("VERSIONEDB", "2.2.2.0")
+        Assert.IsTrue(dbUpgradeHelper.UpgradeTo223())
+    End Sub
+
+    ' UpgradeTo224 rebuilds Fatture_T and Fatture_D: the invoices keep their RowID, so a detail
+    ' row still points to its invoice after a deleted invoice left a gap.
+    <Test>
+    Public Sub UpgradeTo224_FattureTengonoIlRowID()
+        Dim db As DAO.Database = VariabiliCostanti.FunzioniDatabase.CurrentDB
+        db.Execute("INSERT INTO Fatture_T (Numero, Anno) VALUES (1, 2024)")
+        db.Execute("INSERT INTO Fatture_T (Numero, Anno) VALUES (2, 2024)")
+        db.Execute("INSERT INTO Fatture_T (Numero, Anno) VALUES (3, 2024)")
+        db.Execute("DELETE FROM Fatture_T WHERE Numero = 2")
+        db.Execute("INSERT INTO Fatture_D (FatturaRowID, Rifiuto) SELECT RowID, 7 FROM Fatture_T WHERE Numero = 3")
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("VERSIONEDB", "2.2.3.0")
+        Assert.IsTrue(dbUpgradeHelper.UpgradeTo224())
+        Assert.AreEqual("3", VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT T.Numero FROM Fatture_T AS T INNER JOIN Fatture_D AS D ON T.RowID = D.FatturaRowID"))
+    End Sub
+
+    ' When the invoices cannot be copied back (the same Numero in two years meets the new unique
+    ' index on Numero), UpgradeTo224 fails and rolls back: no invoice is lost.
+    <Test>
+    Public Sub UpgradeTo224_CopiaFallitaNonPerdeFatture()
+        Dim db As DAO.Database = VariabiliCostanti.FunzioniDatabase.CurrentDB
+        db.Execute("INSERT INTO Fatture_T (Numero, Anno) VALUES (5, 2023)")
+        db.Execute("INSERT INTO Fatture_T (Numero, Anno) VALUES (5, 2024)")
+        VariabiliCostanti.FunzioniParametri.ScriviParametro("VERSIONEDB", "2.2.3.0")
+        Assert.IsFalse(dbUpgradeHelper.UpgradeTo224())
+        Assert.AreEqual(1, ChiudiGuardia().Count)
+        ApriGuardia()
+        Assert.AreEqual("2", VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT Count(*) FROM Fatture_T"))
+        Assert.AreEqual("2.2.3.0", VariabiliCostanti.FunzioniParametri.LeggiParametro("VERSIONEDB"))
+    End Sub
 End Class

@@ -191,6 +191,36 @@ Public Class MudTests
     End Sub
 
     <Test>
+    Public Sub EsportazioneOrso_OgniMeseConLeSueQuantita()
+        ' Loads at the plant in April and May; the period starts in March, a month with none.
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 4, 12), m_Produttore, m_Impianto, m_Impianto, m_Rifiuto, 200)
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 5, 10), m_Produttore, m_Impianto, m_Impianto, m_Rifiuto, 300)
+        ' The ARPA decoding database, where the producer is plant 77.
+        Dim arpa As String = Path.Combine(m_Cartella, "Arpa.mdb")
+        Ambiente.Sqlite(arpa, "CREATE TABLE impianti (id INTEGER, codfis_piva VARCHAR(16)); CREATE TABLE comune (id VARCHAR(3), provincia VARCHAR(3), nome VARCHAR(50)); INSERT INTO impianti VALUES (77, '12345678903');")
+        ' The plant's stock of the waste, as Situazione Magazzino leaves it; the quote as the start sets it.
+        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("INSERT INTO WRK_QUANTITA (UNITA_LOCALE, RIFIUTO, QTA_INIZIALE, QTA_CARICO, QTA_SCARICO, QTA_RECUP, QTA_NONCER) VALUES (" & m_Impianto & ", " & m_Rifiuto & ", 0, 500, 0, 0, 0)")
+        VariabiliCostanti.AP = Chr(34)
+        Dim xml As String = Path.Combine(m_Cartella, "Orso.xml")
+        m_Finestre.Gestisci = F.ScegliUnita(m_Impianto)
+        Dim orso As New frmORSO
+        orso.Show()
+        orso.cmdCercaUnitàLocale.PerformClick()
+        orso.txtDbArpa.Text = arpa : orso.txtFileXML.Text = xml
+        orso.DataDAL.Value = New Date(2025, 3, 1) : orso.DataAL.Value = New Date(2025, 5, 31)
+        orso.cmdElabora.PerformClick()
+        orso.Close()
+        Dim testo As String = IO.File.ReadAllText(xml)
+        Assert.AreEqual("POSITIVO", orso.lblEsito.Text, m_Finestre.Tutti() & testo)
+        ' Each month once, in order, with its own quantities.
+        Dim marzo As Integer = testo.IndexOf("<Mese value=""3"">")
+        Assert.IsTrue(marzo > 0 AndAlso marzo < testo.IndexOf("<Mese value=""4"">"), testo)
+        StringAssert.Contains("<In q=""0.2"" f=""1"" ts=""I"" s=""77"" />", testo)
+        StringAssert.Contains("<In q=""0.3"" f=""1"" ts=""I"" s=""77"" />", testo)
+        StringAssert.Contains("<RifiutoProdotto CER=""120101"" QuantitaTrattataInternamente=""500"">", testo)
+    End Sub
+
+    <Test>
     Public Sub EsportazioneMud_RifiutaAnnoDiversoEPercorsoMancante()
         CreaMud(m_Produttore)
         Dim file As String = Path.Combine(m_Cartella, "Mud2025.000")

@@ -2,10 +2,10 @@
 <TestFixture>
 Public Class SetupLauncherTests
 
-    Private Shared Function RunLauncher(folder As String) As String
+    Private Shared Function RunLauncher(folder As String, Optional workDir As String = Nothing) As String
         File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "SetupLauncher.exe"), Path.Combine(folder, "SetupLauncher.exe"))
-        Dim psi As New ProcessStartInfo("mono", "SetupLauncher.exe")
-        psi.WorkingDirectory = folder
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(folder, "SetupLauncher.exe") & """")
+        psi.WorkingDirectory = If(workDir, folder)
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
         Using p As Process = Process.Start(psi)
@@ -30,6 +30,16 @@ Public Class SetupLauncherTests
         StringAssert.Contains("REGISTRY_KEY_P backup completed.", log)
         StringAssert.Contains("msi execution completed", log)
         StringAssert.Contains("AmbienteSetup.msi started", File.ReadAllText(Path.Combine(folder, "msi-started.txt")))
+    End Sub
+
+    <Test>
+    Public Sub StartsThePackageBesideIt_FromAnotherFolder()
+        Dim folder As String = NuovaCartella()
+        Dim altrove As String = NuovaCartella()
+        File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "AmbienteSetup.exe"), Path.Combine(folder, "AmbienteSetup.msi"))
+        StringAssert.Contains("msi execution completed", RunLauncher(folder, altrove))
+        ' The package inherits the launcher's current folder.
+        StringAssert.Contains("AmbienteSetup.msi started", File.ReadAllText(Path.Combine(altrove, "msi-started.txt")))
     End Sub
 
     <Test>
