@@ -1,5 +1,5 @@
 -- mud.mdb, in the reports folder (DirectoryReports). The MUD compilation (MUDAutomatico*) writes
--- these tables and the MUD export (MUDExport*, MudExport.2, mudexport.21, Mud_Export) reads them.
+-- these tables and the MUD export (MUDExport*, Mud_Export) reads them.
 -- Keys are handed out by the program from the CMUD, CRIFMUD and CANAMUD parameters.
 -- Quantities default to 0 because the compilation adds to the value of a freshly added row.
 -- MUDRiassuntivo.email is added by upgrade 2.2.2.
