@@ -1,5 +1,5 @@
 ' Test support: a fresh copy of the program's data files, made from the templates the build ships.
-' The first start runs the real program once (job 70 and the start sequence); every test then works on
+' The first start runs the real program once (the start sequence); every test then works on
 ' a copy of the database that start made, opened through the program's own FrameDatabase.
 Imports LorreNor
 

@@ -1,4 +1,4 @@
-' The registry forms (jobs 1, 3, 6, 7, 8): a company entered in Aziende, a local unit added to it
+' The registry forms: a company entered in Aziende, a local unit added to it
 ' through UnitàLocali, a driver (Autisti) and a contact (FormPersoneDaContattare) of a unit saved
 ' with the company, and a waste entered in Rifiuti with a stock threshold per unit; each read back
 ' through the program's data classes.

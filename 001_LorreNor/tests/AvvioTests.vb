@@ -1,4 +1,4 @@
-' The start sequence on a fresh output folder (jobs 69, 70 and gaps/jobs.md "Startup"): the first start
+' The start sequence on a fresh output folder: the first start
 ' makes the configuration and the database from their templates, upgrades the database and takes the
 ' daily backup; a second start opens the same data.
 <TestFixture>

@@ -1,6 +1,6 @@
-' Closing the main window (job 59: view and filter saved to the INI, the operator edition's date of
-' the last stock recalculation) and the daily stock recalculation of the operator edition's start
-' (job 71). MenuPrincipale is created but not shown: its Shown handler runs the whole start sequence.
+' Closing the main window (view and filter saved to the INI, the operator edition's date of
+' the last stock recalculation) and the daily stock recalculation of the operator edition's start.
+' MenuPrincipale is created but not shown: its Shown handler runs the whole start sequence.
 Imports System.Reflection
 Imports LorreNor
 

@@ -1,5 +1,5 @@
 ' The configuration file (FileConfig over the INI functions) and a print job as its form runs it: the
-' equipment list (job 27) asks Crystal for its report, which the stand-in writes down as a request file.
+' equipment list asks Crystal for its report, which the stand-in writes down as a request file.
 Imports System.Windows.Forms
 Imports LorreNor
 
@@ -59,7 +59,7 @@ Public Class ConfigurazioneStampaTests
         Return valori
     End Function
 
-    ''' <summary>Job 27, behind the operator edition: the inner equipment of one type, printed.</summary>
+    ''' <summary>Behind the operator edition: the inner equipment of one type, printed.</summary>
     <Test>
     Public Sub ElencoAttrezzature_Stampa()
         VariabiliCostanti.VersioneProduttore = False

@@ -1,4 +1,4 @@
-' Contracts and offers (jobs 34, 35: operator edition, invoicing plug-in). The plug-in check
+' Contracts and offers (operator edition, invoicing plug-in). The plug-in check
 ' (PluginHelper.IsLoadedPlugin) cannot be opened by a test, so each test starts where the
 ' program goes after it: the Contratti form opened as MenuPrincipale opens it, the conversion
 ' the list's context menu calls, the list query with the filter of FiltraContratti.

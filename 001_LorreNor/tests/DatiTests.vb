@@ -1,4 +1,4 @@
-' The data layer every job rests on (issue 4): DAO and the Jet SQL over the SQLite files, and the
+' The data layer the whole program rests on: DAO and the Jet SQL over the SQLite files, and the
 ' OLE DB provider, through FrameDatabase, FrameArchivi and the program's own data classes, called
 ' as the program calls them. Each test fails when the translation of what it sends breaks.
 Imports LorreNor
@@ -233,7 +233,7 @@ Public Class DatiTests
         rs.Close()
     End Sub
 
-    ' The expiry check (job 17) runs its Jet query through OLE DB: IIf, DateDiff("d", ...), Now(),
+    ' The expiry check runs its Jet query through OLE DB: IIf, DateDiff("d", ...), Now(),
     ' double-quoted strings and a Yes/No compared with -1.
     <Test>
     Public Sub ScadenzaAutorizzazioni_DataTableDaJet()

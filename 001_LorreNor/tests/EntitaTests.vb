@@ -1,6 +1,5 @@
-' The entity classes as their forms use them: a unit's authorisation (job 4), a manual invoice with
-' its lines (job 36) and a transport document with its lines and the End Of Waste stock it moves
-' (job 43).
+' The entity classes as their forms use them: a unit's authorisation, a manual invoice with
+' its lines and a transport document with its lines and the End Of Waste stock it moves.
 Imports LorreNor
 
 <TestFixture>

@@ -1,7 +1,7 @@
-' Every screen of the program opens (issue 14): each form class is created, shown and loaded under
+' Every screen of the program opens: each form class is created, shown and loaded under
 ' Xvfb without an exception and without an error message, with what its caller sets before it
-' opens. Message boxes and dialogs its Load opens are closed by a timer. Also job 58 (list layout
-' in My.Settings).
+' opens. Message boxes and dialogs its Load opens are closed by a timer. Also the list layout
+' in My.Settings.
 Imports System.Windows.Forms
 Imports LorreNor
 
@@ -201,7 +201,7 @@ Public Class FormTests
     End Function
 
     ''' <summary>
-    ''' Job 58: a list of the main window (here the summaries list) keeps the columns the user moved
+    ''' A list of the main window (here the summaries list) keeps the columns the user moved
     ''' or widened in My.Settings when it is left, applies them when it is shown again, and
     ''' "Ripristina layout" drops them and shows the default layout at once.
     ''' </summary>

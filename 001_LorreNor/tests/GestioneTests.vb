@@ -1,5 +1,5 @@
-' The operator edition's management lists: equipment (job 37), the transport calendar (job 38),
-' the 4th copy of forms (job 13) and the toolbar's Copia of the visible list (job 64).
+' The operator edition's management lists: equipment, the transport calendar,
+' the 4th copy of forms and the toolbar's Copia of the visible list.
 Imports LorreNor
 
 <TestFixture>

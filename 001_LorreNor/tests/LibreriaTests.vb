@@ -1,6 +1,6 @@
 ' Module Libreria as the program calls it: the checks that refuse deleting a company, a waste or a
-' material in use (jobs 1, 8, 39, MenuPrincipale.CancellaDati), the active year, and the data
-' checks that Mud_Automatico runs before it builds the MUD archives (job 44).
+' material in use (MenuPrincipale.CancellaDati), the active year, and the data
+' checks that Mud_Automatico runs before it builds the MUD archives.
 Imports LorreNor
 
 <TestFixture>

@@ -1,7 +1,7 @@
-' The forms of issue 13, each opened and driven as the program opens it: recovered materials
-' (job 39), sorting/recovery movements (40), vehicles of a unit (5), program configuration (51),
-' register stamping prints (16), colour legend (61), DDT list (43), initial stock (19) and the
-' register print deadlines (17). Jobs of the operator edition begin behind its gate.
+' Several forms, each opened and driven as the program opens it: recovered materials,
+' sorting/recovery movements, vehicles of a unit, program configuration,
+' register stamping prints, colour legend, DDT list, initial stock and the
+' register print deadlines. The operator edition's forms begin behind its gate.
 Imports LorreNor
 
 <TestFixture>

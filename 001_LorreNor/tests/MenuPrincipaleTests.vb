@@ -1,4 +1,4 @@
-' The main window's list (issue 9, gaps/jobs.md "main list"): what PreparaElenco opens for a row of
+' The main window's list: what PreparaElenco opens for a row of
 ' the company and movement lists, and the "Filtro Elenco" combo on a movement list (DatiMovimenti).
 ' MenuPrincipale is created but not shown: its Shown handler runs the whole start sequence.
 Imports System.Reflection

@@ -1,4 +1,4 @@
-' The movement form Movimenti (job 9, issue 11): a movement entered with its lines through the
+' The movement form Movimenti: a movement entered with its lines through the
 ' form and the line editor, read back through Movimento, its register entries and stock, and its
 ' delete; then the rules Movimento.Aggiorna applies when the form saves.
 Imports LorreNor

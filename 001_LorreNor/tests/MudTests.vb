@@ -1,4 +1,4 @@
-' The MUD declaration (gaps/jobs.md 44 and 45): "Creazione Archivi per MUD" fills mud.mdb from the
+' The MUD declaration: "Creazione Archivi per MUD" fills mud.mdb from the
 ' movements of a unit, "Esportazione MUD" writes the declaration file from it. Both are off in the
 ' demo, so each test starts behind that gate (VersioneDemo = False), and the MUD year (2025, fixed in
 ' the forms) must be the active year, set through the program's parameter write.

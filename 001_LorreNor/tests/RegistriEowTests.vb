@@ -1,6 +1,6 @@
-' The register number of a unit (job 15), the End-of-Waste stock of a material (job 42) and the
-' internal (End-of-Waste) treatment movements (job 41), each through the form the program opens.
-' Jobs 41 and 42 are of the operator edition and begin behind its gate.
+' The register number of a unit, the End-of-Waste stock of a material and the
+' internal (End-of-Waste) treatment movements, each through the form the program opens.
+' The End-of-Waste stock and movements are of the operator edition and begin behind its gate.
 Imports LorreNor
 
 <TestFixture>

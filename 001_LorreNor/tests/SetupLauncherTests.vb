@@ -1,4 +1,4 @@
-' Job 72: SetupLauncher keeps the licence values and starts the installer package beside it.
+' SetupLauncher keeps the licence values and starts the installer package beside it.
 <TestFixture>
 Public Class SetupLauncherTests
 

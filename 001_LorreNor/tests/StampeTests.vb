@@ -1,4 +1,4 @@
-' The print jobs (gaps/jobs.md 10-12, 14, 21-33): each print form opened the way the program opens
+' The print jobs: each print form opened the way the program opens
 ' it, driven through its buttons; checked by the print request the report control writes and by the
 ' print tables the form filled in the work area.
 Imports LorreNor
@@ -263,7 +263,7 @@ Public Class StampeTests
 
 #End Region
 
-#Region "Jobs 10-12: forms and DDM"
+#Region "Forms and DDM"
 
     Private Const SoggettiFormulario As String = "SELECT NomeProduttore, NomeTrasportatore, NomeDestinatario, CodiceEuropeo, Peso FROM Formulario"
     Private Const FormularioAtteso As String = "Produttore Theta|Trasporti Iota|Discarica Kappa|150101|40"
@@ -318,7 +318,7 @@ Public Class StampeTests
 
 #End Region
 
-#Region "Job 14: load/unload register"
+#Region "Load/unload register"
 
     Private Function ApriRegistro(unita As UnitàLocale) As StampaRegistroV3
         VariabiliCostanti.Sistema.ScambioDati = CStr(unita.Riferimento)
@@ -422,7 +422,7 @@ Public Class StampeTests
 
 #End Region
 
-#Region "Jobs 21-33: warehouse situation, summaries and statistics"
+#Region "Warehouse situation, summaries and statistics"
 
     <Test>
     Public Sub SituazioneMagazzino_AnteprimaStampaLeGiacenzeDellElenco()
@@ -559,7 +559,7 @@ Public Class StampeTests
 
 #End Region
 
-#Region "Jobs 27-30: operator edition"
+#Region "Operator edition"
 
     <Test>
     Public Sub StatisticheContratti_SenzaDatiNonLasciaAperteLeTransazioni()

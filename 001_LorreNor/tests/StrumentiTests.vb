@@ -1,4 +1,4 @@
-' The tools of menu "Strumenti" (gaps/jobs.md 18, 20, 48, 49, 50, 52, 53, 55, 56, 57): each job through
+' The tools of menu "Strumenti": each tool through
 ' the form or class the menu opens, checked on the database or file it writes.
 Imports System.Windows.Forms
 Imports LorreNor

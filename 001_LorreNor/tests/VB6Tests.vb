@@ -1,4 +1,4 @@
-' The VB6 compatibility layer the program's code relies on (issue 3): VB6.Format's rules where the
+' The VB6 compatibility layer the program's code relies on: VB6.Format's rules where the
 ' program builds Jet literals and codes with them, and a control array's events reaching the form's
 ' handler with the index of the control that raised them.
 Imports LorreNor

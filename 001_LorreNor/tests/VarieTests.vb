@@ -1,5 +1,5 @@
-' Jobs of several windows (gaps/jobs.md): the invoice list and the automatic invoice (36), the check of
-' the units' ISTAT codes (54), the About window (62) and the log pack (63), each opened the way the program opens it.
+' Several windows: the invoice list and the automatic invoice, the check of
+' the units' ISTAT codes, the About window and the log pack, each opened the way the program opens it.
 Imports LorreNor
 
 <TestFixture>
