@@ -370,7 +370,7 @@ Partial Friend Class MenuPrincipale
     End Sub
 
     ''' <summary>
-    ''' Opens the invoice management window (job 36).
+    ''' Opens the invoice management window.
     ''' </summary>
     Private Sub ApriGestioneFatture()
         mustOpenGestioneFatture = False
