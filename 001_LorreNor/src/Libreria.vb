@@ -3,14 +3,14 @@ Option Explicit On
 
 ''' <summary>
 ''' General-purpose routines and the global settings read from the configuration file at
-''' start-up (MenuPrincipale.4.vb). The *Nullo functions turn a DAO field, or a plain value, into
+''' start-up (MenuPrincipale.Avvio.vb). The *Nullo functions turn a DAO field, or a plain value, into
 ''' a usable value when it is Null; the *_Utilizzat* functions refuse deleting an archive entry
 ''' that other tables still reference; the MUD checks run before the MUD archives are built.
 ''' </summary>
 Module Libreria
 
     '------------------------------------------------------------------
-    '   VARIABILI GLOBALI (lette da Ambiente2000.ini in MenuPrincipale.4)
+    '   VARIABILI GLOBALI (lette da Ambiente2000.ini in MenuPrincipale.Avvio)
     '------------------------------------------------------------------
     Public g_StampanteP As String = ""      'stampante per i report del programma
     Public g_StampanteF As String = ""      'stampante per i formulari

@@ -1,4 +1,4 @@
-' The plug-in context of the main window (MenuPrincipale.11.vb): a plug-in that is not one of the
+' The plug-in context of the main window (MenuPrincipale.PluginContext.vb): a plug-in that is not one of the
 ' editions, put in <exe>/Plugins, is loaded by the program at its start and works through the context.
 ' The plug-in is PluginDiProva below: this test assembly copied into the Plugins folder.
 Imports System.Windows.Forms
