@@ -534,7 +534,7 @@ INSERT INTO SEMAFORO (CHIAVE, DATA_TRANSAZIONE) VALUES ('LOCK', NULL);
 
 INSERT INTO NAZIONI (NazDesc) VALUES ('ITALIA');
 
--- 101-106 follow the categories of the carriers' register (Aziende.2.vb); 201-203 come from
+-- 101-106 follow the categories of the carriers' register (Aziende.CercaComuneEAlbo.vb); 201-203 come from
 -- upgrade 2.7.1.2.
 INSERT INTO TIPOLOGIE_RIFIUTI (Tipologia, Descrizione, Pericoloso) VALUES
   (101, 'Urbani e assimilati', 0),
