@@ -171,8 +171,7 @@ Public Class BolleExporter
                             " INNER JOIN (UNITA_LOCALI AS U INNER JOIN AZIENDE AS A ON U.AZIENDA = A.AZIENDA) " & joinSelection & _
                             " {0} ORDER BY [REG].[NUMERO_REGISTRO]"
         sql = String.Format(sql, filter)
-        Dim dt As DataTable = VariabiliCostanti.FunzioniDatabase.ExecuteDataTable(sql)
-        Return dt
+        Return VariabiliCostanti.FunzioniDatabase.ExecuteDataTable(sql)
     End Function
 
     Private Function GetExcludedData(ByVal filter As String, ByVal idUL As Integer) As DataTable
@@ -211,8 +210,7 @@ Public Class BolleExporter
                             " INNER JOIN (UNITA_LOCALI AS U INNER JOIN AZIENDE AS A ON U.AZIENDA = A.AZIENDA) " & joinSelection & _
                             " {0} ORDER BY [REG].[NUMERO_REGISTRO]"
         sql = String.Format(sql, filter)
-        Dim dt As DataTable = VariabiliCostanti.FunzioniDatabase.ExecuteDataTable(sql)
-        Return dt
+        Return VariabiliCostanti.FunzioniDatabase.ExecuteDataTable(sql)
     End Function
 
 #End Region

@@ -121,8 +121,7 @@ Friend Class EOWHelper
                                             " SET E.Quantita=E.Quantita+({0}) " &
                                             " WHERE M.Cod_Materiale=""{1}"" AND M.IdRifiuto={2} AND E.Anno={3} ",
                                             dbHelper.DecimalToDbNumberString(quantitaKg), Replace(codMateriale, """", """"""), idRifiuto, Libreria.GetAnnoCompetenza())
-        Dim r As Boolean = FunzioniDatabase.EseguiQueryNoRs(query)
-        Return r
+        Return FunzioniDatabase.EseguiQueryNoRs(query)
     End Function
 
 #End Region
@@ -143,8 +142,7 @@ Friend Class EOWHelper
                                   " WHERE E.ID_Materiale={1} AND E.Anno={2} ", dbHelper.DecimalToDbNumberString(quantitaKg), idMateriale, Libreria.GetAnnoCompetenza())
         End If
 
-        Dim r As Boolean = FunzioniDatabase.EseguiQueryNoRs(query)
-        Return r
+        Return FunzioniDatabase.EseguiQueryNoRs(query)
     End Function
 
     Friend Shared Function GetGiacenzaMateriale(codMateriale As String) As Decimal
@@ -162,8 +160,7 @@ Friend Class EOWHelper
             Throw New ArgumentException("End Of Waste: impossibile ottenere Codice Materiale in base a ID Rifiuto." & vbCrLf &
                                         "Verificare le anagrafiche dei materiali.")
         End If
-        Dim giacenza As Decimal = GetGiacenzaMateriale(CStr(idMateriale))
-        Return giacenza
+        Return GetGiacenzaMateriale(CStr(idMateriale))
     End Function
 
     Friend Shared Function GetMateriali() As Recordset

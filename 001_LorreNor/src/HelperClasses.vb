@@ -245,8 +245,7 @@ Friend Class ClassiPericoloHelper
         For Each singleChecked In CType(checkedItemsList, System.Collections.IEnumerable)
             sb.AppendFormat("{0}{1}", singleChecked, ",")
         Next
-        Dim retSer = sb.ToString.TrimEnd(","c)
-        Return retSer
+        Return sb.ToString.TrimEnd(","c)
     End Function
 
     ''' <summary>

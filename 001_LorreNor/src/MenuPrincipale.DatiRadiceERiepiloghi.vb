@@ -90,7 +90,7 @@ Partial Friend Class MenuPrincipale
         If (Elenco.Items.Count = 1) Then
             BarraStato_Panel1.Text = "1  Oggetto disponibile"
         Else
-            BarraStato_Panel1.Text = CStr(Support.Format(Elenco.Items.Count, "#,##0")) & "  Oggetti disponibili"
+            BarraStato_Panel1.Text = Support.Format(Elenco.Items.Count, "#,##0") & "  Oggetti disponibili"
         End If
 
     End Sub
@@ -150,7 +150,7 @@ Partial Friend Class MenuPrincipale
         If (Elenco.Items.Count = 1) Then
             BarraStato_Panel1.Text = "1  Oggetto disponibile"
         Else
-            BarraStato_Panel1.Text = CStr(Support.Format(Elenco.Items.Count, "#,##0")) & "  Oggetti disponibili"
+            BarraStato_Panel1.Text = Support.Format(Elenco.Items.Count, "#,##0") & "  Oggetti disponibili"
         End If
 
     End Sub
@@ -221,7 +221,7 @@ Partial Friend Class MenuPrincipale
         If (Elenco.Items.Count = 1) Then
             BarraStato_Panel1.Text = "1  Oggetto disponibile"
         Else
-            BarraStato_Panel1.Text = CStr(Support.Format(Elenco.Items.Count, "#,##0")) & "  Oggetti disponibili"
+            BarraStato_Panel1.Text = Support.Format(Elenco.Items.Count, "#,##0") & "  Oggetti disponibili"
         End If
 
     End Sub
@@ -350,7 +350,7 @@ Partial Friend Class MenuPrincipale
         If (Elenco.Items.Count = 1) Then
             BarraStato_Panel1.Text = "1  Oggetto disponibile"
         Else
-            BarraStato_Panel1.Text = CStr(Support.Format(Elenco.Items.Count, "#,##0")) & "  Oggetti disponibili"
+            BarraStato_Panel1.Text = Support.Format(Elenco.Items.Count, "#,##0") & "  Oggetti disponibili"
         End If
     End Sub
 
@@ -465,7 +465,7 @@ Partial Friend Class MenuPrincipale
         If (Elenco.Items.Count = 1) Then
             BarraStato_Panel1.Text = "1  Materiale in archivio"
         Else
-            BarraStato_Panel1.Text = CStr(Support.Format(Elenco.Items.Count, "#,##0")) & "  Materiali in archivio"
+            BarraStato_Panel1.Text = Support.Format(Elenco.Items.Count, "#,##0") & "  Materiali in archivio"
         End If
 
 

@@ -17,8 +17,7 @@ Friend Class Registro
         Dim numMovimento As Long
         Long.TryParse(idMovimento, numMovimento)
         Dim strSQL As String = String.Format("SELECT NUMERO_REGISTRO FROM REGISTRI WHERE ANNO={0} AND NUMERO_MOVIMENTO={1}", GetAnnoCompetenza, numMovimento)
-        Dim tmp As String = VariabiliCostanti.FunzioniDatabase.ExecuteScalar(strSQL)
-        Return tmp
+        Return VariabiliCostanti.FunzioniDatabase.ExecuteScalar(strSQL)
     End Function
 
     ''' <summary>
@@ -30,8 +29,7 @@ Friend Class Registro
         Dim numRegistro As Long
         Long.TryParse(idRegistro, numRegistro)
         Dim strSQL As String = String.Format("SELECT NUMERO_MOVIMENTO FROM REGISTRI WHERE ANNO={0} AND NUMERO_REGISTRO={1}", GetAnnoCompetenza, numRegistro)
-        Dim tmp As String = VariabiliCostanti.FunzioniDatabase.ExecuteScalar(strSQL)
-        Return tmp
+        Return VariabiliCostanti.FunzioniDatabase.ExecuteScalar(strSQL)
     End Function
 
 #End Region

@@ -49,8 +49,7 @@ Public Class ScadenziarioRegistro
                           "   AND R.NUMERO_REGISTRO Is Null " & _
                           "   AND DateDiff(""d"", T.[Data_Movimento], Now()) >= 10;", Libreria.GetAnnoCompetenza)
 
-        Dim ds As DataTable = VariabiliCostanti.FunzioniDatabase.ExecuteDataTable(q)
-        Return ds
+        Return VariabiliCostanti.FunzioniDatabase.ExecuteDataTable(q)
     End Function
 
 

@@ -45,8 +45,7 @@ Public Class VerificaAutorizzazioni
                            " AND A.IsScaduta<>-1 " & _
                            " ORDER BY [Scadenza] DESC;", prevalence)
 
-        Dim ds As DataTable = VariabiliCostanti.FunzioniDatabase.ExecuteDataTable(q)
-        Return ds
+        Return VariabiliCostanti.FunzioniDatabase.ExecuteDataTable(q)
     End Function
 
 

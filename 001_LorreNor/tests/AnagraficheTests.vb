@@ -20,7 +20,7 @@ Public Class AnagraficheTests
     End Sub
 
     Private Shared Function Valore(sql As String) As String
-        Return CStr(VariabiliCostanti.FunzioniDatabase.ExecuteScalar(sql))
+        Return VariabiliCostanti.FunzioniDatabase.ExecuteScalar(sql)
     End Function
 
     ''' <summary>The company of Archivio opened in Aziende, as a row of the main list opens it.</summary>
