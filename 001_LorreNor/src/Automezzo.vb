@@ -38,7 +38,7 @@ Friend Class Automezzo
 
             Beep()
 
-            MsgBox("La targa dell'automezzo è un dato obbligatorio e deve essere indicata !", 16, "Controllo Targa")
+            MsgBox("La targa dell'automezzo è un dato obbligatorio e deve essere indicata !", MsgBoxStyle.Critical, "Controllo Targa")
 
             ControllaDati = False
 
@@ -46,7 +46,7 @@ Friend Class Automezzo
 
             Beep()
 
-            MsgBox("Il tipo di automezzo è un dato obbligatorio e deve essere indicato !", 16, "Controllo Tipo Automezzo")
+            MsgBox("Il tipo di automezzo è un dato obbligatorio e deve essere indicato !", MsgBoxStyle.Critical, "Controllo Tipo Automezzo")
 
             ControllaDati = False
 
@@ -54,7 +54,7 @@ Friend Class Automezzo
 
             Beep()
 
-            MsgBox("Il numero di autorizzazione è un dato obbligatorio e deve essere indicato !", 16, "Controllo Numero Autorizzazione")
+            MsgBox("Il numero di autorizzazione è un dato obbligatorio e deve essere indicato !", MsgBoxStyle.Critical, "Controllo Numero Autorizzazione")
 
             ControllaDati = False
 

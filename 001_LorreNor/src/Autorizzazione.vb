@@ -81,25 +81,25 @@ Friend Class Autorizzazione
         If Trim(m_NumeroAutorizzazione) = "" Then
 
             Beep()
-            MsgBox("Il numero dell'autorizzazione è un dato obbligatorio e deve essere indicato !", 16, "Controllo Numero Autorizzazione")
+            MsgBox("Il numero dell'autorizzazione è un dato obbligatorio e deve essere indicato !", MsgBoxStyle.Critical, "Controllo Numero Autorizzazione")
             ControllaDati = False
 
         ElseIf m_TipoRifiuto = 0 Then
 
             Beep()
-            MsgBox("Il tipo di rifiuto autorizzato è un dato obbligatorio e deve essere indicato !", 16, "Controllo Tipo Rifiuto")
+            MsgBox("Il tipo di rifiuto autorizzato è un dato obbligatorio e deve essere indicato !", MsgBoxStyle.Critical, "Controllo Tipo Rifiuto")
             ControllaDati = False
 
         ElseIf Trim(m_Regione) = "" Then
 
             Beep()
-            MsgBox("La regione è un dato obbligatorio e deve essere indicata !", 16, "Controllo Regione")
+            MsgBox("La regione è un dato obbligatorio e deve essere indicata !", MsgBoxStyle.Critical, "Controllo Regione")
             ControllaDati = False
 
         ElseIf IsDate(m_InizioValidità) AndAlso IsDate(m_Scadenza) AndAlso CDate(m_Scadenza) < CDate(m_InizioValidità) Then
 
             Beep()
-            MsgBox("La scadenza non può precedere l'inizio della validità !", 16, "Controllo Scadenza")
+            MsgBox("La scadenza non può precedere l'inizio della validità !", MsgBoxStyle.Critical, "Controllo Scadenza")
             ControllaDati = False
 
         Else

@@ -132,7 +132,7 @@ Friend Class FrameDatabase
         StrSQL = StrSQL & "ORDER BY MAGAZZINO_T.ID_Unita_Locale, MAGAZZINO_T.Id_Rifiuto, MATERIALI.Tipo_Materiale "
 
         ' 4 is DAO's dbOpenSnapshot, the same recordset type as the first query.
-        RsQt = VariabiliCostanti.FunzioniDatabase.EseguiQuery(StrSQL, 4)
+        RsQt = VariabiliCostanti.FunzioniDatabase.EseguiQuery(StrSQL, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         While Not RsQt.EOF
             RsLavoro.Seek("=", RsQt.Fields("ID_Unita_Locale"), RsQt.Fields("Id_Rifiuto"))
             If Not (RsLavoro.NoMatch) Then
@@ -976,7 +976,7 @@ GestisciErrore:
 
             If UCase(Left(ComandoSQL, 6)) <> "DELETE" Then
                 If (TipoRecordset = 0) Then
-                    Rs = Db.OpenRecordset(ComandoSQL, 8)
+                    Rs = Db.OpenRecordset(ComandoSQL, DAO.RecordsetTypeEnum.dbOpenForwardOnly)
                 Else
                     Rs = Db.OpenRecordset(ComandoSQL, TipoRecordset)
 
@@ -1210,7 +1210,7 @@ GestisciErrore:
                 ComandoSQL = "SELECT * FROM WRK_QUANTITA WHERE UNITA_LOCALE = " & UL & " AND RIFIUTO = " & RIF
                 ' 2 is DAO's dbOpenDynaset, the type needed for AddNew and Edit on a query
                 ' result.
-                RsLavoro = VariabiliCostanti.FunzioniDatabase.EseguiQuery(ComandoSQL, 2)
+                RsLavoro = VariabiliCostanti.FunzioniDatabase.EseguiQuery(ComandoSQL, DAO.RecordsetTypeEnum.dbOpenDynaset)
 
                 If RsLavoro.EOF = True Then
                     RsLavoro.AddNew()
@@ -1269,7 +1269,7 @@ LocalError:
 
             Case Is = 2
                 ComandoSQL = "SELECT * FROM WRK_QUANTITA  WHERE UNITA_LOCALE = " & UL & " AND RIFIUTO = " & RIF
-                RsLavoro = VariabiliCostanti.FunzioniDatabase.EseguiQuery(ComandoSQL, 2)
+                RsLavoro = VariabiliCostanti.FunzioniDatabase.EseguiQuery(ComandoSQL, DAO.RecordsetTypeEnum.dbOpenDynaset)
 
                 If RsLavoro.EOF = True Then
                     RsLavoro.AddNew()

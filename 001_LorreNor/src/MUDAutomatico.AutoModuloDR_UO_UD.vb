@@ -15,7 +15,7 @@ Partial Module MUDAutomatico
         Dim StoCodePg As String, StoCeeCode As String
         Dim Classif As Integer
 
-        RsMudAnaliticoRif = VariabiliCostanti.FunzioniDBMud.EseguiQuery("MudAnaliticoRif", 2)
+        RsMudAnaliticoRif = VariabiliCostanti.FunzioniDBMud.EseguiQuery("MudAnaliticoRif", DAO.RecordsetTypeEnum.dbOpenDynaset)
 
         Dim StrSelect As String
         StrSelect = "SELECT TESTATA_MOVIMENTI.Destinatario, SUM(RIGHE_MOVIMENTI.PESO_VERIFICA_DESTINO) AS Qta, RIFIUTI.UNITA_MISURA, RIGHE_MOVIMENTI.STATO_FISICO, RIGHE_MOVIMENTI.BAS_CODE, RIGHE_MOVIMENTI.CEE_CODE "
@@ -41,7 +41,7 @@ Partial Module MUDAutomatico
         StrSelect += "ORDER BY TESTATA_MOVIMENTI.Destinatario"
 
         'Apro la query per l'elenco dei dettagli del rifiuto che mi servono
-        RsRowsetDett = VariabiliCostanti.FunzioniDatabase.EseguiQuery(StrSelect, 4)
+        RsRowsetDett = VariabiliCostanti.FunzioniDatabase.EseguiQuery(StrSelect, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         ' Seed the current group from the first row. On an empty result nothing is written.
         If RsRowsetDett.EOF = False Then
             UnitaLocaleAttuale = RsRowsetDett.Fields("Destinatario").Value
@@ -153,7 +153,7 @@ Partial Module MUDAutomatico
         Dim UnitaLocaleLetta As Integer
         Dim Qta As Decimal
 
-        RsMudAnaliticoRif = VariabiliCostanti.FunzioniDBMud.EseguiQuery("MudAnaliticoRif", 2)
+        RsMudAnaliticoRif = VariabiliCostanti.FunzioniDBMud.EseguiQuery("MudAnaliticoRif", DAO.RecordsetTypeEnum.dbOpenDynaset)
 
         Dim StrSelect As String
         StrSelect = "SELECT DISTINCTROW TESTATA_MOVIMENTI.Detentore, SUM(RIGHE_MOVIMENTI.PESO_VERIFICA_DESTINO) AS Qta, RIFIUTI.UNITA_MISURA, RIGHE_MOVIMENTI.STATO_FISICO "
@@ -168,7 +168,7 @@ Partial Module MUDAutomatico
         StrSelect += "ORDER BY TESTATA_MOVIMENTI.Detentore"
 
         'Apro la query per l'elenco dei dettagli del rifiuto che mi servono
-        RsRowsetDett = VariabiliCostanti.FunzioniDatabase.EseguiQuery(StrSelect, 4)
+        RsRowsetDett = VariabiliCostanti.FunzioniDatabase.EseguiQuery(StrSelect, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If RsRowsetDett.EOF = False Then UnitaLocaleAttuale = RsRowsetDett.Fields("Detentore").Value
         'Scorro
         Do While RsRowsetDett.EOF = False
@@ -227,7 +227,7 @@ Partial Module MUDAutomatico
         Dim UnitaLocaleLetta As Integer
         Dim Qta As Decimal
 
-        RsMudAnaliticoRif = VariabiliCostanti.FunzioniDBMud.EseguiQuery("MudAnaliticoRif", 2)
+        RsMudAnaliticoRif = VariabiliCostanti.FunzioniDBMud.EseguiQuery("MudAnaliticoRif", DAO.RecordsetTypeEnum.dbOpenDynaset)
 
         Dim StrSelect As String
         StrSelect = "SELECT DISTINCTROW TESTATA_MOVIMENTI.Destinatario, SUM(RIGHE_MOVIMENTI.PESO_VERIFICA_DESTINO) AS Qta, RIFIUTI.UNITA_MISURA, RIGHE_MOVIMENTI.STATO_FISICO "
@@ -242,7 +242,7 @@ Partial Module MUDAutomatico
         StrSelect += "ORDER BY TESTATA_MOVIMENTI.Destinatario"
 
         'Apro la query per l'elenco dei dettagli del rifiuto che mi servono
-        RsRowsetDett = VariabiliCostanti.FunzioniDatabase.EseguiQuery(StrSelect, 4)
+        RsRowsetDett = VariabiliCostanti.FunzioniDatabase.EseguiQuery(StrSelect, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If RsRowsetDett.EOF = False Then UnitaLocaleAttuale = RsRowsetDett.Fields("Destinatario").Value
         'Scorro
         Do While RsRowsetDett.EOF = False

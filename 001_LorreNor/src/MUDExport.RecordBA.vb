@@ -153,7 +153,7 @@ Partial Module MUDExport
             ' TE to NumeroRT_1, RT to nAnalitici. A kind with no rows leaves its counter at 0.
             sql = "SELECT scheda, count(Scheda) as tot from MUDAnaliticoRIF WHERE CodiceSchedaRif=" & idSchedaRif & " GROUP BY Scheda"
 
-            D = FunzioniDBMud.EseguiQuery(sql, 4)
+            D = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
             While (D.EOF = False)
                 Select Case D("Scheda").Value
@@ -174,7 +174,7 @@ Partial Module MUDExport
 
             sql = "SELECT * FROM MUDSchedaRif WHERE CodiceschedaRif=" & idSchedaRif
 
-            D = FunzioniDBMud.EseguiQuery(sql, 4)
+            D = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
             ' When the sheet is missing here, nothing more is appended and the record is never
             ' printed.
             If D.EOF Then
@@ -279,7 +279,7 @@ Partial Module MUDExport
                 Dim boolUL As Boolean
                 SQLUL = "SELECT Riferimento, Tipo_Attivita  FROM UNITA_LOCALI " & _
                " WHERE Riferimento = " & CodiceUL & " AND Tipo_Attivita = 0 "
-                RSUL1 = FunzioniDatabase.EseguiQuery(SQLUL, 4)
+                RSUL1 = FunzioniDatabase.EseguiQuery(SQLUL, DAO.RecordsetTypeEnum.dbOpenSnapshot)
                 If RSUL1.EOF = False Then
                     boolUL = True
                 Else
@@ -345,7 +345,7 @@ Partial Module MUDExport
                 ' Recovery stock is the MG sum for R* destinations other than R13. Only when that
                 ' is not positive is the R13 sum used, so the two are never added. For example, R1
                 ' = 5 and R13 = 3 writes 5, while R13 = 3 alone writes 3.
-                R3 = FunzioniDBMud.EseguiQuery(sql, 4)
+                R3 = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
                 If R3.EOF = False Then
                     Qta3 = FunzioniArchivi.null2Decimal(R3.Fields("Qta"))
@@ -358,7 +358,7 @@ Partial Module MUDExport
                     " AND SCHEDA='MG' " & _
                     " AND DESTINO = 'R13'"
 
-                R3 = FunzioniDBMud.EseguiQuery(sql, 4)
+                R3 = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
                 If R3.EOF = False Then
                     QtaUscita = FunzioniArchivi.null2Decimal(R3.Fields("Qta"))
@@ -388,7 +388,7 @@ Partial Module MUDExport
 
                 ' Storage stock follows the same rule with D* destinations, falling back to D15
                 ' only when the other D codes sum to zero or less.
-                R3 = FunzioniDBMud.EseguiQuery(sql, 4)
+                R3 = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
                 If R3.EOF = False Then
                     Qta2Num = FunzioniArchivi.null2Decimal(R3.Fields("Qta"))
@@ -401,7 +401,7 @@ Partial Module MUDExport
                    " AND SCHEDA='MG' " & _
                    " AND DESTINO = 'D15'"
 
-                R3 = FunzioniDBMud.EseguiQuery(sql, 4)
+                R3 = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
                 If R3.EOF = False Then
                     Qta3Num = FunzioniArchivi.null2Decimal(R3.Fields("Qta"))
@@ -446,7 +446,7 @@ Partial Module MUDExport
 
                 sql = sql & " AND (SCHEDA='RT')"
 
-                D = FunzioniDBMud.EseguiQuery(sql, 4)
+                D = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
 
                 While (D.EOF = False)
@@ -466,7 +466,7 @@ Partial Module MUDExport
 
                 sql = sql & " AND (SCHEDA='TE')"
 
-                D = FunzioniDBMud.EseguiQuery(sql, 4)
+                D = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
                 While (D.EOF = False)
                     ret = RecordBB(FormName, CInt(D("CodiceMudAnal").Value), nRecordSubriga, UM, lblMessaggio)
@@ -485,7 +485,7 @@ Partial Module MUDExport
 
                 sql = sql & " AND (SCHEDA='DR')"
 
-                D = FunzioniDBMud.EseguiQuery(sql, 4)
+                D = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
 
                 While (D.EOF = False)
@@ -505,7 +505,7 @@ Partial Module MUDExport
                 sql = "SELECT * FROM MUDAnaliticoRif WHERE CodiceSchedaRif=" & idSchedaRif
 
                 sql = sql & " AND (SCHEDA='RE')"
-                D = FunzioniDBMud.EseguiQuery(sql, 4)
+                D = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
                 While (D.EOF = False)
                     ret = RecordBC(FormName, CInt(D("CodiceMudAnal").Value), nRecordSubriga, UM, lblMessaggio)
@@ -522,7 +522,7 @@ Partial Module MUDExport
 
                 sql = sql & " AND (SCHEDA='MG' or (scheda='ma'))"
 
-                D = FunzioniDBMud.EseguiQuery(sql, 4)
+                D = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
                 VarStringa = ""
 
@@ -546,7 +546,7 @@ Partial Module MUDExport
 
                 ' The rows are read again so that all BD records come before all BE records in the
                 ' file.
-                D = FunzioniDBMud.EseguiQuery(sql, 4)
+                D = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
                 VarStringa = ""
 
                 While (D.EOF = False)

@@ -91,7 +91,7 @@ Partial Module MUDExport
         ' below count exactly those rows (IsImpianto true, code in the list).
         sql = sql & " AND ( MUDSchedaRif.CodiceEuropeoRifiuto NOT IN " & elencoCerImballaggi & " OR IsImpianto=false )"
         sql = sql & " AND ( MUDSchedaRif.CodiceEuropeoRifiuto NOT IN " & elencoCerRAEE & " OR IsImpianto=false )"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             TotBA = rec.Fields("tot").Value
         End If
@@ -106,7 +106,7 @@ Partial Module MUDExport
         ' The GROUP BY yields one row per sheet, so RecordCount is the number of distinct sheets
         ' with MG/MA rows, not the number of rows.
         sql = sql & " WHERE ((" & talboi & ") AND MUDAnaliticoRif.Scheda in('mg','ma')) group by MUDAnaliticoRif.Codiceschedarif"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             ' A DAO recordset only reports its full RecordCount after moving to the last row.
             ' Without MoveLast the count could stop at 1.
@@ -124,7 +124,7 @@ Partial Module MUDExport
         sql = "SELECT DISTINCTROW Count(MUDAnaliticoRif.CodiceMudAnal) AS tot"
         sql = sql & " FROM (MUDRiassuntivo INNER JOIN MUDSchedaRif ON MUDRiassuntivo.CodiceMud = MUDSchedaRif.CodiceMud) INNER JOIN MUDAnaliticoRif ON MUDSchedaRif.CodiceSchedaRif = MUDAnaliticoRif.CodiceSchedaRif"
         sql = sql & " WHERE ((" & talboi & ") AND (MUDAnaliticoRif.Scheda='rt' Or MUDAnaliticoRif.Scheda='dr' Or MUDAnaliticoRif.Scheda='te'));"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             TotBB = rec.Fields("tot").Value
         End If
@@ -135,7 +135,7 @@ Partial Module MUDExport
         sql = "SELECT DISTINCTROW Count(MUDAnaliticoRif.CodiceMudAnal) AS tot"
         sql = sql & " FROM (MUDRiassuntivo INNER JOIN MUDSchedaRif ON MUDRiassuntivo.CodiceMud = MUDSchedaRif.CodiceMud) INNER JOIN MUDAnaliticoRif ON MUDSchedaRif.CodiceSchedaRif = MUDAnaliticoRif.CodiceSchedaRif"
         sql = sql & " WHERE ((" & talboi & ") AND (MUDAnaliticoRif.Scheda='uo' Or MUDAnaliticoRif.Scheda='ud'));"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             TotDB = rec.Fields("tot").Value
         End If
@@ -146,7 +146,7 @@ Partial Module MUDExport
         sql = "SELECT DISTINCTROW Count(MUDAnaliticoRif.CodiceMudAnal) AS tot"
         sql = sql & " FROM (MUDRiassuntivo INNER JOIN MUDSchedaRif ON MUDRiassuntivo.CodiceMud = MUDSchedaRif.CodiceMud) INNER JOIN MUDAnaliticoRif ON MUDSchedaRif.CodiceSchedaRif = MUDAnaliticoRif.CodiceSchedaRif"
         sql = sql & " WHERE ((" & talboi & ") AND (MUDAnaliticoRif.Scheda='re'));"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             TotBC = rec.Fields("tot").Value
         End If
@@ -157,7 +157,7 @@ Partial Module MUDExport
         sql = "SELECT DISTINCTROW Count(MUDRsuComune.CodiceRSUComune) AS tot"
         sql = sql & " FROM MUDRiassuntivo INNER JOIN MUDRsuComune ON MUDRiassuntivo.CodiceMud = MUDRsuComune.CodiceMud"
         sql = sql & " WHERE " & talboi
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             TotCA = rec.Fields("tot").Value
         End If
@@ -168,7 +168,7 @@ Partial Module MUDExport
         sql = "SELECT DISTINCTROW Count(MUDSchedaRSUComune.CodiceSchedeRSUComune) AS tot"
         sql = sql & " FROM (MUDRiassuntivo INNER JOIN MUDRsuComune ON MUDRiassuntivo.CodiceMud = MUDRsuComune.CodiceMud) INNER JOIN MUDSchedaRSUComune ON MUDRsuComune.CodiceRSUComune = MUDSchedaRSUComune.CodiceRSUComune"
         sql = sql & " WHERE ((" & talboi & ") AND (MUDSchedaRSUComune.Scheda='CNS'));"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             TotCB = rec.Fields("tot").Value
         End If
@@ -180,7 +180,7 @@ Partial Module MUDExport
         sql = "SELECT DISTINCTROW Count(MUDSchedaRSUComune.CodiceSchedeRSUComune) AS tot"
         sql = sql & " FROM (MUDRiassuntivo INNER JOIN MUDRsuComune ON MUDRiassuntivo.CodiceMud = MUDRsuComune.CodiceMud) INNER JOIN MUDSchedaRSUComune ON MUDRsuComune.CodiceRSUComune = MUDSchedaRSUComune.CodiceRSUComune"
         sql = sql & " WHERE ((" & talboi & ") AND (MUDSchedaRSUComune.Scheda='TTU' Or MUDSchedaRSUComune.Scheda='TD' Or MUDSchedaRSUComune.Scheda='TEU'));"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             TotCC = rec.Fields("tot").Value
         End If
@@ -191,7 +191,7 @@ Partial Module MUDExport
         sql = "SELECT DISTINCTROW count(MUDSchedaRif.CodiceSchedaRif) as tot"
         sql = sql & " FROM MUDRiassuntivo INNER JOIN MUDSchedaRif ON MUDRiassuntivo.CodiceMud = MUDSchedaRif.CodiceMud"
         sql = sql & " WHERE (" & talboi & ") and intermediario=true "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             TotDA = rec.Fields("tot").Value
         End If
@@ -200,7 +200,7 @@ Partial Module MUDExport
 
         'CONTA 1 record EA per ogni sottoscheda 'M1' e 'M2' per imballaggi, in tutte le unita' locali selezionate
         sql = "SELECT count(*) as tot from imballaggi WHERE (" & wh & ") and tiposcheda in('M1','M2')"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         ' COUNT(*) without GROUP BY always returns exactly one row, so no EOF check is needed
         ' here.
         TotEA = rec.Fields("Tot").Value
@@ -209,7 +209,7 @@ Partial Module MUDExport
 
         'CONTA 1 record FA per ogni sottoscheda 'RI' e 'TI' per imballaggi, in tutte le unita' locali selezionate
         sql = "SELECT count(*) as tot from imballaggi WHERE (" & wh & ") and tiposcheda in('RI','TI')"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         TotFA = rec.Fields("Tot").Value
         rec.Close()
         rec = Nothing
@@ -240,7 +240,7 @@ Partial Module MUDExport
             "  OR RifiutoDR <> 0 or RifiutoSmaltito <>0) " & _
             " AND MUDSchedaRif.CodiceEuropeoRifiuto IN " & elencoCerImballaggi & _
             " ) AS T "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         TotIA = rec.Fields("Tot").Value
         rec.Close()
         TotIB = 0
@@ -255,7 +255,7 @@ Partial Module MUDExport
             "  ) " & _
             " AND MUDSchedaRif.CodiceEuropeoRifiuto IN " & elencoCerImballaggi & " AND MUDSchedaRif.CodiceEuropeoRifiuto <> ""150104"" " & _
             " ) AS T "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         TotIB = rec.Fields("Tot").Value
         rec.Close()
         sql = "SELECT count(*) AS Tot FROM " & _
@@ -268,7 +268,7 @@ Partial Module MUDExport
     " AND MUDSchedaRif.CodiceEuropeoRifiuto = ""150104"" " & _
     " ) AS T "
 
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         ' Code 150104 produces two IB records per distinct unit/code pair. The first IB query
         ' leaves it out with <> "150104" so it is not counted a third time.
         TotIB += (rec.Fields("Tot").Value * 2)
@@ -285,7 +285,7 @@ Partial Module MUDExport
     "  ) " & _
     " AND MUDSchedaRif.CodiceEuropeoRifiuto IN " & elencoCerImballaggi & _
     " ) AS T "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         ' Received quantities are counted apart from produced ones, so a pair with both adds two
         ' IB records. The 150104 query has no quantity filter, so a 150104 pair with received
         ' quantities also counts again here.
@@ -300,7 +300,7 @@ Partial Module MUDExport
                  " INNER JOIN MUDAnaliticoRif" & _
                  " ON MUDSchedaRif.CodiceSchedaRif = MUDAnaliticoRif.CodiceSchedaRif" & _
                 " WHERE ((" & talboi & ") AND MUDAnaliticoRif.Scheda in('RT-IMB', 'TE-IMB')) "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             rec.MoveLast()
             TotIC = rec.RecordCount
@@ -320,7 +320,7 @@ Partial Module MUDExport
                  " INNER JOIN MUDAnaliticoRif" & _
                  " ON MUDSchedaRif.CodiceSchedaRif = MUDAnaliticoRif.CodiceSchedaRif" & _
                 " WHERE ((" & talboi & ") AND MUDAnaliticoRif.Scheda in('DR-IMB')) "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             rec.MoveLast()
             TotID = rec.RecordCount
@@ -335,7 +335,7 @@ Partial Module MUDExport
                             " INNER JOIN MUDAnaliticoRif" & _
                             " ON MUDSchedaRif.CodiceSchedaRif = MUDAnaliticoRif.CodiceSchedaRif" & _
                            " WHERE ((" & talboi & ") AND MUDAnaliticoRif.Scheda in('MG-IMB')) group by MUDAnaliticoRif.Codiceschedarif"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             rec.MoveLast()
             TotIE = rec.RecordCount
@@ -360,7 +360,7 @@ Partial Module MUDExport
                 "  OR RifiutoDR <> 0 or RifiutoSmaltito <>0) " & _
                 " AND MUDSchedaRif.CodiceEuropeoRifiuto IN " & elencoCerRAEE & _
                 " ) AS T "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         TotRA = rec.Fields("Tot").Value
         rec.Close()
         'CONTA 1 record RA, RB, RC, RD, RE, RF per schede RAEE (somma record RM, RN, RO, RP, RQ, RR)
@@ -384,7 +384,7 @@ Partial Module MUDExport
                 " ) " & _
                 " AND MUDSchedaRif.CodiceEuropeoRifiuto IN " & elencoCerRAEE & _
                 " ) AS T "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         TotRB = rec.Fields("Tot").Value
         rec.Close()
 
@@ -401,7 +401,7 @@ Partial Module MUDExport
             " AND (" & condTratt & ") " & _
             " AND MUDSchedaRif.CodiceEuropeoRifiuto IN " & elencoCerRAEE & _
             " ) AS T "
-            rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+            rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
             TotRB = TotRB + rec.Fields("Tot").Value
             rec.Close()
         End If
@@ -414,7 +414,7 @@ Partial Module MUDExport
                   " INNER JOIN MUDAnaliticoRif" & _
                   " ON MUDSchedaRif.CodiceSchedaRif = MUDAnaliticoRif.CodiceSchedaRif" & _
                  " WHERE ((" & talboi & ") AND MUDAnaliticoRif.Scheda in('RT-RAEE', 'TE-RAEE')) "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             rec.MoveLast()
             TotRC = rec.RecordCount
@@ -431,7 +431,7 @@ Partial Module MUDExport
                                 " INNER JOIN MUDAnaliticoRif" & _
                                 " ON MUDSchedaRif.CodiceSchedaRif = MUDAnaliticoRif.CodiceSchedaRif" & _
                                " WHERE ((" & talboi & ") AND MUDAnaliticoRif.Scheda in('DR-RAEE')) "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             rec.MoveLast()
             TotRD = rec.RecordCount
@@ -449,7 +449,7 @@ Partial Module MUDExport
                             " ON MUDSchedaRif.CodiceSchedaRif = MUDAnaliticoRif.CodiceSchedaRif" & _
                            " WHERE ((" & talboi & ") AND MUDAnaliticoRif.Scheda in('MG-RAEE'))" & _
                             " AND left(MUDAnaliticoRif.Destino, 1) = 'D' "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             rec.MoveLast()
             TotRE = rec.RecordCount
@@ -465,7 +465,7 @@ Partial Module MUDExport
                           " ON MUDSchedaRif.CodiceSchedaRif = MUDAnaliticoRif.CodiceSchedaRif" & _
                          " WHERE ((" & talboi & ") AND MUDAnaliticoRif.Scheda in('MG-RAEE'))" & _
                           " AND left(MUDAnaliticoRif.Destino, 1) = 'R' "
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             rec.MoveLast()
             TotRF = rec.RecordCount
@@ -519,7 +519,7 @@ Partial Module MUDExport
         sql = "SELECT DISTINCTROW count(MUDRiassuntivo.TipoVersamento) as tot"
         sql = sql & " From MUDRiassuntivo"
         sql = sql & " WHERE ((MUDRiassuntivo.TipoVersamento=0));"
-        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, 4)
+        rec = VariabiliCostanti.FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         If Not rec.EOF Then
             tipoVersamento = rec.Fields("tot").Value
         End If

@@ -84,7 +84,7 @@ Friend Class Mud_Automatico
         Dim Messaggio As String 'NON SPOSTARE IL SETTAGGIO, oeprazione di +=
 
         If Not IsNumeric(txtAnno.Text) Then
-            MsgBox("Anno di compilazione del MUD non valido!", 16)
+            MsgBox("Anno di compilazione del MUD non valido!", MsgBoxStyle.Critical)
             Exit Sub
         End If
         ' This upper bound matches the year set in the Load handler.
@@ -101,7 +101,7 @@ Friend Class Mud_Automatico
             Exit Sub
         End If
         If SavRiferimento = 0 Then
-            MsgBox("Selezionare una unità locale!", 16)
+            MsgBox("Selezionare una unità locale!", MsgBoxStyle.Critical)
             Exit Sub
         End If
         If EsistePesoDestinoaZero(SavRiferimento, txtAnno.Text) Then
@@ -112,7 +112,7 @@ Friend Class Mud_Automatico
             ' 260 is vbYesNo (4) plus vbDefaultButton2 (256), so No is the default button. A
             ' result of 6 is vbYes, which fills in the missing destination weights before
             ' generation.
-            If MsgBox(Messaggio, 260) = 6 Then
+            If MsgBox(Messaggio, MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes Then
                 Call VariabiliCostanti.FunzioniDatabase.AggiornaPesoDestino(SavRiferimento, txtAnno.text)
             End If
         End If
@@ -157,7 +157,7 @@ Friend Class Mud_Automatico
 	
 	Private Sub txtAnno_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtAnno.Leave
 		If Not IsNumeric(txtAnno.Text) Then
-			MsgBox("Inserire l'anno di dichiarazione del MUD!", 16)
+			MsgBox("Inserire l'anno di dichiarazione del MUD!", MsgBoxStyle.Critical)
 			txtAnno.Focus()
 		Else
 			' Normalises the text, so "02025" becomes "2025".

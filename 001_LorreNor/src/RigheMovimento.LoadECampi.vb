@@ -623,7 +623,7 @@ Partial Public Class RigheMovimento
         Dim Shift As Short = eventArgs.KeyData \ &H10000
 
         ' 46 is Keys.Delete. Delete unchecks recovery and clears its code.
-        If KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Delete Then
             Recupero.Checked = False
             CodiceRecupero.Enabled = False
             CodiceRecupero.SelectedIndex = -1

@@ -731,7 +731,7 @@ Friend Class StampaStatisticheExt
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim Index As Short = TipoMov.GetIndex(eventSender)
         ' 46 is the Delete key. It lets the user uncheck a radio button, which a click cannot do.
-        If KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Delete Then
             TipoMov(Index).Checked = False
         End If
     End Sub
@@ -740,7 +740,7 @@ Friend Class StampaStatisticheExt
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim Index As Short = TipoStampa.GetIndex(eventSender)
-        If KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Delete Then
             TipoStampa(Index).Checked = False
         End If
     End Sub

@@ -280,7 +280,7 @@ Partial Friend Class UnitàLocali
         ' 46 is the Delete key code. Row 0 is never deleted. For other rows, the list index is
         ' used as the position in the collection, so the rows and the collection must stay in the
         ' same order.
-        If KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Delete Then
             If ElencoAutisti.FocusedItem.Index = 0 Then
                 Beep()
             Else
@@ -316,7 +316,7 @@ Partial Friend Class UnitàLocali
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim Risposta As MsgBoxResult
 
-        If KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Delete Then
             If ElencoAutomezzi.FocusedItem.Index = 0 Then
                 Beep()
             Else
@@ -362,7 +362,7 @@ Partial Friend Class UnitàLocali
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim Risposta As MsgBoxResult
 
-        If KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Delete Then
             If ElencoAutorizzazioniSmaltimento.FocusedItem.Index = 0 Then
                 Beep()
             Else
@@ -398,7 +398,7 @@ Partial Friend Class UnitàLocali
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim Risposta As MsgBoxResult
 
-        If KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Delete Then
             If ElencoAutorizzazioniStoccaggio.FocusedItem.Index = 0 Then
                 Beep()
             Else
@@ -436,7 +436,7 @@ Partial Friend Class UnitàLocali
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim Risposta As MsgBoxResult
 
-        If KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Delete Then
             If ElencoAutorizzazioniTrasporto.FocusedItem.Index = 0 Then
                 Beep()
             Else
@@ -471,7 +471,7 @@ Partial Friend Class UnitàLocali
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim Risposta As MsgBoxResult
 
-        If KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Delete Then
             If ElencoAutorizzazioniTrattamento.FocusedItem.Index = 0 Then
                 Beep()
             Else

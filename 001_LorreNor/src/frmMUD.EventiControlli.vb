@@ -399,7 +399,7 @@ stop_errors:
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         ' Key code 46 is Delete. Only the item at SelectedIndex is removed, even when several are
         ' selected.
-        If KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Delete Then
             If lstUL.SelectedItems.Count > 0 Then
                 lstUL.Items.RemoveAt(lstUL.SelectedIndex)
                 MessUnitàDaElaborare()

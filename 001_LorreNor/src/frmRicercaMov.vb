@@ -446,7 +446,7 @@ Friend Class frmRicercaMov
 
         ' Key codes 8 and 46 are Backspace and Delete. Either one clears the waste type, since a
         ' DropDownList cannot be emptied by typing.
-        If KeyCode = 8 Or KeyCode = 46 Then
+        If KeyCode = System.Windows.Forms.Keys.Back Or KeyCode = System.Windows.Forms.Keys.Delete Then
 
             Rifiuto.SelectedIndex = -1
 

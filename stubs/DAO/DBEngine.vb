@@ -195,11 +195,11 @@ Namespace DAO
             Dim ti As TableInfo = Jet.NamedObject(Name)
             Dim t As Integer
             If Type Is Nothing OrElse TypeOf Type Is Reflection.Missing Then
-                t = If(ti IsNot Nothing AndAlso Not ti.IsView, 1, 2)
+                t = If(ti IsNot Nothing AndAlso Not ti.IsView, RecordsetTypeEnum.dbOpenTable, RecordsetTypeEnum.dbOpenDynaset)
             Else
                 t = Conversions.ToInteger(Type)
             End If
-            If t = 1 Then
+            If t = RecordsetTypeEnum.dbOpenTable Then
                 If ti Is Nothing Then
                     If JetConnection.IsBareName(Name) Then Throw JetErrors.Make(3078, JetConnection.BareName(Name))
                     Throw JetErrors.Make(3219)
@@ -208,7 +208,7 @@ Namespace DAO
                 Dim sql As String = "SELECT * FROM " & JetConnection.Quote(ti.Name)
                 Return New Recordset(Me, t, Jet.Query(sql, Nothing, True, 0), Function(order) Jet.Query(sql & order, Nothing, True))
             End If
-            Return New Recordset(Me, t, Jet.Query(Name, Nothing, t = 2))
+            Return New Recordset(Me, t, Jet.Query(Name, Nothing, t = RecordsetTypeEnum.dbOpenDynaset))
         End Function
 
         ''' <summary>
@@ -216,10 +216,10 @@ Namespace DAO
         ''' </summary>
         Friend Function OpenParameterQuery(ByVal sql As String, ByVal Type As Object, ByVal values As Dictionary(Of String, Object)) As Recordset
             CheckOpen()
-            Dim t As Integer = 2
+            Dim t As Integer = RecordsetTypeEnum.dbOpenDynaset
             If Type IsNot Nothing AndAlso Not TypeOf Type Is Reflection.Missing Then t = Conversions.ToInteger(Type)
-            If t = 1 Then Throw JetErrors.Make(3219)
-            Return New Recordset(Me, t, Jet.Query(sql, Nothing, t = 2, -1, values))
+            If t = RecordsetTypeEnum.dbOpenTable Then Throw JetErrors.Make(3219)
+            Return New Recordset(Me, t, Jet.Query(sql, Nothing, t = RecordsetTypeEnum.dbOpenDynaset, -1, values))
         End Function
 
         ''' <summary>
@@ -230,7 +230,7 @@ Namespace DAO
             CheckOpen()
             Dim opt As Integer = 0
             If Options IsNot Nothing AndAlso Not TypeOf Options Is Reflection.Missing Then opt = Conversions.ToInteger(Options)
-            m_RecordsAffected = Jet.Execute(Query, (opt And 128) <> 0)
+            m_RecordsAffected = Jet.Execute(Query, (opt And RecordsetOptionEnum.dbFailOnError) <> 0)
         End Sub
 
         ''' <summary>

@@ -11,7 +11,7 @@ Namespace DAO
         Implements IConvertible
 
         Private m_Name As String
-        Private m_Type As Short = 10
+        Private m_Type As Short = DataTypeEnum.dbText
         Private m_Size As Integer
         Private m_AllowZeroLength As Boolean
         Private m_Required As Boolean

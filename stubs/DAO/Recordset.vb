@@ -48,7 +48,7 @@ Namespace DAO
             Me.RsType = RsType
             Me.Loader = Loader
             Cols = res.Columns
-            If res.BaseTable IsNot Nothing AndAlso (RsType = 1 OrElse RsType = 2) Then BaseTable = Db.Jet.Table(res.BaseTable)
+            If res.BaseTable IsNot Nothing AndAlso (RsType = RecordsetTypeEnum.dbOpenTable OrElse RsType = RecordsetTypeEnum.dbOpenDynaset) Then BaseTable = Db.Jet.Table(res.BaseTable)
             If Loader Is Nothing Then TakeRows(res)
             m_Fields.Rs = Me
             For k As Integer = 0 To Cols.Count - 1
@@ -282,7 +282,7 @@ Namespace DAO
             End Get
             Set(ByVal value As String)
                 CheckClosed()
-                If RsType <> 1 OrElse BaseTable Is Nothing Then Throw JetErrors.Make(3251)
+                If RsType <> RecordsetTypeEnum.dbOpenTable OrElse BaseTable Is Nothing Then Throw JetErrors.Make(3251)
                 Dim key As New List(Of KeyValuePair(Of Integer, Boolean))
                 For Each kc As KeyValuePair(Of String, Boolean) In Db.Jet.IndexColumns(BaseTable.Name, value)
                     Dim k As Integer = Cols.FindIndex(Function(c) String.Equals(c.BaseColumn, kc.Key, StringComparison.OrdinalIgnoreCase))
@@ -531,7 +531,7 @@ Namespace DAO
             EditMode = 1
         End Sub
 
-        Public Sub CancelUpdate(Optional ByVal UpdateType As Integer = 1)
+        Public Sub CancelUpdate(Optional ByVal UpdateType As Integer = UpdateTypeEnum.dbUpdateRegular)
             CheckClosed()
             If EditMode = 0 Then Throw JetErrors.Make(3020)
             EditMode = 0
@@ -553,7 +553,7 @@ Namespace DAO
             Return vals
         End Function
 
-        Public Sub Update(Optional ByVal UpdateType As Integer = 1, Optional ByVal Force As Boolean = False)
+        Public Sub Update(Optional ByVal UpdateType As Integer = UpdateTypeEnum.dbUpdateRegular, Optional ByVal Force As Boolean = False)
             CheckClosed()
             If EditMode = 0 Then Throw JetErrors.Make(3020)
             Dim names As New List(Of String)
