@@ -119,13 +119,13 @@ Namespace DAO
                 desc = String.Format(desc, If(Args, New Object() {}).Concat(New Object() {"", ""}).ToArray())
             Catch ex As FormatException
             End Try
-            Dim ex2 As New COMException(desc, &H800A0000 Or Number)
-            ex2.Source = "DAO.Database"
+            Dim failure As New COMException(desc, &H800A0000 Or Number)
+            failure.Source = "DAO.Database"
             SyncLock Last
                 Last.Clear()
                 Last.Add(New [Error](Number, desc, "DAO.Database"))
             End SyncLock
-            Return ex2
+            Return failure
         End Function
 
         ''' <summary>

@@ -465,9 +465,9 @@ Namespace DAO
         Friend Function Query(ByVal jetText As String, ByVal args As IList(Of Object), ByVal wantRowid As Boolean, Optional ByVal maxRows As Integer = -1, Optional ByVal named As Dictionary(Of String, Object) = Nothing) As JetResult
             CheckOpen()
             Dim text As String = jetText
-            Dim named0 As TableInfo = NamedObject(text)
-            If named0 IsNot Nothing Then
-                text = "SELECT * FROM " & Quote(named0.Name)
+            Dim tableOrQuery As TableInfo = NamedObject(text)
+            If tableOrQuery IsNot Nothing Then
+                text = "SELECT * FROM " & Quote(tableOrQuery.Name)
             ElseIf IsBareName(text) Then
                 Throw JetErrors.Make(3078, BareName(text))
             End If
