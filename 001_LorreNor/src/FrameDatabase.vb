@@ -131,7 +131,7 @@ Friend Class FrameDatabase
         StrSQL = StrSQL & "Having (((Materiali.Tipo_Materiale) = 'N') And ((MAGAZZINO_T.Anno) = " & Val(Anno) & ")) "
         StrSQL = StrSQL & "ORDER BY MAGAZZINO_T.ID_Unita_Locale, MAGAZZINO_T.Id_Rifiuto, MATERIALI.Tipo_Materiale "
 
-        ' 4 is DAO's dbOpenSnapshot, the same recordset type as the first query.
+        ' The same recordset type as the first query.
         RsQt = VariabiliCostanti.FunzioniDatabase.EseguiQuery(StrSQL, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         While Not RsQt.EOF
             RsLavoro.Seek("=", RsQt.Fields("ID_Unita_Locale"), RsQt.Fields("Id_Rifiuto"))
@@ -1208,8 +1208,7 @@ GestisciErrore:
                 Db.Execute(ComandoSQL, DAO.RecordsetOptionEnum.dbSeeChanges)
             Case Is = 2
                 ComandoSQL = "SELECT * FROM WRK_QUANTITA WHERE UNITA_LOCALE = " & UL & " AND RIFIUTO = " & RIF
-                ' 2 is DAO's dbOpenDynaset, the type needed for AddNew and Edit on a query
-                ' result.
+                ' The type needed for AddNew and Edit on a query result.
                 RsLavoro = VariabiliCostanti.FunzioniDatabase.EseguiQuery(ComandoSQL, DAO.RecordsetTypeEnum.dbOpenDynaset)
 
                 If RsLavoro.EOF = True Then

@@ -109,8 +109,7 @@ Friend Class Mud_Automatico
             Messaggio += "La creazione dell'archivio MUD potrebbe non essere corretta." & vbCrLf & vbCrLf
             Messaggio += "Vuoi che il programma li valorizzi in automatico con la quantità del movimento ?" & vbCrLf
             Messaggio += "Premi SI per aggiornare il peso, NO per generare il MUD senza aggiornare il peso."
-            ' 260 is vbYesNo (4) plus vbDefaultButton2 (256), so No is the default button. A
-            ' result of 6 is vbYes, which fills in the missing destination weights before
+            ' No is the default button. Yes fills in the missing destination weights before
             ' generation.
             If MsgBox(Messaggio, MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes Then
                 Call VariabiliCostanti.FunzioniDatabase.AggiornaPesoDestino(SavRiferimento, txtAnno.text)

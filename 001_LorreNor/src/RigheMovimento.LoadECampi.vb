@@ -622,7 +622,7 @@ Partial Public Class RigheMovimento
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
 
-        ' 46 is Keys.Delete. Delete unchecks recovery and clears its code.
+        ' Delete unchecks recovery and clears its code.
         If KeyCode = System.Windows.Forms.Keys.Delete Then
             Recupero.Checked = False
             CodiceRecupero.Enabled = False

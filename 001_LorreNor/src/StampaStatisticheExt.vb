@@ -730,7 +730,7 @@ Friend Class StampaStatisticheExt
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim Index As Short = TipoMov.GetIndex(eventSender)
-        ' 46 is the Delete key. It lets the user uncheck a radio button, which a click cannot do.
+        ' Delete lets the user uncheck a radio button, which a click cannot do.
         If KeyCode = System.Windows.Forms.Keys.Delete Then
             TipoMov(Index).Checked = False
         End If

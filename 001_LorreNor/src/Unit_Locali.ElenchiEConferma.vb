@@ -277,7 +277,7 @@ Partial Friend Class UnitàLocali
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim Risposta As MsgBoxResult
 
-        ' 46 is the Delete key code. Row 0 is never deleted. For other rows, the list index is
+        ' Row 0 is never deleted. For other rows, the list index is
         ' used as the position in the collection, so the rows and the collection must stay in the
         ' same order.
         If KeyCode = System.Windows.Forms.Keys.Delete Then

@@ -397,7 +397,7 @@ stop_errors:
     Private Sub lstUL_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles lstUL.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
-        ' Key code 46 is Delete. Only the item at SelectedIndex is removed, even when several are
+        ' Only the item at SelectedIndex is removed, even when several are
         ' selected.
         If KeyCode = System.Windows.Forms.Keys.Delete Then
             If lstUL.SelectedItems.Count > 0 Then

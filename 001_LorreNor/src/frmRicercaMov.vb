@@ -444,7 +444,7 @@ Friend Class frmRicercaMov
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
 
-        ' Key codes 8 and 46 are Backspace and Delete. Either one clears the waste type, since a
+        ' Backspace or Delete clears the waste type, since a
         ' DropDownList cannot be emptied by typing.
         If KeyCode = System.Windows.Forms.Keys.Back Or KeyCode = System.Windows.Forms.Keys.Delete Then
 
