@@ -40,6 +40,7 @@ Friend Class Autorizzazioni
     Private Sub Conferma_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Conferma.Click
         Dim Ris As Boolean
         Dim Aut As Autorizzazione
+        Dim Salvata As Autorizzazione
         'Controllo congruità dati in input
         On Error GoTo errore
         'Impostazione Autorizzazione
@@ -60,6 +61,10 @@ Friend Class Autorizzazioni
                 Case 4
                     Aut = AutorizzazioniSmaltimento.Item(SavPosizione)
             End Select
+            ' The fields below are checked on a new item carrying the stored waste type, and copied
+            ' onto the stored item only once they pass.
+            Salvata = Aut
+            Aut = New Autorizzazione With {.TipoRifiuto = Salvata.TipoRifiuto}
         End If
 
         Aut.NumeroAutorizzazione = NumeroAutorizzazione.Text
@@ -105,8 +110,7 @@ Friend Class Autorizzazioni
         Aut.AutorizzazioneEOW = (chkIsEoW.Checked And chkIsEoW.Enabled)
         Aut.SvolgeAttivitaGestioneRAEE = chkGestioneRAEE.Checked
 
-        ' In edit mode Aut is the item taken from the collection and is updated in place. Only new
-        ' items need to be added.
+        ' A new item is added; in edit mode the checked values are copied onto the stored item.
         If Inserimento Then
             Select Case TipoAutorizzazione
                 Case 1
@@ -118,6 +122,23 @@ Friend Class Autorizzazioni
                 Case 4
                     AutorizzazioniSmaltimento.Add(Aut)
             End Select
+        Else
+            With Salvata
+                .NumeroAutorizzazione = Aut.NumeroAutorizzazione
+                .InizioValidità = Aut.InizioValidità
+                .Scadenza = Aut.Scadenza
+                .TipoRifiuto = Aut.TipoRifiuto
+                .Regione = Aut.Regione
+                .QuantitàMassima = Aut.QuantitàMassima
+                .OperazioniRecupero = Aut.OperazioniRecupero
+                .OperazioniSmaltimento = Aut.OperazioniSmaltimento
+                .IsRinnovoAutocertificato = Aut.IsRinnovoAutocertificato
+                .TipologiaAutorizzazioneMUD = Aut.TipologiaAutorizzazioneMUD
+                .EnteRilascio = Aut.EnteRilascio
+                .IsScaduta = Aut.IsScaduta
+                .AutorizzazioneEOW = Aut.AutorizzazioneEOW
+                .SvolgeAttivitaGestioneRAEE = Aut.SvolgeAttivitaGestioneRAEE
+            End With
         End If
         Aut = Nothing
         Me.Close()

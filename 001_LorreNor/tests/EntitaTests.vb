@@ -52,6 +52,17 @@ Public Class EntitaTests
         Dim modifica As New Azienda(letta.Azienda)
         Dim u As UnitàLocale = modifica.ListaUnitàLocali(1)
         VariabiliCostanti.AutorizzazioniTrasporto = u.AutorizzazioniTrasporto
+        ' An edit that the date check refuses, then cancelled, leaves the stored item as it was.
+        VariabiliCostanti.Sistema.ScambioDati = "11"
+        Using dialoghi As New Dialoghi, f As New Autorizzazioni
+            f.Show()
+            f.NumeroAutorizzazione.Text = "MI/999"
+            f.Scadenza.Value = New Date(2020, 1, 1)
+            f.Conferma.PerformClick()
+            Assert.AreEqual(1, dialoghi.Messaggi.Count)
+            f.Annulla.PerformClick()
+        End Using
+        Assert.AreEqual("MI/123", CType(u.AutorizzazioniTrasporto(1), Autorizzazione).NumeroAutorizzazione)
         VariabiliCostanti.Sistema.ScambioDati = "11"
         Using f As New Autorizzazioni
             f.Show()
