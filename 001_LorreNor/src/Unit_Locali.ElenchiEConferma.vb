@@ -111,18 +111,23 @@ Partial Friend Class UnitàLocali
     End Sub
 
     ''' <summary>
-    ''' Builds the site from the form fields. When editing, the object is taken from
-    ''' UnitàLocaliAzienda under the key SavPosizione, so every assignment below changes the stored
-    ''' entry directly. A new object is added to the collection only after ControllaDati passes.
+    ''' Builds the site from the form fields on a new object. Only after ControllaDati passes is a
+    ''' new object added to the collection, or, when editing, its fields copied onto the entry of
+    ''' UnitàLocaliAzienda under the key SavPosizione.
     ''' </summary>
     Private Sub Conferma_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Conferma.Click
 
         Dim UnitàLocale As New UnitàLocale
+        Dim Salvata As UnitàLocale
 
         If Inserimento Then
             UnitàLocale.Riferimento = -1
         Else
-            UnitàLocale = UnitàLocaliAzienda(SavPosizione.ToString)
+            ' The values that the form may leave unset start as the stored entry's.
+            Salvata = UnitàLocaliAzienda(SavPosizione.ToString)
+            UnitàLocale.TipoAttività = Salvata.TipoAttività
+            UnitàLocale.CodiceRecupero = Salvata.CodiceRecupero
+            UnitàLocale.CodiceSmaltimento = Salvata.CodiceSmaltimento
         End If
 
         ' The checks run in index order, so if more than one box were checked the highest index
@@ -232,6 +237,48 @@ Partial Friend Class UnitàLocali
                 ' collection key.
                 UnitàLocale.Riferimento = UnitàLocaliAzienda.Count + 30000
                 UnitàLocaliAzienda.Add(UnitàLocale, CStr(UnitàLocale.Riferimento))
+            Else
+                With Salvata
+                    .TipoAttività = UnitàLocale.TipoAttività
+                    .Temporaneo = UnitàLocale.Temporaneo
+                    .Preferita = UnitàLocale.Preferita
+                    .NomeInsediamento = UnitàLocale.NomeInsediamento
+                    .Indirizzo = UnitàLocale.Indirizzo
+                    .NumeroCivico = UnitàLocale.NumeroCivico
+                    .Cap = UnitàLocale.Cap
+                    .Comune = UnitàLocale.Comune
+                    .Provincia = UnitàLocale.Provincia
+                    .IstatComune = UnitàLocale.IstatComune
+                    .Nazione = UnitàLocale.Nazione
+                    .Telefono = UnitàLocale.Telefono
+                    .Fax = UnitàLocale.Fax
+                    .AlboTrasporto = UnitàLocale.AlboTrasporto
+                    .Email = UnitàLocale.Email
+                    For Indice As Short = 1 To 12
+                        .TipoTrattamento(Indice) = UnitàLocale.TipoTrattamento(Indice)
+                    Next
+                    .CodiceRecupero = UnitàLocale.CodiceRecupero
+                    .CodiceSmaltimento = UnitàLocale.CodiceSmaltimento
+                    .CategoriaDiscarica = UnitàLocale.CategoriaDiscarica
+                    .CapacitàMassima = UnitàLocale.CapacitàMassima
+                    .Note = UnitàLocale.Note
+                    .AutorizzazioniTrasporto = AutorizzazioniTrasporto
+                    .AutorizzazioniStoccaggio = AutorizzazioniStoccaggio
+                    .AutorizzazioniTrattamento = AutorizzazioniTrattamento
+                    .AutorizzazioniSmaltimento = AutorizzazioniSmaltimento
+                    .ListaAutomezzi = AutomezziUnitàLocale
+                    .ListaAutisti = AutistiUnitàLocale
+                    .IsCessata = UnitàLocale.IsCessata
+                    .ID_TipologiaImpianto = UnitàLocale.ID_TipologiaImpianto
+                    .CapacitaAutMax = UnitàLocale.CapacitaAutMax
+                    .CapacitaAutRifPericolosi = UnitàLocale.CapacitaAutRifPericolosi
+                    .CapacitaAutRifNonPericolosi = UnitàLocale.CapacitaAutRifNonPericolosi
+                    .CodiceEsenzioneIVA = UnitàLocale.CodiceEsenzioneIVA
+                    .IdTipoProduttore = UnitàLocale.IdTipoProduttore
+                    .StampaRegistro = UnitàLocale.StampaRegistro
+                    .RemindStampaRegistro = UnitàLocale.RemindStampaRegistro
+                End With
+                UnitàLocale = Salvata
             End If
 
             ' Contact persons are not edited on this form. They are copied from currentUL when it

@@ -210,6 +210,24 @@ Public Class AnagraficheTests
     End Sub
 
     <Test>
+    Public Sub UnitaLocale_ModificaNonValidaEAnnullataLasciaIlDatoDiPrima()
+        Dim frm As Aziende = ApriAzienda()
+        Dim unita As UnitàLocali = ApriUnità(frm)
+        Dim salvata As UnitàLocale = VariabiliCostanti.UnitàLocaliAzienda(CStr(Archivio.Trasportatore))
+        Dim nome As String = salvata.NomeInsediamento
+        Using dialoghi As New Dialoghi
+            ' The address is required: the check refuses it, then the user cancels.
+            unita.NomeInsediamento.Text = "Altro nome"
+            unita.Indirizzo.Text = ""
+            unita.Conferma.PerformClick()
+            Assert.AreEqual(1, dialoghi.Messaggi.Count)
+            unita.Annulla.PerformClick()
+        End Using
+        frm.Close()
+        Assert.AreEqual(nome, salvata.NomeInsediamento)
+    End Sub
+
+    <Test>
     Public Sub PersonaDaContattare_SalvataConLUnita()
         Dim frm As Aziende = ApriAzienda()
         Dim unita As UnitàLocali = ApriUnità(frm)
