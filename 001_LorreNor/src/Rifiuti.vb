@@ -20,6 +20,11 @@ Friend Class Rifiuti
         Me.Close()
     End Sub
 
+    Private Sub Rifiuti_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        ' The thresholds of a new waste that was not saved go with it.
+        If Inserimento Then VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("DELETE FROM GestioneRifiuti WHERE Rifiuto = 0")
+    End Sub
+
     Private Sub CercaTipoRifiuto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CercaTipoRifiuto.Click
 
         Dim Classificazione As New ClassificazioneRifiuto
@@ -111,6 +116,15 @@ Friend Class Rifiuti
         If Inserimento = True Then
             ' When Aggiorna returns False the form stays open with the user's entries.
             If Rifiuto.Aggiorna(FrameDatabase.TipoAggiornamento.Inserimento) = True Then
+                ' The thresholds filed under 0 move to the code the waste has just been given.
+                Dim Soglie As DAO.Recordset = VariabiliCostanti.FunzioniDatabase.EseguiQuery("SELECT * FROM GestioneRifiuti WHERE Rifiuto = 0", DAO.RecordsetTypeEnum.dbOpenDynaset)
+                Do While Not Soglie.EOF
+                    Soglie.Edit()
+                    Soglie.Fields("Rifiuto").Value = Rifiuto.Riferimento
+                    Soglie.Update()
+                    Soglie.MoveNext()
+                Loop
+                Soglie.Close()
                 Me.Close()
             End If
         Else
@@ -407,13 +421,11 @@ Friend Class Rifiuti
         Dim sql As String
         Dim codRifiuto As Integer
 
-        '  Se sono in nuovo inserimento leggo l'ultimo valore disponibile,
-        '  altrimenti scrivo codice del Rifiuto attuale.
         If Inserimento Then
-            ' For a new waste the code is predicted as the CRIFIUTI parameter plus one, so
-            ' thresholds added before saving are stored under that number. For example, a
-            ' parameter of 41 files the rows under 42.
-            codRifiuto = CInt(VariabiliCostanti.FunzioniParametri.LeggiParametro("CRIFIUTI")) + 1
+            ' A new waste has no code until it is saved, so its thresholds are filed under 0, no
+            ' waste's code; Conferma moves them to the code the waste gets, and closing unsaved
+            ' drops them.
+            codRifiuto = 0
         Else
             codRifiuto = SavCodice
         End If
@@ -474,9 +486,8 @@ Friend Class Rifiuti
 
         'Carica dati gestione soglie per unità locale
         If Inserimento Then
-            ' Uses the same prediction as cmdAdd, so the grid of a new waste shows the rows added
-            ' under the predicted code.
-            codRifiuto = CInt(VariabiliCostanti.FunzioniParametri.LeggiParametro("CRIFIUTI")) + 1
+            ' The same 0 as cmdAdd, so the grid of a new waste shows the rows added to it.
+            codRifiuto = 0
         Else
             codRifiuto = SavCodice
         End If

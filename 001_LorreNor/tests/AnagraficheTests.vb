@@ -292,6 +292,23 @@ Public Class AnagraficheTests
             Assert.AreEqual(0, frm.dgvSoglie.Rows.Count)
             frm.Close()
         End Using
+
+        ' A threshold given to a new waste that is then cancelled goes with it.
+        Using dialoghi As New Dialoghi
+            dialoghi.Quando(Of RicercaUnitàLocali)(Sub(r)
+                                                        VariabiliCostanti.Sistema.ScambioDati = CStr(Archivio.Produttore)
+                                                        r.Close()
+                                                    End Sub)
+            VariabiliCostanti.Sistema.ScambioDati = ""
+            frm = New Rifiuti
+            frm.Show()
+            frm.TabControl1.SelectedTab = frm.tabGestione
+            frm.cmdSelectUL.PerformClick()
+            frm.txtSogliaMaxGiacenza.Text = "700"
+            frm.cmdAdd.PerformClick()
+            Assert.AreEqual(1, frm.dgvSoglie.Rows.Count)
+            frm.Annulla.PerformClick()
+        End Using
         Assert.AreEqual("0", Valore("SELECT COUNT(*) FROM GestioneRifiuti"))
     End Sub
 
