@@ -183,15 +183,36 @@ Partial Module MUDExport
 
             RecordRA = RecordRA & FormatNumberToLength(CStr(recMG), 5) & ";" 'MG-RAEE
 
+            'MUD Quadro A
+            rsDestino = FunzioniDBMud.EseguiQuery _
+              ("SELECT DISTINCT S.CodiceSchedaRif, S.CodiceEuropeoRifiuto" _
+               & " FROM mudRiassuntivo as M " _
+               & "INNER JOIN mudSchedaRif AS S ON M.CodiceMUD = S.CodiceMUD " _
+               & " WHERE M.CodiceMUD =" & idMud _
+                & " AND intermediario=false " _
+                & " AND S.CodiceEuropeoRifiuto IN " & elencoCerRAEE _
+                & " AND iif(S.IDCategoriaRAEE is not null, S.IDCategoriaRAEE, 0)" _
+                & " =" & idCategoriaRAEE, DAO.RecordsetTypeEnum.dbOpenSnapshot)
+
             'giacenza iniziale
-            giac = CalcoloGiacenzaIniziale(idRifiuto, " AND DATA_MOVIMENTO <= #31/12/" & Anno & "#", CodiceUL, "")
+            ' Stock, disposal and recovery of the category are the sums over the wastes of its
+            ' sheets; the sheets are then read again from the first for their own records.
+            giac = 0
+            Quantita2 = 0
+            Quantita1 = 0
+            While Not rsDestino.EOF
+                idRifiuto = Rifiuto.GetIDFromCER(rsDestino.Fields("CodiceEuropeoRifiuto").Value)
+                giac = giac + CalcoloGiacenzaIniziale(idRifiuto, " AND DATA_MOVIMENTO <= #31/12/" & Anno & "#", CodiceUL, "")
+                Quantita2 = Quantita2 + Rifiuto.QuantitaASmaltimento(idRifiuto, CInt(CodiceUL))
+                Quantita1 = Quantita1 + Rifiuto.QuantitaARecupero(idRifiuto, CInt(CodiceUL))
+                rsDestino.MoveNext()
+            End While
+            If Not rsDestino.BOF Then rsDestino.MoveFirst()
             RecordOK = FormatQtaToLength(giac, QtaRecRAEE, 7, 3, QtaS, UnitàMisuraS)
             RecordRA = RecordRA & QtaS & ";"
             RecordRA = RecordRA & UnitàMisuraS & ";"
 
             'quantita a smaltimento
-            Quantita2 = 0
-            Quantita2 = Rifiuto.QuantitaASmaltimento(idRifiuto, CInt(CodiceUL))
             ' Disposal and recovery quantities are written only for TRA sheets with a positive
             ' amount. Otherwise the field is a zero in the 7.3 layout followed by unit 1, as
             ' "0000000,000;1;".
@@ -204,8 +225,6 @@ Partial Module MUDExport
             End If
 
             'quantita a recupero
-            Quantita1 = 0
-            Quantita1 = Rifiuto.QuantitaARecupero(idRifiuto, CInt(CodiceUL))
             If Quantita1 > 0 And SorgenteScheda = "TRA" Then
                 RecordOK = FormatQtaToLength(Quantita1, QtaRecRAEE, 7, 3, QtaS, UnitàMisuraS)
                 RecordRA = RecordRA & QtaS & ";"
@@ -225,17 +244,6 @@ Partial Module MUDExport
             lblMessaggio.Refresh()
             'stampa il record su file
             If RecordRA <> "" Then Print(10, RecordRA & vbCr)
-
-            'MUD Quadro A
-            rsDestino = FunzioniDBMud.EseguiQuery _
-              ("SELECT DISTINCT S.CodiceSchedaRif, S.CodiceEuropeoRifiuto" _
-               & " FROM mudRiassuntivo as M " _
-               & "INNER JOIN mudSchedaRif AS S ON M.CodiceMUD = S.CodiceMUD " _
-               & " WHERE M.CodiceMUD =" & idMud _
-                & " AND intermediario=false " _
-                & " AND S.CodiceEuropeoRifiuto IN " & elencoCerRAEE _
-                & " AND iif(S.IDCategoriaRAEE is not null, S.IDCategoriaRAEE, 0)" _
-                & " =" & idCategoriaRAEE)
 
             ' For each sheet the records are written in a fixed order: RB, RC for RT, RC for TE,
             ' RD, then RE and RF.

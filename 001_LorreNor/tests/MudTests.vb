@@ -221,6 +221,21 @@ Public Class MudTests
     End Sub
 
     <Test>
+    Public Sub EsportazioneMud_RecordRAConLaGiacenzaDellaCategoria()
+        ' Two RAEE codes of one category loaded at the storage plant.
+        Dim domestico As Short = F.NuovoRifiuto("200136", 103)
+        Dim industriale As Short = F.NuovoRifiuto("160214", 103)
+        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("UPDATE RIFIUTI SET IDCategoriaRAEE=2 WHERE RIFERIMENTO IN (" & domestico & ", " & industriale & ")")
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 5, 10), m_Produttore, m_Impianto, m_Impianto, domestico, 300)
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 5, 11), m_Produttore, m_Impianto, m_Impianto, industriale, 200)
+        CreaMud(m_Impianto)
+        Dim righe As String() = Esporta()
+        ' After the MG indicator and the count of MG sheets, the stock of both codes.
+        StringAssert.Contains(";1;00002;0000500,000;1;", righe.Single(Function(r) r.StartsWith("RA;")))
+        Assert.AreEqual(2, righe.Count(Function(r) r.StartsWith("RB;")))
+    End Sub
+
+    <Test>
     Public Sub EsportazioneMud_RifiutaAnnoDiversoEPercorsoMancante()
         CreaMud(m_Produttore)
         Dim file As String = Path.Combine(m_Cartella, "Mud2025.000")
