@@ -520,14 +520,14 @@ Partial Module MUDExport
                 'seconda stampa
                 sql = "SELECT * FROM MUDAnaliticoRif WHERE CodiceSchedaRif=" & idSchedaRif
 
-                sql = sql & " AND (SCHEDA='MG' or (scheda='ma'))"
+                sql = sql & " AND (SCHEDA='MG' or (scheda='ma')) ORDER BY Scheda"
 
                 D = FunzioniDBMud.EseguiQuery(sql, DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
                 VarStringa = ""
 
-                ' RecordBD runs only on the first row of each run of equal Scheda values, not once
-                ' per row.
+                ' The rows come sorted by Scheda, so RecordBD runs once for each Scheda value, on
+                ' its first row.
                 While (D.EOF = False)
 
                     If VarStringa <> D("scheda").Value Then
@@ -542,7 +542,7 @@ Partial Module MUDExport
 
                 sql = "SELECT * FROM MUDAnaliticoRif WHERE CodiceSchedaRif=" & idSchedaRif
 
-                sql = sql & " AND (SCHEDA='MG' or (scheda='ma'))"
+                sql = sql & " AND (SCHEDA='MG' or (scheda='ma')) ORDER BY Scheda"
 
                 ' The rows are read again so that all BD records come before all BE records in the
                 ' file.

@@ -221,6 +221,20 @@ Public Class MudTests
     End Sub
 
     <Test>
+    Public Sub EsportazioneMud_UnRecordBDEBEPerTipoDiSchedaDiGestione()
+        Dim altro As Integer = F.NuovaUnita("Officina Gamma", UnitàLocale.TipologiaAttività.AttivitàProduttore, "02345678904")
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 5, 10), m_Produttore, m_Impianto, m_Impianto, m_Rifiuto, 600)
+        F.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaCarico, New Date(2025, 5, 11), altro, m_Impianto, m_Impianto, m_Rifiuto, 300)
+        CreaMud(m_Impianto)
+        ' The rows of the two kinds of management sheet stored in turn: ma, MG, ma.
+        VariabiliCostanti.FunzioniDBMud.EseguiQueryNoRs("UPDATE MUDAnaliticoRif SET Scheda='ma' WHERE UnitaLocale=" & m_Produttore & " AND Scheda='MG'")
+        VariabiliCostanti.FunzioniDBMud.EseguiQueryNoRs("INSERT INTO MUDAnaliticoRif (CodiceMudAnal, CodiceSchedaRif, progr, Scheda, UnitaLocale, Destino, Quantita) SELECT CodiceMudAnal + 100, CodiceSchedaRif, progr, 'ma', UnitaLocale, Destino, Quantita FROM MUDAnaliticoRif WHERE Scheda='MG'")
+        Dim righe As String() = Esporta()
+        Assert.AreEqual(2, righe.Count(Function(r) r.StartsWith("BD;")))
+        Assert.AreEqual(2, righe.Count(Function(r) r.StartsWith("BE;")))
+    End Sub
+
+    <Test>
     Public Sub EsportazioneMud_RecordRAConLaGiacenzaDellaCategoria()
         ' Two RAEE codes of one category loaded at the storage plant.
         Dim domestico As Short = F.NuovoRifiuto("200136", 103)
