@@ -42,6 +42,7 @@ Friend Class Mud_Automatico
 				m_w.Fields("Anno").Value = Anno
 				m_w.Fields("data").Value = Today
 				m_w.Update
+				VariabiliCostanti.FunzioniParametri.ScriviParametro("CMUD", CodiceMud, False)
 			Else
                 CodiceMud = VariabiliCostanti.FunzioniArchivi.null2Integer(m_w.Fields("Codicemud"))
 			End If

@@ -63,6 +63,12 @@ Public Class MudTests
         Assert.AreEqual(1000, Val(Mud("SELECT RifiutoProdotto " & scheda)), messaggi)
         Assert.AreEqual(600, Val(Mud("SELECT RifiutoDR " & scheda)))
         Assert.AreEqual(400, Val(Mud("SELECT RifiutoStoccato " & scheda)))
+        ' Summaries added for another unit and another year take the next codes.
+        Using crea As New Mud_Automatico
+            crea.CaricaMUD("2025", m_Impianto)
+            crea.CaricaMUD("2024", m_Impianto)
+        End Using
+        Assert.AreEqual("1,2,3", Mud("SELECT group_concat(CodiceMud) FROM (SELECT CodiceMud FROM MUDRiassuntivo ORDER BY CodiceMud)"))
     End Sub
 
     <Test>
