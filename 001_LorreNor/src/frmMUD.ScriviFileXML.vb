@@ -501,6 +501,16 @@ Partial Friend Class frmMUD
         FileClose(i)
         FileClose(k)
 
+        ' PrintLine writes in the run-time's file code page, the system ANSI one on Windows: the
+        ' text is read back the same way and written again in the UTF-8 that the header declares.
+        Dim TestoXML As New System.Text.StringBuilder
+        FileOpen(k, FileOUT, OpenMode.Input)
+        Do Until EOF(k)
+            TestoXML.Append(LineInput(k)).Append(vbCrLf)
+        Loop
+        FileClose(k)
+        System.IO.File.WriteAllText(FileOUT, TestoXML.ToString(), New System.Text.UTF8Encoding(False))
+
         ' True is set only after both files are closed. Any error before this point leaves the
         ' default False as the result.
         ScriviFileXML = True
