@@ -581,6 +581,7 @@ Friend Class Movimento
         Dim CodiceCER As Short
         Dim NumeroRiga As Short
         Dim EsisteMovimentoInPrimaNota As Boolean = False
+        Dim EliminazioneForzata As Boolean = False
 
         ' Validation runs only for insert and modify. Deletion skips it.
         If (TipoOperazione = FrameDatabase.TipoAggiornamento.Inserimento Or TipoOperazione = FrameDatabase.TipoAggiornamento.Modifica) Then
@@ -799,11 +800,14 @@ Friend Class Movimento
                         helper.DeleteEOWData(m_NumeroMovimento, True)
                     End If
 
-                    ' In this forced path the transaction is closed and the function returns
-                    ' early, so lines and register entries are not processed. The result is True
-                    ' only if the user confirmed.
-                    VariabiliCostanti.FunzioniDatabase.FineTransazione(False)
-                    Return res = Windows.Forms.DialogResult.Yes
+                    ' Refused, the transaction is closed and False returned with nothing deleted.
+                    ' Confirmed, the lines and register entries are deleted below as for any
+                    ' movement.
+                    If res <> Windows.Forms.DialogResult.Yes Then
+                        VariabiliCostanti.FunzioniDatabase.FineTransazione(False)
+                        Return False
+                    End If
+                    EliminazioneForzata = True
 
                 End If
             ElseIf Me.m_TipoMovimento = TipologiaMovimento.TipologiaTrattamento AndAlso Not Me.IsMovimentoInterno AndAlso
@@ -824,13 +828,15 @@ Friend Class Movimento
 
                 End If
 
-                ' Same early exit as the internal case: lines and register entries are left alone,
-                ' and the result reflects the user's answer.
-                VariabiliCostanti.FunzioniDatabase.FineTransazione(False)
-                Return res = Windows.Forms.DialogResult.Yes
+                ' Same as the internal case.
+                If res <> Windows.Forms.DialogResult.Yes Then
+                    VariabiliCostanti.FunzioniDatabase.FineTransazione(False)
+                    Return False
+                End If
+                EliminazioneForzata = True
 
             End If
-            If Me.m_TipoMovimento = TipologiaMovimento.TipologiaTrattamento Then
+            If Me.m_TipoMovimento = TipologiaMovimento.TipologiaTrattamento AndAlso Not EliminazioneForzata Then
                 DATIDB.Seek("=", GetAnnoCompetenza(), m_NumeroMovimento)
                 DATIDB.Delete()
             End If
@@ -1160,6 +1166,8 @@ Friend Class Movimento
         ' The transaction is closed before any sorting form opens, so the form works on data
         ' already saved.
         VariabiliCostanti.FunzioniDatabase.FineTransazione(False)
+        ' A forced deletion ends here: its sorting data is gone, so no sorting is offered.
+        If EliminazioneForzata Then Return True
 
         'apertura della maschera di cernita.
         'il movimento interno viene creato, generiamo la cernita associata

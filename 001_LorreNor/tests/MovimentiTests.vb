@@ -166,19 +166,26 @@ Public Class MovimentiTests
             With VariabiliCostanti.FileConfigurazione
                 .Scrivi(.SezioneConfigurazione, "DisabilitaControlloGiacenza", "S")
             End With
-            frm = Archivio.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaTrattamento, Archivio.Stoccaggio)
-            Archivio.AggiungiRighe(frm, dialoghi, 100)
-            frm.Conferma.PerformClick()
-            Assert.IsTrue(frm.IsDisposed, String.Join(", ", dialoghi.Testi))
-            Dim numero As Integer = frm.DatiMovimento.NumeroMovimento
+            ' An internal treatment goes through the forced deletion of its sorting data; the
+            ' sorting offered on saving it is left.
+            dialoghi.Quando(Of Magazzino)(Sub(m) m.Close())
+            For Each interno As Boolean In {False, True}
+                frm = Archivio.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaTrattamento, Archivio.Stoccaggio)
+                frm.chkMovimentoInterno.Checked = interno
+                Archivio.AggiungiRighe(frm, dialoghi, 100)
+                frm.Conferma.PerformClick()
+                Assert.IsTrue(frm.IsDisposed, String.Join(", ", dialoghi.Testi))
+                Dim numero As Integer = frm.DatiMovimento.NumeroMovimento
 
-            VariabiliCostanti.Sistema.ScambioDati = CStr(numero)
-            frm = New Movimenti
-            frm.Show()
-            frm.Elimina.PerformClick()
-            Assert.IsTrue(frm.IsDisposed, String.Join(", ", dialoghi.Testi))
-            Assert.AreEqual(0, Conta("SELECT COUNT(*) FROM TESTATA_MOVIMENTI WHERE NUMERO_MOVIMENTO = " & numero))
-            Assert.AreEqual(0, Conta("SELECT COUNT(*) FROM RIGHE_MOVIMENTI WHERE NUMERO_MOVIMENTO = " & numero))
+                VariabiliCostanti.Sistema.ScambioDati = CStr(numero)
+                frm = New Movimenti
+                frm.Show()
+                frm.Elimina.PerformClick()
+                Assert.IsTrue(frm.IsDisposed, String.Join(", ", dialoghi.Testi))
+                Assert.AreEqual(0, Conta("SELECT COUNT(*) FROM TESTATA_MOVIMENTI WHERE NUMERO_MOVIMENTO = " & numero))
+                Assert.AreEqual(0, Conta("SELECT COUNT(*) FROM RIGHE_MOVIMENTI WHERE NUMERO_MOVIMENTO = " & numero))
+                Assert.AreEqual(0, Conta("SELECT COUNT(*) FROM REGISTRI WHERE NUMERO_MOVIMENTO = " & numero))
+            Next
         End Using
     End Sub
 End Class
