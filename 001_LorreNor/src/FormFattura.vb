@@ -288,6 +288,9 @@ Public Class FormFattura
     rs = VariabiliCostanti.FunzioniDatabase.EseguiQuery(sql, 0)
 
     Dim existingRowID As Integer
+    ' The replacement and the new invoice are one transaction, so a failed save rolls back the
+    ' removal of the old invoice too.
+    VariabiliCostanti.FunzioniDatabase.InizioTransazione()
     If Not rs.EOF() Then
 
       Dim msg As String = String.Format("La fattura n° {0}/{1} esiste già. Sostituire?", numFattura, anno_comp)
@@ -315,6 +318,7 @@ Public Class FormFattura
 
       Else
 
+        VariabiliCostanti.FunzioniDatabase.FineTransazione()
         Exit Sub
 
       End If
@@ -489,6 +493,7 @@ Public Class FormFattura
       ' save succeeds.
       m_Fattura = New Fattura(existingRowID)
       cmdEdit.Enabled = True
+      VariabiliCostanti.FunzioniDatabase.FineTransazione()
 
     Catch ex As Exception
 
@@ -500,10 +505,12 @@ Public Class FormFattura
       sql2 = String.Format(sql2, existingRowID)
       sql3 = String.Format(sql3, existingRowID)
 
-      ' Details are deleted before the header, then the contract links.
+      ' Details are deleted before the header, then the contract links. The rollback then
+      ' brings back a replaced invoice.
       VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(sql2)
       VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(sql1)
       VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(sql3)
+      VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
 
     End Try
 

@@ -74,7 +74,7 @@ Public Class VarieTests
         StrumentiTests.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaProduzione, Today, Archivio.Produttore, 0, 0, rifiuto, 1200)
         StrumentiTests.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaScarico, Today, Archivio.Produttore, Archivio.Trasportatore, Archivio.Stoccaggio, rifiuto, 1200)
 
-        Using d As New Dialoghi, f As New FormFattura
+        Using d As New Dialoghi(Windows.Forms.DialogResult.Yes), f As New FormFattura
             f.Show()
             Assert.AreEqual("1", f.txtNumeroFattura.Text)
             f.dtpStartDate.Value = Today.AddDays(-7)
@@ -87,6 +87,12 @@ Public Class VarieTests
             Assert.AreEqual(CInt(Archivio.Produttore), CInt(f.cmbUnitaLocaleCliente.SelectedValue), String.Join(" | ", d.Testi))
             f.cmdSalva.PerformClick()
             Assert.AreEqual("2", f.txtNumeroFattura.Text, String.Join(" | ", d.Testi))
+            ' Replacing it with the carrier checked too, which has no contract with the producer,
+            ' fails and leaves the invoice as it was.
+            f.txtNumeroFattura.Text = "1"
+            f.lvListaUnitaLocali.Items(CStr(Archivio.Trasportatore)).Checked = True
+            f.cmdSalva.PerformClick()
+            Assert.AreEqual({"Attenzione", "Errore"}, d.Messaggi.ToArray(), String.Join(" | ", d.Testi))
         End Using
 
         Dim id As Integer = Conta("SELECT RowID FROM Fatture_T WHERE Numero = 1")
