@@ -236,6 +236,7 @@ Friend Class DDTDetail
             m_DdtRowID = CInt(rsDDT.Fields("DdtRowID").Value)
             m_IdMateriale = CInt(rsDDT.Fields("ID_Materiale").Value)
             m_QuantitaKg = CDec(rsDDT.Fields("QuantitaKg").Value)
+            m_ImportoKg = CDec(rsDDT.Fields("ImportoKg").Value)
             ' The LEFT JOIN keeps lines whose material is missing. Their code and description
             ' then come through empty, giving " - ".
             m_DescrizioneMateriale = String.Format("{0} - {1}", rsDDT.Fields("Cod_Materiale").Value, rsDDT.Fields("Des_Materiale").Value)

@@ -155,7 +155,7 @@ Public Class EntitaTests
         ddt.Cedente = azienda.ListaUnitàLocali(1)
         ddt.Cessionario = azienda.ListaUnitàLocali(2)
         ddt.Trasportatore = New UnitàLocale
-        ddt.details.Add(New DDTDetail(ferro, "FE", 1200, 0))
+        ddt.details.Add(New DDTDetail(ferro, "FE", 1200, 0.25D))
         ddt.details.Add(New DDTDetail(rame, "CU", 80.5D, 0))
         ' As FormDDT saves it.
         VariabiliCostanti.FunzioniDatabase.InizioTransazione()
@@ -172,6 +172,7 @@ Public Class EntitaTests
         Assert.AreEqual(2, letto.details.Count)
         Assert.AreEqual(ferro, letto.details(0).IdMateriale)
         Assert.AreEqual(1200D, letto.details(0).QuantitaKg)
+        Assert.AreEqual(300D, letto.details(0).Totale)
         Assert.AreEqual("FE - MATERIALE FE", letto.details(0).DescrizioneMateriale)
         Assert.AreEqual(80.5D, letto.details(1).QuantitaKg)
         Assert.IsFalse(DDT.IsNumberAvailable(1))
@@ -184,6 +185,8 @@ Public Class EntitaTests
         Assert.AreEqual(-1200D, EOWHelper.GetGiacenzaMateriale(CStr(ferro)))
         Assert.AreEqual(0D, EOWHelper.GetGiacenzaMateriale(CStr(rame)))
         Assert.AreEqual(1, New DDT(ddt.RowID).details.Count)
+        ' The re-save keeps the price per kg.
+        Assert.AreEqual(300D, New DDT(ddt.RowID).details(0).Totale)
     End Sub
 
     ''' <summary>
