@@ -188,6 +188,30 @@ Public Class MovimentiTests
             Next
         End Using
     End Sub
+
+    <Test>
+    Public Sub Produzione_DaTrattamentoInterno_PrendeLaQuantitaDellaCernita()
+        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("UPDATE UNITA_LOCALI SET TIPO_ATTIVITA = 3 WHERE RIFERIMENTO = " & Archivio.Stoccaggio)
+        With VariabiliCostanti.FileConfigurazione
+            .Scrivi(.SezioneConfigurazione, "DisabilitaControlloGiacenza", "S")
+        End With
+        ' An internal treatment whose sorting gave 80 kg of a material of the same waste.
+        Dim numero As Integer = StrumentiTests.NuovoMovimento(Movimento.TipologiaMovimento.TipologiaTrattamento, Today, Archivio.Stoccaggio, 0, 0, Archivio.Carta, 100)
+        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("UPDATE TESTATA_MOVIMENTI SET IsMovimentoInterno = -1 WHERE NUMERO_MOVIMENTO = " & numero)
+        Archivio.Aggiungi("MATERIALI", "Cod_Materiale", "150101", "Tipo_Materiale", "M", "IdRifiuto", CInt(Archivio.Carta))
+        Archivio.Aggiungi("MAGAZZINO_D", "ID_Magazzino", 1, "Anno", Today.Year, "Riga", 1, "Id_Materiale", Conta("SELECT MAX(Id_Materiale) FROM MATERIALI"), "Qta", 80)
+        Archivio.Aggiungi("tRegMovInt", "ID_Movimento", numero, "ID_Magazzino", 1, "IsScaricato", True, "Anno", Today.Year)
+
+        ' The line editor of a production that is not internal opens this dialog.
+        Using dialoghi As New Dialoghi, f As New SelectMovimentiCaricoGenericForm With {.TipoOperazione = SelectMovimentiCaricoGenericForm.TipoTrattamento.Produzione,
+                .RifUnitaLocale = Archivio.Stoccaggio, .idRifiuto = Archivio.Carta, .DataMovimento = Today}
+            f.Show()
+            f.lvMainView.Items(CStr(numero)).Checked = True
+            f.cmdOK.PerformClick()
+            Assert.AreEqual(80D, f.Quantita, String.Join(", ", dialoghi.Testi))
+            Assert.AreEqual(System.Windows.Forms.DialogResult.OK, f.DialogResult)
+        End Using
+    End Sub
 End Class
 
 ''' <summary>
