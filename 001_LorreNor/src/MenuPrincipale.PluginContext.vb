@@ -205,9 +205,10 @@ Partial Friend Class MenuPrincipale
                 Try
                     Dim filter As String = p(0)
                     Dim dataRinnovo As Date
-                    ' A missing renewal date is passed on as DateTime.MinValue.
+                    ' A missing renewal date is passed on as DateTime.MinValue, a missing closing
+                    ' flag as False.
                     If p.Length > 1 Then dataRinnovo = p(1) Else dataRinnovo = DateTime.MinValue
-                    Dim forceContractClosing As Boolean = p(2)
+                    Dim forceContractClosing As Boolean = p.Length > 2 AndAlso p(2)
                     CloneAllFilteredContracts(filter, dataRinnovo, forceContractClosing)
                     Return True
                 Catch ex As Exception

@@ -30,6 +30,15 @@ Public Class PluginTests
         ul.Provincia = "BO"
         ul.Preferita = True
         ul.Inserisci()
+        ' A contract of that site for the plug-in to renew.
+        Dim contratto As DAO.Recordset = VariabiliCostanti.FunzioniDatabase.ApriTabella("CONTRATTI_T")
+        contratto.AddNew()
+        contratto.Fields("Cod_Contratto").Value = VariabiliCostanti.FunzioniArchivi.ProgressivoContratto()
+        contratto.Fields("ID_Unita_Locale").Value = ul.Riferimento
+        contratto.Fields("Data_Contratto").Value = New Date(2025, 1, 1)
+        contratto.Fields("Data_Scadenza").Value = New Date(2025, 12, 31)
+        contratto.Update()
+        contratto.Close()
         Dim anno As String = VariabiliCostanti.FunzioniParametri.LeggiParametro("ANNO_COMP")
 
         File.Copy(GetType(PluginDiProva).Assembly.Location, Path.Combine(cartella, "Plugins", "LorreNor.Tests.dll"))
@@ -54,6 +63,7 @@ Public Class PluginTests
             "GetRifiutiList=" & rif.Riferimento & " 150101 - Imballaggi di carta",
             "FindUL=" & ul.Riferimento & " Sede di prova (Produttore) - Via Roma 1 - Bologna",
             "PrintReport=True",
+            "CloneAllFilteredContracts=True 2",
             "Rimossi=True",
             "FINE"}, righe)
 
@@ -134,6 +144,9 @@ Public Class PluginDiProva
         m_Ricerca.Stop()
         m_Righe.Add("FindUL=" & CStr(riferimento) & " " & CStr(descrizione))
         m_Righe.Add("PrintReport=" & CStr(m_Contesto.InvokeMethod("PrintReport", New Object() {"PluginProva.rpt", "{RIFIUTI.CODICE} = '150101'"})))
+        ' A renewal with its date and no closing flag: the contract gets its copy.
+        m_Righe.Add("CloneAllFilteredContracts=" & CStr(m_Contesto.InvokeMethod("CloneAllFilteredContracts", New Object() {"", New Date(2026, 1, 1)})) &
+                    " " & CStr(VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT COUNT(*) FROM CONTRATTI_T")))
         ' A plug-in takes its entries away by its name.
         Try
             m_Contesto.RemoveMenubarEntries("PluginProva")
