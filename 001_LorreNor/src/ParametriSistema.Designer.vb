@@ -26,6 +26,7 @@
     Public WithEvents _Elenco_ColumnHeader_4 As System.Windows.Forms.ColumnHeader
     Public WithEvents Elenco As System.Windows.Forms.ListView
     Public WithEvents Sezioni As System.Windows.Forms.TreeView
+    Public WithEvents BarraStato_Panel1 As System.Windows.Forms.ToolStripStatusLabel
     Public WithEvents BarraStato As System.Windows.Forms.StatusStrip
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.
@@ -44,6 +45,7 @@
         Me._Elenco_ColumnHeader_4 = New System.Windows.Forms.ColumnHeader
         Me.Sezioni = New System.Windows.Forms.TreeView
         Me.BarraStato = New System.Windows.Forms.StatusStrip
+        Me.BarraStato_Panel1 = New System.Windows.Forms.ToolStripStatusLabel
         Me.Funzione = New System.Windows.Forms.TextBox
         Me.SuspendLayout()
         '
@@ -141,10 +143,17 @@
         '
         'BarraStato
         '
+        Me.BarraStato.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BarraStato_Panel1})
         Me.BarraStato.Location = New System.Drawing.Point(0, 357)
         Me.BarraStato.Name = "BarraStato"
         Me.BarraStato.Size = New System.Drawing.Size(578, 22)
         Me.BarraStato.TabIndex = 2
+        '
+        'BarraStato_Panel1
+        '
+        Me.BarraStato_Panel1.Name = "BarraStato_Panel1"
+        Me.BarraStato_Panel1.Spring = True
+        Me.BarraStato_Panel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Funzione
         '

@@ -131,7 +131,7 @@ Friend Class ParametriSistema
         Dim Sezione As Short
 
         Elenco.Items.Clear()
-        BarraStato.Text = ""
+        BarraStato_Panel1.Text = ""
 
         ' The root node has no section of its own, so the list stays empty and the status bar
         ' stays blank.
@@ -170,9 +170,9 @@ Friend Class ParametriSistema
 
         ' Uses the singular wording for exactly one item.
         If Elenco.Items.Count = 1 Then
-            BarraStato.Text = "1  Parametro selezionato"
+            BarraStato_Panel1.Text = "1  Parametro selezionato"
         Else
-            BarraStato.Text = VB6.Format(Elenco.Items.Count, "#,##0") & "  Parametri selezionati"
+            BarraStato_Panel1.Text = VB6.Format(Elenco.Items.Count, "#,##0") & "  Parametri selezionati"
         End If
 
         Cursor.Current = Cursors.Default

@@ -201,6 +201,7 @@ Public Class StrumentiTests
         lista.Show()
         lista.Sezioni.SelectedNode = lista.Sezioni.Nodes(0).Nodes(0)
         lista.Funzione.Text = "Leggi Dati"
+        Assert.AreEqual("10  Parametri selezionati", lista.BarraStato.Items(0).Text)
         lista.Elenco.FocusedItem = lista.Elenco.Items("CMOVRIF")
         m_Finestre.Gestisci = Function(frm As Form)
                                   If TypeOf frm IsNot ModificaParametroSistema Then Return False
