@@ -18,18 +18,14 @@ Partial Friend Class ModificaParametroSistema
     ' an item must be focused when this runs.
     Dim Nome As String = ParametriSistema.Elenco.FocusedItem.Name
     Select Case FunzioniParametri.TipologiaParametro(Nome)
-      Case Parametro.TipoParametro.Numerico: 
+      Case Parametro.TipoParametro.Contatore, Parametro.TipoParametro.Numerico: 
 				If Trim(lValore.Text) = "" Then
           ' A blank or all-space entry is saved as 0 rather than passed to the conversion.
           FunzioniParametri.ScriviParametro(Nome, 0, True)
 	      Else
           FunzioniParametri.ScriviParametro(Nome, CInt(lValore.Text), True)
 				End If
-      Case Parametro.TipoParametro.Contatore:
-      Case Parametro.TipoParametro.SiNo:
-      Case Parametro.TipoParametro.Data:
-      Case Parametro.TipoParametro.Mese:
-      Case Parametro.TipoParametro.Percentuale:
+      Case Parametro.TipoParametro.SiNo, Parametro.TipoParametro.Data, Parametro.TipoParametro.Mese, Parametro.TipoParametro.Percentuale:
 	      If Trim(lValore.Text) = "" Then
           FunzioniParametri.ScriviParametro(Nome, 0, True)
         Else
@@ -55,10 +51,7 @@ Partial Friend Class ModificaParametroSistema
 		AccettaVirgola = False
     Ritorno = FunzioniParametri.LeggiParametro(ParametriSistema.Elenco.FocusedItem.Name)
 	  Select Case FunzioniParametri.TipologiaParametro(ParametriSistema.Elenco.FocusedItem.Name)
-      Case Parametro.TipoParametro.SiNo:
-      Case Parametro.TipoParametro.Data:
-      Case Parametro.TipoParametro.Mese:
-      Case Parametro.TipoParametro.Percentuale:
+      Case Parametro.TipoParametro.SiNo, Parametro.TipoParametro.Data, Parametro.TipoParametro.Mese, Parametro.TipoParametro.Percentuale:
         PannelloParametro.Visible = True
         ' Two decimals, so for example 5 is shown as "5.00"; five characters fit typed values up
         ' to 99.99.
@@ -66,13 +59,12 @@ Partial Friend Class ModificaParametroSistema
         lValore.MaxLength = 5
         CampoNumero = True
         AccettaVirgola = True
-      Case Parametro.TipoParametro.Numerico:
+      Case Parametro.TipoParametro.Contatore, Parametro.TipoParametro.Numerico:
         PannelloParametro.Visible = True
         lValore.Text = VB6.Format(Ritorno, "0")
         ' The third column of the list item holds the length limit; a value of 0 means no limit.
         lValore.MaxLength = CShort(ParametriSistema.Elenco.FocusedItem.SubItems(2).Text)
         CampoNumero = True
-      Case Parametro.TipoParametro.Contatore:
 	    Case Else
         PannelloParametro.Visible = True
         lValore.Text = Ritorno
