@@ -131,8 +131,8 @@ Partial Friend Class FrameArchivi
 
     ''' <summary>
     ''' Fills the working quantity table with the stock per site and waste as of the day before the
-    ''' period starts, then runs the stock recalculations on it. An escludiIdMovimento of 0 or less
-    ''' excludes nothing.
+    ''' period starts, then runs the stock recalculations on it. A CodiceUnitaLocale of 0 takes every
+    ''' site. An escludiIdMovimento of 0 or less excludes nothing.
     ''' </summary>
     Private Sub CalcolaGiacenzaAlGiornoPrecedente(periodo As String, anno As String, CodiceUnitaLocale As Integer, consideraGiacenza As Boolean, Optional escludiIdMovimento As Integer = 0)
 
@@ -167,7 +167,7 @@ Partial Friend Class FrameArchivi
             If consideraGiacenza Then
                 ' Val gives 0 for a non-numeric anno, which then matches ANNO = 0.
                 Sql = "SELECT * FROM ESISTENZE_INIZIALI WHERE ANNO = " & Val(anno) & " "
-                If IsNothing(CodiceUnitaLocale) Then
+                If CodiceUnitaLocale = 0 Then
                 Else
                     'è stata richiesta la simulazione della giacenza di una unità locale
                     Sql &= "AND UNITA_LOCALE = " & CodiceUnitaLocale
@@ -212,7 +212,7 @@ Partial Friend Class FrameArchivi
                     ' DESTINATARIO.
                     Select Case Me.null2Short(R.Fields("[TIPO_MOVIMENTO]"))
                         Case 0
-                            If IsNothing(CodiceUnitaLocale) Then
+                            If CodiceUnitaLocale = 0 Then
                                 'movimento di CARICO
                                 quantita = ConvertiQuantità(dictRifiuti, Me.null2Short(R.Fields("[RIFIUTO]")), _
                                                      Me.null2Decimal(R.Fields("[QUANTITA]")), _
@@ -239,7 +239,7 @@ Partial Friend Class FrameArchivi
                             End If
 
                         Case 5
-                            If IsNothing(CodiceUnitaLocale) Then
+                            If CodiceUnitaLocale = 0 Then
                                 quantita = ConvertiQuantità(dictRifiuti, Me.null2Short(R.Fields("[RIFIUTO]")), _
                                                      Me.null2Decimal(R.Fields("[QUANTITA]")), _
                                                      Me.null2Decimal(R.Fields("[QUANTITA_1]")), _
@@ -264,7 +264,7 @@ Partial Friend Class FrameArchivi
 
 
                         Case Else
-                            If IsNothing(CodiceUnitaLocale) Then
+                            If CodiceUnitaLocale = 0 Then
                                 quantita = ConvertiQuantità(dictRifiuti, Me.null2Short(R.Fields("[RIFIUTO]")), _
                                              Me.null2Decimal(R.Fields("[QUANTITA]")), _
                                              Me.null2Decimal(R.Fields("[QUANTITA_1]")), _

@@ -177,11 +177,11 @@ Public Class StampeTests
         Return rif
     End Function
 
-    ''' <summary>A production movement of the unit, today, with one line of the waste.</summary>
-    Private Function NuovaProduzione(unita As UnitàLocale, rif As Rifiuto, kg As Double) As Movimento
+    ''' <summary>A production movement of the unit, today unless another day is given, with one line of the waste.</summary>
+    Private Function NuovaProduzione(unita As UnitàLocale, rif As Rifiuto, kg As Double, Optional giorno As Date = Nothing) As Movimento
         Dim mov As New Movimento
         mov.TipoMovimento = Movimento.TipologiaMovimento.TipologiaProduzione
-        mov.DataMovimento = CStr(Today)
+        mov.DataMovimento = CStr(If(giorno = Nothing, Today, giorno))
         mov.Detentore = unita.Riferimento
         Dim riga As New RigaMovimento
         riga.Rifiuto = rif.Riferimento
@@ -439,6 +439,18 @@ Public Class StampeTests
         Assert.That(r, Does.Contain("RiepilogoMagazzino.rpt"))
         Assert.That(r, Does.Contain("Formulas(0)=Periodo="""""))
         CollectionAssert.AreEqual({"150101 - Imballaggi di carta|-|120 Kg|120 Kg"}, Valori(VariabiliCostanti.FunzioniDBStampe, "SELECT Rifiuto, [Esistenza Iniziale], Carico, [Esistenza Finale] FROM [Dati Magazzino]"))
+    End Sub
+
+    <Test>
+    Public Sub SituazioneMagazzino_PeriodoDiTutteLeUnitaParteDallaGiacenzaDelGiornoPrima()
+        Dim unita As UnitàLocale = NuovaUnita("Produttore Mu", UnitàLocale.TipologiaAttività.AttivitàProduttore)
+        NuovaProduzione(unita, NuovoRifiuto(), 90, DateSerial(Today.Year, 1, 10))
+
+        Dim frm As New SituazioneMagazzino
+        frm.Show()
+        Attiva(frm)
+        frm.CaricaDati(, String.Format("01/02/{0}-31/12/{0}", Today.Year))
+        CollectionAssert.AreEqual({"150101 - Imballaggi di carta|90 Kg"}, frm.Elenco.Items.Cast(Of Windows.Forms.ListViewItem).Select(Function(i) i.SubItems(1).Text & "|" & i.SubItems(2).Text))
     End Sub
 
     <Test>
