@@ -779,8 +779,8 @@ Friend Class StampaFormulari
         ' once, after the loop.
         UpgradeSupport.DAODBEngine_definst.BeginTrans()
 
-        ' An exception ends the loop but is only logged. The code after the Try still closes the
-        ' table, commits and builds the report from the records written so far.
+        ' An exception ends the loop: the records written so far are rolled back, the user is told
+        ' and no report is built.
         Try
 
             Logger.WriteLog("Inizio ciclo while", "Stampa Formulari Massiva - Start", True)
@@ -1035,6 +1035,11 @@ Friend Class StampaFormulari
         Catch exc As Exception
             Cursor.Current = Windows.Forms.Cursors.Default
             Logger.WriteLog(exc.Message, "Stampa Formulari Massiva", True)
+            TableFormulari.Close()
+            TableFirTestate.Close()
+            UpgradeSupport.DAODBEngine_definst.Rollback()
+            MsgBox(exc.Message, MsgBoxStyle.Critical, "Stampa Formulari Massiva")
+            Exit Sub
         End Try
 
         TableFormulari.Close()

@@ -316,6 +316,19 @@ Public Class StampeTests
         CollectionAssert.AreEqual({FormularioAtteso}, Valori(VariabiliCostanti.FunzioniDBStampe, SoggettiFormulario))
     End Sub
 
+    <Test>
+    Public Sub StampaMassivaFormulari_ErroreAvvisaENonStampa()
+        ScaricoConFormulario()
+        ' The site form takes 50 characters for the carrier's register entry, the form's column 32.
+        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("UPDATE UNITA_LOCALI SET ALBO_TRASPORTO = 'MI/012345 categoria 4 classe F del 12/03/2019' WHERE NOME_INSEDIAMENTO = 'Trasporti Iota sede'")
+        Dim frm As New StampaFormulari
+        frm.Show()
+        frm.cmbTipoMovimento.SelectedItem = frm.cmbTipoMovimento.Items.Cast(Of Object).First(Function(i) CStr(i).ToLower = "scarico")
+        frm.Anteprima.PerformClick()
+        Assert.AreEqual(0, Richieste().Count)
+        Assert.That(m_Messaggi.LastOrDefault(), Does.Contain("too small"))
+    End Sub
+
 #End Region
 
 #Region "Load/unload register"
