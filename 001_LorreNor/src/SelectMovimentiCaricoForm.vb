@@ -54,7 +54,7 @@ Public Class SelectMovimentiCaricoForm
                                 " AND RIGHE_MOVIMENTI.FormularioAnnullato=0 " & _
                                 " AND TESTATA_MOVIMENTI.IsMovimentoInterno=-1" & _
                                 " AND TESTATA_MOVIMENTI.NUMERO_MOVIMENTO IN " & _
-                                " (SELECT ID_Movimento FROM (tRegMovInt AS R " & _
+                                " (SELECT R.ID_Movimento FROM (tRegMovInt AS R " & _
                                 " INNER JOIN MAGAZZINO_D AS MD " & _
                                 " ON R.ID_Magazzino=MD.ID_Magazzino AND R.Anno=MD.Anno) " & _
                                 " INNER JOIN Materiali AS M " & _

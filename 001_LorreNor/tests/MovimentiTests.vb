@@ -211,6 +211,14 @@ Public Class MovimentiTests
             Assert.AreEqual(80D, f.Quantita, String.Join(", ", dialoghi.Testi))
             Assert.AreEqual(System.Windows.Forms.DialogResult.OK, f.DialogResult)
         End Using
+        ' The line editor of an internal production opens the other dialog, on the same query.
+        Using dialoghi As New Dialoghi, f As New SelectMovimentiCaricoForm With {.TipoOperazione = SelectMovimentiCaricoForm.TipoTrattamento.Produzione,
+                .RifUnitaLocale = Archivio.Stoccaggio, .idRifiuto = Archivio.Carta, .DataMovimento = Today}
+            f.Show()
+            f.lvMainView.Items(CStr(numero)).Checked = True
+            f.cmdOK.PerformClick()
+            Assert.AreEqual(80D, f.Quantita, String.Join(", ", dialoghi.Testi))
+        End Using
     End Sub
 End Class
 
