@@ -590,7 +590,7 @@ Friend Class StampaFormulario
 
         EPPlantDesc = FileConfigurazione.LeggiBool("Configurazione", "DisattivaStampaDatiIntermediario")
 
-        ' The wait cursor is restored only at the end of PreparaReport.
+        ' The wait cursor is restored only at the end of PreparaReport, or when writing the record fails.
         Cursor.Current = Cursors.WaitCursor
         ' Prepara la tabella del Database
         PreparaTabellaDB()
@@ -601,6 +601,8 @@ Friend Class StampaFormulario
         ' Inizia una transazione sul database
         ' In questo modo le scritture successive saranno veloci
         DAODBEngine_definst.BeginTrans()
+        ' An error while the record is written rolls it back and builds no report.
+        On Error GoTo ErroreScrittura
 
         ' Prepara il Database ****************************************************************
         Dim RS As DAO.Recordset
@@ -939,6 +941,7 @@ Friend Class StampaFormulario
         ' Chiude la transazione ed i record si riversano
         ' SUL DATABASE, in una botta sola
         DAODBEngine_definst.CommitTrans()
+        On Error GoTo 0
 
         ' Pulisce l'oggetto report da usare per la stampa ****************************************************************
         CRP.Reset()
@@ -968,7 +971,13 @@ Friend Class StampaFormulario
         FunzioniReports.CostruisciReport(CRP, Stampante)
 
         Cursor.Current = Cursors.Default
+        Exit Sub
 
+ErroreScrittura:
+        If Not RS Is Nothing Then RS.Close()
+        DAODBEngine_definst.Rollback()
+        Cursor.Current = Cursors.Default
+        MsgBox("Errore durante la preparazione del formulario." & vbCrLf & Err.Number & " " & Err.Description, CShort(MsgBoxStyle.Critical))
     End Sub
 
     Private Sub Anteprima_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Anteprima.Click

@@ -291,6 +291,27 @@ Public Class StampeTests
     End Sub
 
     <Test>
+    Public Sub Formulario_ErroreAvvisaENonStampa()
+        Dim mov As Movimento = ScaricoConFormulario()
+        ' The site form takes 50 characters for the carrier's register entry, the form's column 32.
+        VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs("UPDATE UNITA_LOCALI SET ALBO_TRASPORTO = 'MI/012345 categoria 4 classe F del 12/03/2019' WHERE NOME_INSEDIAMENTO = 'Trasporti Iota sede'")
+        VariabiliCostanti.VersioneDemo = False
+        Dim cliccato As Boolean = False
+        ' Clicked once this tick is over, since the print opens a message of its own.
+        StampaDallaRiga(mov, Function(e) e.StampaFormularioTsmi, Sub(f As Windows.Forms.Form)
+                                                                   If cliccato Then Return
+                                                                   cliccato = True
+                                                                   f.BeginInvoke(New Windows.Forms.MethodInvoker(Sub()
+                                                                                                                     CType(f, StampaFormulario).Anteprima.PerformClick()
+                                                                                                                     f.Close()
+                                                                                                                 End Sub))
+                                                               End Sub)
+        Assert.AreEqual(0, Richieste().Count)
+        Assert.That(m_Messaggi.LastOrDefault(), Does.Contain("too small"))
+        Assert.IsFalse(m_Messaggi.Any(Function(m) m.StartsWith("Eccezione")), String.Join(" | ", m_Messaggi))
+    End Sub
+
+    <Test>
     Public Sub DDM_StampaIlDocumentoDellaRiga()
         Dim mov As Movimento = ScaricoConFormulario()
         StampaDallaRiga(mov, Function(e) e.StampaDDMTsmi, Sub(f As Windows.Forms.Form)
