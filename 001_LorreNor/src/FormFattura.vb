@@ -511,6 +511,7 @@ Public Class FormFattura
       VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(sql1)
       VariabiliCostanti.FunzioniDatabase.EseguiQueryNoRs(sql3)
       VariabiliCostanti.FunzioniDatabase.RollbackTransazione()
+      MessageBox.Show("Impossibile salvare la fattura. " & ex.Message, "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
     End Try
 

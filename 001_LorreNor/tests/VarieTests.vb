@@ -92,7 +92,8 @@ Public Class VarieTests
             f.txtNumeroFattura.Text = "1"
             f.lvListaUnitaLocali.Items(CStr(Archivio.Trasportatore)).Checked = True
             f.cmdSalva.PerformClick()
-            Assert.AreEqual({"Attenzione", "Errore"}, d.Messaggi.ToArray(), String.Join(" | ", d.Testi))
+            Assert.AreEqual({"Attenzione", "Errore", "Errore"}, d.Messaggi.ToArray(), String.Join(" | ", d.Testi))
+            StringAssert.StartsWith("Impossibile salvare la fattura.", d.Testi.Last())
         End Using
 
         Dim id As Integer = Conta("SELECT RowID FROM Fatture_T WHERE Numero = 1")
