@@ -433,12 +433,12 @@ Public Class dbUpgradeHelper
 
                 Try
                     db.Execute("CREATE TABLE Fatture_T ([RowID] Counter, [Numero] integer, [Anno] integer, [Data] datetime, [IDUnitaLocale] integer, [IDUnitaLocaleCliente] integer, [IDContratto] integer, [AliquotaIVA] integer, [Imponibile] currency, [Totale] currency, [StartDate] datetime, [EndDate] datetime) ")
-                    ' The primary key on (Numero, Anno) plus the unique index on Numero together
-                    ' forbid reusing a Numero in any year. UpgradeTo24018 later drops
-                    ' IX_Fatture_T_Numero.
+                    ' The primary key on (Numero, Anno) lets a Numero come back in another year, as
+                    ' the yearly numbering does; IX_Fatture_T_Numero is a plain index on Numero,
+                    ' which UpgradeTo24018 later drops.
                     db.Execute("ALTER TABLE Fatture_T ADD CONSTRAINT PK_Fatture_T PRIMARY KEY ([Numero], [Anno]) ")
                     db.Execute("ALTER TABLE Fatture_T ADD CONSTRAINT IX_Fatture_T_RowID UNIQUE ([RowID])")
-                    db.Execute("ALTER TABLE Fatture_T ADD CONSTRAINT IX_Fatture_T_Numero UNIQUE ([Numero])")
+                    db.Execute("CREATE INDEX IX_Fatture_T_Numero ON Fatture_T ([Numero])")
                 Catch ex As Exception
                     exFlag = CheckCOMException(ex)
                     If Not exFlag Then
@@ -1579,9 +1579,9 @@ Public Class dbUpgradeHelper
                 Dim db As DAO.Database = VariabiliCostanti.FunzioniDatabase.CurrentDB
 
                 Try
-                    ' Drops the unique index on Numero created in UpgradeTo224 and leaves the
-                    ' (Numero, Anno) primary key. From this version on, the same Numero may appear
-                    ' again in a different Anno.
+                    ' Drops the index on Numero created in UpgradeTo224 and leaves the (Numero,
+                    ' Anno) primary key, under which the same Numero may appear again in a different
+                    ' Anno.
                     db.Execute("ALTER TABLE Fatture_T DROP CONSTRAINT IX_Fatture_T_Numero")
                 Catch ex As Exception
                     Dim exCode As Boolean = CheckCOMException(ex)

@@ -302,18 +302,16 @@ Public Class DatiTests
         Assert.AreEqual("3", VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT T.Numero FROM Fatture_T AS T INNER JOIN Fatture_D AS D ON T.RowID = D.FatturaRowID"))
     End Sub
 
-    ' When the invoices cannot be copied back (the same Numero in two years meets the new unique
-    ' index on Numero), UpgradeTo224 fails and rolls back: no invoice is lost.
+    ' The same Numero in two years, as the yearly numbering gives, is copied back by UpgradeTo224:
+    ' no invoice is lost.
     <Test>
-    Public Sub UpgradeTo224_CopiaFallitaNonPerdeFatture()
+    Public Sub UpgradeTo224_StessoNumeroInAnniDiversi()
         Dim db As DAO.Database = VariabiliCostanti.FunzioniDatabase.CurrentDB
         db.Execute("INSERT INTO Fatture_T (Numero, Anno) VALUES (5, 2023)")
         db.Execute("INSERT INTO Fatture_T (Numero, Anno) VALUES (5, 2024)")
         VariabiliCostanti.FunzioniParametri.ScriviParametro("VERSIONEDB", "2.2.3.0")
-        Assert.IsFalse(dbUpgradeHelper.UpgradeTo224())
-        Assert.AreEqual(1, ChiudiGuardia().Count)
-        ApriGuardia()
+        Assert.IsTrue(dbUpgradeHelper.UpgradeTo224())
         Assert.AreEqual("2", VariabiliCostanti.FunzioniDatabase.ExecuteScalar("SELECT Count(*) FROM Fatture_T"))
-        Assert.AreEqual("2.2.3.0", VariabiliCostanti.FunzioniParametri.LeggiParametro("VERSIONEDB"))
+        Assert.AreEqual("2.2.4.1", VariabiliCostanti.FunzioniParametri.LeggiParametro("VERSIONEDB"))
     End Sub
 End Class
